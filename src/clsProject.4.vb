@@ -1,7 +1,6 @@
 Imports C1.Win.FlexGrid
 
 Partial Friend Class clsProject
-    Friend Const MAX_DAM_HT As Double = 15.0R
 
     '------------------------------------------------------------------------------
     '   ReadCalibrationData procedure

@@ -290,20 +290,20 @@ Partial Friend Class clsProject
                     ' in the sum below.
                     System.Array.Clear(.Cpl, 0, .Cpl.Length)
                     VolTerm = .Volume * SF.Volume * 8.34
-                    .Cpl(enumCouple.CBOD) = VolTerm * .CBOD * CalcTempCorr(.K1d * SF.K1d, Theta.K1d, .Temp + SF.Temp)
+                    .Cpl(enumCplNum.CBOD) = VolTerm * .CBOD * CalcTempCorr(.K1d * SF.K1d, Theta.K1d, .Temp + SF.Temp)
                     If ProjectData.CBOD2Flag Then
-                        .Cpl(enumCouple.CBOD2) = VolTerm * .CBOD2 * CalcTempCorr(.KCBOD2 * SF.Kcbod2, Theta.KCBOD2, .Temp + SF.Temp)
+                        .Cpl(enumCplNum.CBOD2) = VolTerm * .CBOD2 * CalcTempCorr(.KCBOD2 * SF.Kcbod2, Theta.KCBOD2, .Temp + SF.Temp)
                     End If
-                    .Cpl(enumCouple.NBOD) = VolTerm * .NBOD * CalcTempCorr(.K3d * SF.K3d, Theta.K3d, .Temp + SF.Temp)
+                    .Cpl(enumCplNum.NBOD) = VolTerm * .NBOD * CalcTempCorr(.K3d * SF.K3d, Theta.K3d, .Temp + SF.Temp)
                     'SOD flow load
                     If ProjectData.SODFlag Then
                         ' A zero depth makes this Double division give Infinity or NaN rather
                         ' than raise an exception.
-                        .Cpl(enumCouple.SOD) = VolTerm * CalcTempCorr(.KSOD * SF.Ksod, Theta.Ksod, .Temp + SF.Temp) / (.Depth * SF.Depth / 3.28)
+                        .Cpl(enumCplNum.SOD) = VolTerm * CalcTempCorr(.KSOD * SF.Ksod, Theta.Ksod, .Temp + SF.Temp) / (.Depth * SF.Depth / 3.28)
                     End If
                     If ProjectData.NetPRFlag Then
                         ' Net production is negated, so it reduces the coupled load.
-                        .Cpl(enumCouple.NetPR) = VolTerm * -CalcTempCorr(.KPR * SF.Kpr, Theta.Kpr, .Temp + SF.Temp)
+                        .Cpl(enumCplNum.NPR) = VolTerm * -CalcTempCorr(.KPR * SF.Kpr, Theta.Kpr, .Temp + SF.Temp)
                     End If
                     .Vks = 0
                     ' Only Cpl(1) through Cpl(5) enter Vks.

@@ -721,7 +721,7 @@ Partial Friend Class clsProject
                                     capE_Tot = 0
                                     For i2 = 1 To .NumSegments
                                         With .Segment(i2)
-                                            For LoadCpl = enumCplNum.CBOD To enumCplNum.pr
+                                            For LoadCpl = enumCplNum.CBOD To enumCplNum.NPR
                                                 CplTotal(LoadCpl) = CplTotal(LoadCpl) + .Cpl(LoadCpl)
                                             Next LoadCpl
                                             ' capE_Tot is the sum of Vks over all segments and is
@@ -746,7 +746,7 @@ Partial Friend Class clsProject
                                     If .CBOD2Flag Then strCell &= "~" & (CplTotal(enumCplNum.cbod2) / .NumSegments).ToString("0.0")
                                     strCell &= "~" & (CplTotal(enumCplNum.nbod) / .NumSegments).ToString("0.0")
                                     If .SODFlag Then strCell &= "~" & (CplTotal(enumCplNum.sod) / .NumSegments).ToString("0.0")
-                                    If .NetPRFlag Then strCell &= "~" & (CplTotal(enumCplNum.pr) / .NumSegments).ToString("0.0")
+                                    If .NetPRFlag Then strCell &= "~" & (CplTotal(enumCplNum.NPR) / .NumSegments).ToString("0.0")
                                     strCell &= (capE_Tot / .NumSegments).ToString("~0.0")
                                     fgDest.AddRow(strCell)
 
@@ -755,7 +755,7 @@ Partial Friend Class clsProject
                                     If .CBOD2Flag Then strCell &= "~" & (CplTotal(enumCplNum.cbod2) * 100 / capE_Tot).ToString("0.0")
                                     strCell &= "~" & (CplTotal(enumCplNum.nbod) * 100 / capE_Tot).ToString("0.0")
                                     If .SODFlag Then strCell &= "~" & (CplTotal(enumCplNum.sod) * 100 / capE_Tot).ToString("0.0")
-                                    If .NetPRFlag Then strCell &= "~" & (CplTotal(enumCplNum.pr) * 100 / capE_Tot).ToString("0.0")
+                                    If .NetPRFlag Then strCell &= "~" & (CplTotal(enumCplNum.NPR) * 100 / capE_Tot).ToString("0.0")
                                     ' The last cell is written as 100.0 rather than computed,
                                     ' because capE_Tot is itself the denominator.
                                     strCell &= "~100.0"

@@ -18,7 +18,7 @@ Partial Public Class frmMain
             Dim AnyModified As Boolean = False
             With Project
                 For ProjNum As Integer = 0 To NumProjects - 1
-                    If .Item(ProjNum).ProjectData.Modified Then AnyModified = True
+                    If Project(ProjNum).ProjectData.Modified Then AnyModified = True
                 Next
             End With
 
@@ -320,7 +320,7 @@ Partial Public Class frmMain
                 ' cboVersion.
                 For ProjVersion As Integer = 0 To NumProjects - 1
                     Dim proj As clsProject
-                    proj = .Item(ProjVersion)
+                    proj = Project(ProjVersion)
                     ' A False result from CalcProcess means the user cancelled, and the remaining
                     ' versions are not run.
                     If proj.CalcProcess(False) Then
@@ -334,7 +334,7 @@ Partial Public Class frmMain
                                 s = .Segment(i)
                                 If s.Length <= 0# Then
                                     MessageBox.Show("Segment lengths have inappropriate values in " & _
-                                        "the project version named " & Project.Item(ProjVersion).ProjectData.Name & " at Segment " & i & ". " & s.USSection.Name & ": " & _
+                                        "the project version named " & Project(ProjVersion).ProjectData.Name & " at Segment " & i & ". " & s.USSection.Name & ": " & _
                                         "This may be because you loaded a legacy file or inserted one or more " & _
                                         "Segments and failed to set the stream Segment lengths to appropriate values." & _
                                         "You must reset these to non-zero values before performing a simulation.", _
@@ -358,7 +358,7 @@ Partial Public Class frmMain
                     End If
                 Next
                 ' ThisProject is set back to the version shown in cboVersion.
-                ThisProject = .Item(cboVersion.SelectedIndex)
+                ThisProject = Project(cboVersion.SelectedIndex)
             End With
         Catch ex As Exception
             ErrorMsg("", ex)

@@ -17,6 +17,7 @@ Partial Public Class frmMain
     ''' until something sets it.
     ''' </summary>
     Dim SkipSave As Boolean
+    Dim ae As Boolean
 
     ''' <summary>
     ''' Most recently used file list

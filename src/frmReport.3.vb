@@ -111,7 +111,7 @@ Partial Public Class frmReport
             'Print whether Warning output tab or not
             If TabMain.SelectedIndex = 3 Or frmOptions.optAllTabs.Checked Then
                 ' This splits on the whole CRLF pair, so a lone LF stays inside a line.
-                Dim ErrorLines() As String = txtErrors.Text.Split(vbCrLf, StringSplitOptions.None)
+                Dim ErrorLines() As String = txtErrors.Text.Split({vbCrLf}, StringSplitOptions.None)
                 For J = 0 To ErrorLines.Length - 1
                     ' Each line is wrapped as "~text|" for the string form of AddGridContents. For
                     ' example, lines "A" and "B" become "~A|~B|". sErrors starts as Nothing, which
