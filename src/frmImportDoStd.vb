@@ -19,7 +19,7 @@ Public Class frmImportDoStd
     End With
   End Sub
 
-  Private Sub lstVersion_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub lstVersion_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstVersion.DoubleClick
     Me.DialogResult = System.Windows.Forms.DialogResult.OK
   End Sub
 

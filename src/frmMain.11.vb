@@ -1,7 +1,7 @@
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub mnu_Click(sender As Object, e As EventArgs)
+    Private Sub mnu_Click(sender As Object, e As EventArgs) Handles msFileOpen.Click, msFileSave.Click, msFileSaveAs.Click, msFileClose.Click, msFileText.Click, msFileExcel.Click, msFileSetup.Click, msFilePreview.Click, msFilePrint.Click, msFileExit.Click, msModelBuild.Click, msModelJoin.Click, msModelRun.Click, msModelPartition.Click
 
         StatusBarPanelText.Text = ""
 
@@ -49,7 +49,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuFileOpenLast_Click(sender As Object, e As EventArgs)
+    Private Sub mnuFileOpenLast_Click(sender As Object, e As EventArgs) Handles msFileOpenLast.Click
         If msFileMru.DropDownItems.Count > 0 Then
             ' This replays a click on the first recent-file entry. Nothing happens when the list
             ' is empty.
@@ -103,7 +103,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuHelp_Click(sender As Object, e As EventArgs) Handles msHelpConfigure.Click
+    Private Sub mnuHelp_Click(sender As Object, e As EventArgs) Handles msHelpConfigure.Click, msHelpWhatsThis.Click, msHelpIntroduction.Click, msHelpProcedures.Click, msHelpBrunswick.Click, msHelpO2Dynamics.Click, msHelpEPA1999.Click, msHelpTechSupport.Click, msHelpVersionHistory.Click, msHelpUpdates.Click, msHelpAbout.Click
         Dim Target As String
 
         StatusBarPanelText.Text = ""
@@ -159,7 +159,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuVersions_Click(sender As Object, e As EventArgs)
+    Private Sub mnuVersions_Click(sender As Object, e As EventArgs) Handles msVersionNew.Click, msVersionRemove.Click, msVersionOrder.Click, msVersionCompare.Click, msVersionAdd.Click, msVersionSave.Click
         StatusBarPanelText.Text = ""
 
         ' Find the menu item that was clicked and perform the associated action

@@ -430,13 +430,13 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub mnuRptOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRptOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsOptions.Click
         Dim frm As New frmReportOptions
         frm.ShowDialog(Me)
         frm.Dispose()
     End Sub
 
-    Private Sub mnuRptMult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRptMult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsMultiple.Click
         Dim frm As New frmMultipleReports
         With frm
             ' Indexes 0 to 8 give nine entries. Their order must match the Choose lists below.
@@ -501,7 +501,7 @@ Partial Public Class frmMain
         frm = Nothing
     End Sub
 
-    Private Sub mnuRpt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRpt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsGeneral.Click, msReportsBranch.Click, msReportsGeometry.Click, msReportsWaterQuality.Click, msReportsDecay.Click, msReportsMarshFlows.Click, msReportsMarshLoads.Click, msReportsWTFs.Click, msReportsO2Inj.Click, msReportsAll.Click
         Dim [type] As clsProject.enumReports
         SaveForm()
         Dim f As New MyFlexGrid

@@ -130,14 +130,14 @@ NextBranch:
         End With
     End Sub
 
-    Private Sub fgO2Segments_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.FlexGrid.RowColEventArgs)
+    Private Sub fgO2Segments_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.FlexGrid.RowColEventArgs) Handles fgO2Segments.AfterEdit, fgWTFSegments.AfterEdit
         ' One handler serves both segment distribution grids. A sender whose name contains "WTF"
         ' checks the waste treatment grid; any other name checks the O2 grid, so renaming the
         ' grids changes the routing.
         Call CheckSegmentPercents(CType(sender, MyFlexGrid).Name Like "*WTF*")
     End Sub
 
-    Private Sub fgO2Segments_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub fgO2Segments_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles fgO2Segments.RowColChange, fgWTFSegments.RowColChange
         Call CheckSegmentPercents(CType(sender, MyFlexGrid).Name Like "*WTF*")
     End Sub
 
@@ -166,7 +166,7 @@ NextBranch:
         tmpFg = Nothing
     End Sub
 
-    Private Sub mnuToolsInterpolate_Click(sender As Object, e As EventArgs)
+    Private Sub mnuToolsInterpolate_Click(sender As Object, e As EventArgs) Handles msToolsInterpolate.Click
         ' Grid edits are written to ProjectData first, so the copy and the split both work from
         ' the values on screen.
         Call SaveForm()
@@ -334,7 +334,7 @@ NextBranch:
         End If
     End Sub
 
-    Private Sub mnuToolsCalculator_Click(sender As Object, e As EventArgs)
+    Private Sub mnuToolsCalculator_Click(sender As Object, e As EventArgs) Handles msToolsCalculator.Click
         ' The calculator can be opened with no project loaded, so saving and reloading happen only
         ' when one exists.
         If Not IsNothing(ThisProject) Then
@@ -348,7 +348,7 @@ NextBranch:
     End Sub
 
 #Region "Form Control Handling Code"
-    Private Sub optSalAPHA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub optSalAPHA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSalAPHA.CheckedChanged, optSalCustom.CheckedChanged
         ' Reads optSalCustom rather than the sender, so the result is correct whichever option
         ' raised the event. A and B are editable only for the custom conversion.
         lblA.Enabled = optSalCustom.Checked
@@ -357,7 +357,7 @@ NextBranch:
         txtB.Enabled = optSalCustom.Checked
     End Sub
 
-    Private Sub btnAddWTF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAddWTF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddWTF.Click
         With ThisProject.ProjectData
             SaveForm()
             ' SaveForm runs first so that LoadForm does not discard edits still in the grids.
@@ -378,7 +378,7 @@ NextBranch:
         End With
     End Sub
 
-    Private Sub btnDeleteWTF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDeleteWTF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteWTF.Click
         ' A single row is only the header, so there are no facilities to delete.
         If fgWTFs.Rows.Count = 1 Then
             'make sure there is at least one waste treatment facility
@@ -408,7 +408,7 @@ NextBranch:
         End With
     End Sub
 
-    Private Sub btnAddO2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAddO2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddO2.Click
         With ThisProject.ProjectData
             SaveForm()
             .NumO2Injections += 1
@@ -425,7 +425,7 @@ NextBranch:
         End With
     End Sub
 
-    Private Sub btnDeleteO2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDeleteO2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteO2.Click
         ' A single row is only the header, so there are no injections to delete.
         If fgO2.Rows.Count = 1 Then
             MessageBox.Show("Hey! You can't delete O2 injection facilities that you don't have!!!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -449,7 +449,7 @@ NextBranch:
     End Sub
 #End Region
 
-    Private Sub chkChloride_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkChloride_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkChloride.CheckedChanged
         If chkChloride.Checked Then
             optDOChloride.Enabled = True
         Else
@@ -459,13 +459,13 @@ NextBranch:
         End If
     End Sub
 
-    Private Sub optDOChloride_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub optDOChloride_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optDOChloride.CheckedChanged, optDOSalinity.CheckedChanged
         ' The A and B conversion group applies only when DO is based on salinity.
         grpSalConv.Enabled = optDOSalinity.Checked
     End Sub
 
 
-    Private Sub fgUSBoundary_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub fgUSBoundary_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles fgUSBoundary.Validating
         'if a landuse flow is being used for the upstream boundary,
         'make sure that the percents add up to 100%
         Dim warningGiven As Boolean = False
@@ -508,7 +508,7 @@ NextBranch:
         End If
     End Sub
 
-    Private Sub mnuToolsResTime_Click(sender As Object, e As EventArgs)
+    Private Sub mnuToolsResTime_Click(sender As Object, e As EventArgs) Handles msToolsResTime.Click
         Call SaveForm()
         Dim a = New frmResTime()
         a.ShowDialog(Me)
@@ -523,7 +523,7 @@ NextBranch:
         StatusBarPanelText.Text = ""
     End Sub
 
-    Private Sub optNH3Custom_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub optNH3Custom_CheckedChanged(sender As Object, e As EventArgs) Handles optNH3Custom.CheckedChanged, optNH3EPA.CheckedChanged
         lblCMC.Enabled = optNH3Custom.Checked
         txtCMC.Enabled = optNH3Custom.Checked
         lblCCC.Enabled = optNH3Custom.Checked
@@ -535,13 +535,13 @@ NextBranch:
         End If
     End Sub
 
-    Private Sub chkNH3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkNH3_CheckedChanged(sender As Object, e As EventArgs) Handles chkNH3.CheckedChanged
         grpNH3Crit.Enabled = chkNH3.Checked
         lblCCC.Enabled = chkNH3.Checked
         lblCMC.Enabled = chkNH3.Checked
     End Sub
 
-    Private Sub mnuToolsHAR03_Click(sender As Object, e As EventArgs)
+    Private Sub mnuToolsHAR03_Click(sender As Object, e As EventArgs) Handles msToolsHAR03.Click
         MessageBox.Show("The HAR03 model is no longer compatible with GaEst. Please contact developer for more information.")
     End Sub
 
@@ -551,7 +551,7 @@ NextBranch:
         AppIcon = Me.Icon
     End Sub
 
-    Private Sub Updates_Progress(Value As Integer, MaxValue As Integer, Text As String)
+    Private Sub Updates_Progress(Value As Integer, MaxValue As Integer, Text As String) Handles Updates.Progress
         WriteProgress(Value, MaxValue, Text, Me)
     End Sub
 

@@ -5,7 +5,7 @@ Partial Public Class frmMain
     ''' Each toolbar button forwards to its menu item with PerformClick, so the command logic lives
     ''' only in the menu handlers. A sender not listed here does nothing.
     ''' </summary>
-    Private Sub tsBtn_Click(sender As Object, e As EventArgs)
+    Private Sub tsBtn_Click(sender As Object, e As EventArgs) Handles tsBtnNew.Click, tsBtnOpen.Click, tsBtnOpenLast.Click, tsBtnSave.Click, tsBtnClose.Click, tsBtnExcel.Click, tsBtnPreview.Click, tsBtnPrint.Click, tsBtnMult.Click, tsBtnRun.Click, tsBtnPartition.Click, tsBtnCalc.Click, tsBtnHelp.Click
         If sender Is tsBtnCalc Then
             msToolsCalculator.PerformClick()
         ElseIf sender Is tsBtnNew Then

@@ -268,18 +268,18 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub chkSubst1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub chkSubst1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkSubst1.CheckedChanged
         With DirectCast(sender, CheckBox)
             lblSubst1Name.Enabled = .Checked
             txtSubst1Name.Enabled = .Checked
         End With
     End Sub
 
-    Private Sub optStdFixed_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub optStdFixed_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optStdFixed.CheckedChanged
         txtMinDO.Enabled = optStdFixed.Checked
     End Sub
 
-    Private Sub optStdNatural_CheckChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub optStdNatural_CheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optStdNatural.CheckedChanged
         txtPctNat.Enabled = optStdNatural.Checked
     End Sub
 
@@ -343,7 +343,7 @@ Partial Public Class frmMain
         If TabBranch.SelectedIndex <= 1 Then cboBranch.SelectedIndex = IIf(cboBranch.Items.Count = 0, -1, 0)
     End Sub
 
-    Private Sub cboVersion_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cboVersion_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboVersion.SelectedIndexChanged
         ' Static, starting at 0, so the first version change saves the outgoing version.
         Static LastSelectedIndex_Version As Integer
         ' With one version or none, a selection change does nothing: no save, no reload, and the
@@ -365,7 +365,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub cboVersion_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cboVersion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cboVersion.Click
         ' Opening the list marks the project modified even if no other version is chosen.
         ThisProject.ProjectData.Modified = True
     End Sub

@@ -222,7 +222,7 @@ Partial Public Class frmReport
     End Sub
 
     Private Sub mnuFileSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
-        Handles msFileSaveAs.Click
+        Handles msFileSendToTextFile.Click
         Output(modGaEst.enumOutput.outputFile)
     End Sub
 
