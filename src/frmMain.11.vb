@@ -126,7 +126,7 @@ Partial Public Class frmMain
             Help.ShowHelp(Me, HelpFile)
         ElseIf Target Like "*Background*" Then
             StartProcess(ManualFileBackground, Nothing)
-        ElseIf Target Like "*SelriNix*" Then
+        ElseIf Target Like "*HydroQual*" Then
             StartProcess(ManualFileSelriNix, Nothing)
         ElseIf Target Like "*Brunswick*" Then
             StartProcess(ManualFileTALVONOR, Nothing)

@@ -73,15 +73,18 @@ Partial Public Class frmMain
         With TabBranch
             ' The nine pages are placed by index. TabBranch_SelectedIndexChanged depends on
             ' tpBrGeneral and tpUSBoundary staying at 0 and 1.
-            .TabPages(0) = tpBrGeneral
-            .TabPages(1) = tpUSBoundary
-            .TabPages(2) = tpSegments
-            .TabPages(3) = tpSections
-            .TabPages(4) = tpTribs
-            .TabPages(5) = tpDischarges
-            .TabPages(6) = tpO2Injection
-            .TabPages(7) = tpCalibration
-            .TabPages(8) = tpStandards
+            ' Cleared and added again in order: Mono's TabPages(i) = page refuses a page that is
+            ' already in the collection.
+            .TabPages.Clear()
+            .TabPages.Add(tpBrGeneral)
+            .TabPages.Add(tpUSBoundary)
+            .TabPages.Add(tpSegments)
+            .TabPages.Add(tpSections)
+            .TabPages.Add(tpTribs)
+            .TabPages.Add(tpDischarges)
+            .TabPages.Add(tpO2Injection)
+            .TabPages.Add(tpCalibration)
+            .TabPages.Add(tpStandards)
         End With
 
         ' don't allow changes in first column

@@ -25,8 +25,3 @@ End Class
 Public Class frmResTime
     Inherits Form
 End Class
-Public Class frmUpdateOptions
-    Inherits Form
-    Friend WithEvents txtUpdateLocation As New TextBox
-    Friend WithEvents chkAutoUpdate As New CheckBox
-End Class

@@ -1,0 +1,112 @@
+Imports System.IO
+Imports System.Reflection
+
+' The program keeps the open model in module globals, so tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared by the tests: test data, a main window with a model opened as the program opens one,
+''' access to the forms' private handlers, and a closer for modal dialogs so that no test waits on
+''' a message box.
+''' </summary>
+Friend Module TestSupport
+
+    Friend Function DataFile(Name As String) As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", Name)
+    End Function
+
+    ''' <summary>A fresh empty folder under the temp folder.</summary>
+    Friend Function TempFolder() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "gaest-test-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>
+    ''' A main window set up by its own Initialize, with the model file opened the way Initialize
+    ''' opens a file named on the command line (ReadProject, the version box, LoadForm).
+    ''' </summary>
+    Friend Function OpenMain(Optional FilePath As String = Nothing) As frmMain
+        Dim f As New frmMain
+        ' The test host's own command line is not a model file: Initialize reports that, and the
+        ' closer answers its message.
+        Using New DialogCloser
+            f.Initialize()
+        End Using
+        FileName = ""
+        If FilePath IsNot Nothing Then
+            Dim selVer As Integer = 0
+            If Not ReadProject(FilePath, False, False, selVer) Then Throw New IOException("ReadProject failed: " & FilePath)
+            f.cboVersion.Items.Clear()
+            For i As Integer = 0 To NumProjects - 1
+                f.cboVersion.Items.Add(Project(i).ProjectData.Name)
+            Next
+            f.cboVersion.SelectedIndex = selVer
+            ThisProject = Project(selVer)
+            CallPrivate(f, "LoadForm")
+            CallPrivate(f, "EnableMenus", True)
+        End If
+        Return f
+    End Function
+
+    ''' <summary>Calls a private member of an object, as its own event wiring would.</summary>
+    Friend Function CallPrivate(Target As Object, Name As String, ParamArray Args() As Object) As Object
+        Dim t As Type = Target.GetType
+        Dim m As MethodInfo = Nothing
+        While t IsNot Nothing AndAlso m Is Nothing
+            m = t.GetMethods(BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).FirstOrDefault(Function(x) x.Name = Name AndAlso x.GetParameters.Length = Args.Length)
+            t = t.BaseType
+        End While
+        If m Is Nothing Then Throw New MissingMethodException(Target.GetType.Name, Name)
+        Try
+            Return m.Invoke(Target, Args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' While it lives, closes every modal dialog (message boxes included) shortly after it opens,
+    ''' with Answer as its result, and keeps the text of each one it closed.
+    ''' </summary>
+    Friend Class DialogCloser
+        Implements IDisposable
+
+        Friend ReadOnly Texts As New List(Of String)
+        Friend Answer As DialogResult
+        Friend OnDialog As Action(Of Form)
+        Private WithEvents Tick As New Timer With {.Interval = 50}
+
+        Friend Sub New(Optional Answer As DialogResult = DialogResult.Cancel, Optional OnDialog As Action(Of Form) = Nothing)
+            Me.Answer = Answer
+            Me.OnDialog = OnDialog
+            Tick.Start()
+        End Sub
+
+        Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                If frm.Modal AndAlso frm.Visible Then
+                    Texts.Add(frm.Text & ": " & String.Join(" ", AllText(frm)))
+                    If OnDialog IsNot Nothing Then OnDialog(frm)
+                    frm.DialogResult = Answer
+                    frm.Close()
+                End If
+            Next
+        End Sub
+
+        Private Function AllText(c As Control) As IEnumerable(Of String)
+            Return {c.Text}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllText(x)))
+        End Function
+
+        Friend ReadOnly Property AllTexts As String
+            Get
+                Return String.Join(vbLf, Texts)
+            End Get
+        End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Tick.Stop()
+            Tick.Dispose()
+        End Sub
+    End Class
+End Module
