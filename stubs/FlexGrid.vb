@@ -101,17 +101,8 @@ Namespace C1.Win.FlexGrid
     End Class
 
     Public Class GridTree
-        Friend Grid As C1FlexGrid
-        Private _column As Integer = -1
         ''' <summary>Column that shows the node glyphs; -1 for none.</summary>
-        Public Property Column As Integer
-            Get
-                Return _column
-            End Get
-            Set(value As Integer)
-                _column = value : Grid.Invalidate()
-            End Set
-        End Property
+        Public Property Column As Integer = -1
         Public Property Style As TreeStyleFlags = TreeStyleFlags.Complete
     End Class
 
@@ -260,7 +251,6 @@ Namespace C1.Win.FlexGrid
         Private _node As Node
         Private _isNode As Boolean
         Private _height As Integer = -1
-        Private _style, _styleFixed As CellStyle
 
         Public Property AllowEditing As Boolean = True
         ''' <summary>-1 means the default height.</summary>
@@ -300,21 +290,7 @@ Namespace C1.Win.FlexGrid
             End Set
         End Property
         Public Property Style As CellStyle
-            Get
-                Return _style
-            End Get
-            Set(value As CellStyle)
-                _style = value : Grid.Invalidate()
-            End Set
-        End Property
         Public Property StyleFixed As CellStyle
-            Get
-                Return _styleFixed
-            End Get
-            Set(value As CellStyle)
-                _styleFixed = value : Grid.Invalidate()
-            End Set
-        End Property
 
         Friend Function GetValue(col As Integer) As Object
             Return If(col < Data.Count, Data(col), Nothing)
@@ -433,7 +409,6 @@ Namespace C1.Win.FlexGrid
         Private ReadOnly _grid As C1FlexGrid
         Friend ReadOnly List As New List(Of Column)
         Private _fixed As Integer = 1
-        Private _defaultSize As Integer = 75
 
         Friend Sub New(grid As C1FlexGrid)
             _grid = grid
@@ -467,14 +442,7 @@ Namespace C1.Win.FlexGrid
             End Set
         End Property
         ''' <summary>Width of columns whose Width is -1.</summary>
-        Public Property DefaultSize As Integer
-            Get
-                Return _defaultSize
-            End Get
-            Set(value As Integer)
-                _defaultSize = value : _grid.Invalidate()
-            End Set
-        End Property
+        Public Property DefaultSize As Integer = 75
         Default Public ReadOnly Property Item(index As Integer) As Column
             Get
                 Return List(index)
@@ -544,7 +512,6 @@ Namespace C1.Win.FlexGrid
         End Property
     End Structure
 
-    <ToolboxItem(True)>
     Partial Public Class C1FlexGrid
         Inherits Control
         Implements ISupportInitialize
@@ -559,7 +526,7 @@ Namespace C1.Win.FlexGrid
             Styles = New CellStyleCollection(Me)
             Rows = New RowCollection(Me)
             Cols = New ColumnCollection(Me)
-            Tree = New GridTree With {.Grid = Me}
+            Tree = New GridTree
             ColumnPickerInfo = New ColumnPickerInfo
             BackColor = SystemColors.Window
             InitView()
@@ -593,42 +560,10 @@ Namespace C1.Win.FlexGrid
         ''' <summary>Column separator followed by row separator, used by Clip.</summary>
         Public Property ClipSeparators As String = vbTab & vbCr
 
-        Private _allowMerging As AllowMergingEnum
         Public Property AllowMerging As AllowMergingEnum
-            Get
-                Return _allowMerging
-            End Get
-            Set(value As AllowMergingEnum)
-                _allowMerging = value : Invalidate()
-            End Set
-        End Property
-        Private _highLight As HighLightEnum
         Public Property HighLight As HighLightEnum
-            Get
-                Return _highLight
-            End Get
-            Set(value As HighLightEnum)
-                _highLight = value : Invalidate()
-            End Set
-        End Property
-        Private _extendLastCol As Boolean
         Public Property ExtendLastCol As Boolean
-            Get
-                Return _extendLastCol
-            End Get
-            Set(value As Boolean)
-                _extendLastCol = value : Invalidate()
-            End Set
-        End Property
-        Private _scrollBars As ScrollBars = ScrollBars.Both
-        Public Property ScrollBars As ScrollBars
-            Get
-                Return _scrollBars
-            End Get
-            Set(value As ScrollBars)
-                _scrollBars = value : Invalidate()
-            End Set
-        End Property
+        Public Property ScrollBars As ScrollBars = ScrollBars.Both
 
 #Region "ISupportInitialize"
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -768,7 +703,7 @@ Namespace C1.Win.FlexGrid
 
         ''' <summary>Sets the cursor cell and selection end; raises the change events when the cursor moved.</summary>
         Private Sub MoveTo(row As Integer, col As Integer, rowSel As Integer, colSel As Integer)
-            If _editor IsNot Nothing AndAlso (row <> _row OrElse col <> _col) Then FinishEditing(True)
+            If _editor IsNot Nothing AndAlso (row <> _row OrElse col <> _col) Then EndEditOnMove()
             Dim changed As Boolean = row <> _row OrElse col <> _col
             _row = row : _col = col : _rowSel = rowSel : _colSel = colSel
             Invalidate()
@@ -841,7 +776,7 @@ Namespace C1.Win.FlexGrid
 
         ''' <summary>Sorts the rows of the range by the range's first column, numbers before texts, empty cells last.</summary>
         Public Sub Sort(flags As SortFlags, rg As CellRange)
-            FinishEditing(True)
+            EndEditOnMove()
             Dim top As Integer = rg.TopRow, n As Integer = rg.BottomRow - rg.TopRow + 1
             If top < 0 OrElse n < 2 Then Exit Sub
             Dim c As Integer = rg.LeftCol

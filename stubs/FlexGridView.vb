@@ -34,7 +34,7 @@ Namespace C1.Win.FlexGrid
         Private Class GridLayout
             Public RowIdx As New List(Of Integer), RowY As New List(Of Integer), RowH As New List(Of Integer)
             Public ColIdx As New List(Of Integer), ColX As New List(Of Integer), ColW As New List(Of Integer)
-            Public Hidden() As Boolean, Depth() As Integer
+            Public Depth() As Integer
             Public ScrollRows As New List(Of Integer), ScrollCols As New List(Of Integer)
         End Class
 
@@ -47,12 +47,12 @@ Namespace C1.Win.FlexGrid
 
         Private Function GetLayout() As GridLayout
             Dim L As New GridLayout
-            L.Hidden = RowHidden()
+            Dim hidden() As Boolean = RowHidden()
             ReDim L.Depth(Rows.Count - 1)
             Dim level As Integer = -1
             For i As Integer = Rows.Fixed To Rows.Count - 1
                 If Rows.List(i).IsNode Then level = Rows.List(i).Node.Level : L.Depth(i) = level Else L.Depth(i) = level + 1
-                If Not L.Hidden(i) Then L.ScrollRows.Add(i)
+                If Not hidden(i) Then L.ScrollRows.Add(i)
             Next
             For c As Integer = Cols.Fixed To Cols.Count - 1
                 If Cols.List(c).Visible Then L.ScrollCols.Add(c)
@@ -102,12 +102,10 @@ Namespace C1.Win.FlexGrid
             If allowV AndAlso Not needV AndAlso needH Then needV = fixedH + totalH > h - _hs.Height
             Dim pageRows As Integer = FitCount(L.ScrollRows.Select(Function(i) Rows.List(i).HeightDisplay).ToList, h - fixedH - If(needH, _hs.Height, 0))
             Dim pageCols As Integer = FitCount(L.ScrollCols.Select(Function(c) Cols.List(c).WidthDisplay).ToList, w - fixedW - If(needV, _vs.Width, 0))
+            _topRow = If(needV, Math.Max(0, Math.Min(_topRow, L.ScrollRows.Count - pageRows)), 0)
+            _leftCol = If(needH, Math.Max(0, Math.Min(_leftCol, L.ScrollCols.Count - pageCols)), 0)
             SetBar(_vs, needV, L.ScrollRows.Count, pageRows, _topRow)
             SetBar(_hs, needH, L.ScrollCols.Count, pageCols, _leftCol)
-            If Not needV Then _topRow = 0
-            If Not needH Then _leftCol = 0
-            _topRow = Math.Max(0, Math.Min(_topRow, L.ScrollRows.Count - pageRows))
-            _leftCol = Math.Max(0, Math.Min(_leftCol, L.ScrollCols.Count - pageCols))
         End Sub
 
         ''' <summary>How many items from the end fit in the space (at least one).</summary>
@@ -126,12 +124,13 @@ Namespace C1.Win.FlexGrid
                 bar.Maximum = Math.Max(0, count - 1)
                 bar.LargeChange = Math.Max(1, page)
                 bar.SmallChange = 1
-                bar.Value = Math.Max(0, Math.Min(value, count - page))
+                bar.Value = value
             End If
             If bar.Visible <> show Then bar.Visible = show
         End Sub
 
         Private Sub ScrollBar_Scroll(sender As Object, e As ScrollEventArgs) Handles _vs.Scroll, _hs.Scroll
+            EndEditOnMove()
             If sender Is _vs Then _topRow = e.NewValue Else _leftCol = e.NewValue
             Invalidate()
         End Sub
@@ -141,38 +140,23 @@ Namespace C1.Win.FlexGrid
             UpdateScrollBars()
             Dim L As GridLayout = GetLayout()
             Dim area As Rectangle = DataArea()
-            Dim k As Integer = L.ScrollRows.IndexOf(row)
-            If k >= 0 Then
-                If k < _topRow Then
-                    _topRow = k
-                Else
-                    Dim y As Integer = 0
-                    For i As Integer = 0 To Math.Min(Rows.Fixed, Rows.Count) - 1 : y += Rows.List(i).HeightDisplay : Next
-                    Dim avail As Integer = area.Height - y, used As Integer = 0, first As Integer = k
-                    Do While first >= 0 AndAlso used + Rows.List(L.ScrollRows(first)).HeightDisplay <= avail
-                        used += Rows.List(L.ScrollRows(first)).HeightDisplay : first -= 1
-                    Loop
-                    If _topRow < first + 1 Then _topRow = Math.Min(k, first + 1)
-                End If
-            End If
-            k = L.ScrollCols.IndexOf(col)
-            If k >= 0 Then
-                If k < _leftCol Then
-                    _leftCol = k
-                Else
-                    Dim x As Integer = 0
-                    For c As Integer = 0 To Math.Min(Cols.Fixed, Cols.Count) - 1
-                        If Cols.List(c).Visible Then x += Cols.List(c).WidthDisplay
-                    Next
-                    Dim avail As Integer = area.Width - x, used As Integer = 0, first As Integer = k
-                    Do While first >= 0 AndAlso used + Cols.List(L.ScrollCols(first)).WidthDisplay <= avail
-                        used += Cols.List(L.ScrollCols(first)).WidthDisplay : first -= 1
-                    Loop
-                    If _leftCol < first + 1 Then _leftCol = Math.Min(k, first + 1)
-                End If
-            End If
+            Dim fixedH As Integer = L.RowIdx.Where(Function(i) i < Rows.Fixed).Sum(Function(i) Rows.List(i).HeightDisplay)
+            Dim fixedW As Integer = L.ColIdx.Where(Function(c) c < Cols.Fixed).Sum(Function(c) Cols.List(c).WidthDisplay)
+            _topRow = ScrollFor(L.ScrollRows.IndexOf(row), _topRow, L.ScrollRows.Select(Function(i) Rows.List(i).HeightDisplay).ToList, area.Height - fixedH)
+            _leftCol = ScrollFor(L.ScrollCols.IndexOf(col), _leftCol, L.ScrollCols.Select(Function(c) Cols.List(c).WidthDisplay).ToList, area.Width - fixedW)
             Invalidate()
         End Sub
+
+        ''' <summary>The first item to show so that item k is in view, given the sizes and the space.</summary>
+        Private Shared Function ScrollFor(k As Integer, first As Integer, sizes As List(Of Integer), space As Integer) As Integer
+            If k < 0 Then Return first
+            If k < first Then Return k
+            Dim used As Integer = 0, f As Integer = k
+            Do While f >= 0 AndAlso used + sizes(f) <= space
+                used += sizes(f) : f -= 1
+            Loop
+            Return Math.Max(first, Math.Min(k, f + 1))
+        End Function
 
         ''' <summary>The cell under a point, or False when there is none.</summary>
         Private Function HitTest(pt As Point, ByRef row As Integer, ByRef col As Integer, ByRef cell As Rectangle) As Boolean
@@ -232,7 +216,6 @@ Namespace C1.Win.FlexGrid
             UpdateScrollBars()
             Dim g As Graphics = e.Graphics
             Dim L As GridLayout = GetLayout()
-            Dim area As Rectangle = DataArea()
             g.Clear(BackColor)
             Dim sel As CellRange = Selection
             Dim showSel As Boolean = ShowSelection()
@@ -246,10 +229,12 @@ Namespace C1.Win.FlexGrid
                         Dim text As String = GetDataDisplay(r, c).Replace(vbCrLf, vbLf).Replace(vbCr, vbLf)
                         Dim font As Font = StyleValue(r, c, fixedCell, "Font")
                         Dim rect As New Rectangle(L.ColX(j), L.RowY(i), L.ColW(j), L.RowH(i))
+                        Dim treeCell As Boolean = c = Tree.Column AndAlso r >= Rows.Fixed
+                        Dim indent As Integer = If(treeCell, Math.Max(0, L.Depth(r)) * TreeIndent, 0)
                         ' Spill: the text runs on over empty cells to its right.
                         Dim last As Integer = j
                         If text <> "" AndAlso (AllowMerging = AllowMergingEnum.Spill OrElse (AllowMerging = AllowMergingEnum.Nodes AndAlso Rows.List(r).IsNode)) Then
-                            Dim need As Integer = CInt(g.MeasureString(text, font).Width) + 4
+                            Dim need As Integer = CInt(g.MeasureString(text, font).Width) + 4 + If(treeCell, indent + 13, 0)
                             Do While rect.Width < need AndAlso last + 1 < L.ColIdx.Count AndAlso IsFixedCell(r, L.ColIdx(last + 1)) = fixedCell AndAlso GetDataDisplay(r, L.ColIdx(last + 1)) = ""
                                 last += 1 : rect.Width += L.ColW(last)
                             Loop
@@ -263,11 +248,10 @@ Namespace C1.Win.FlexGrid
                             g.FillRectangle(br, rect)
                         End Using
                         Dim textRect As Rectangle = Rectangle.Inflate(rect, -2, -1)
-                        If c = Tree.Column AndAlso r >= Rows.Fixed Then
-                            Dim indent As Integer = Math.Max(0, L.Depth(r)) * TreeIndent
+                        If treeCell Then
                             If Rows.List(r).IsNode Then
                                 Dim box As New Rectangle(rect.X + indent + 2, rect.Y + (rect.Height - 9) \ 2, 8, 8)
-                                If HasChildren(r) Then
+                                If NodeHasChildren(r) Then
                                     g.FillRectangle(SystemBrushes.Window, box)
                                     g.DrawRectangle(SystemPens.ControlDark, box)
                                     g.DrawLine(SystemPens.ControlText, box.X + 2, box.Y + 4, box.Right - 2, box.Y + 4)
@@ -276,6 +260,7 @@ Namespace C1.Win.FlexGrid
                             End If
                             textRect.X += indent + 13 : textRect.Width -= indent + 13
                         End If
+                        If _editor IsNot Nothing AndAlso r = _editRow AndAlso c = _editCol Then text = ""
                         DrawCellText(g, text, font, fore, textRect, StyleValue(r, c, fixedCell, "TextAlign"), StyleValue(r, c, fixedCell, "WordWrap"), Rows.List(r).GetValue(c))
                         If fixedCell Then
                             g.DrawLine(fixedPen, rect.Right - 1, rect.Y, rect.Right - 1, rect.Bottom - 1)
@@ -295,12 +280,12 @@ Namespace C1.Win.FlexGrid
             End Using
             If _editor IsNot Nothing Then
                 Dim rc As Rectangle = CellRect(L, _editRow, _editCol)
-                If Not rc.IsEmpty AndAlso _editor.Bounds <> rc Then _editor.Bounds = rc
+                If Not rc.IsEmpty Then PlaceEditor(rc)
             End If
             MyBase.OnPaint(e)
         End Sub
 
-        Private Function HasChildren(row As Integer) As Boolean
+        Private Function NodeHasChildren(row As Integer) As Boolean
             If row + 1 >= Rows.Count Then Return False
             Dim nx As Row = Rows.List(row + 1)
             Return Not nx.IsNode OrElse nx.Node.Level > Rows.List(row).Node.Level
@@ -330,10 +315,6 @@ Namespace C1.Win.FlexGrid
             End Using
         End Sub
 
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            MyBase.OnFontChanged(e)
-            Invalidate()
-        End Sub
         Protected Overrides Sub OnGotFocus(e As EventArgs)
             MyBase.OnGotFocus(e)
             Invalidate()
@@ -401,6 +382,7 @@ Namespace C1.Win.FlexGrid
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
             MyBase.OnMouseWheel(e)
             If Not _vs.Visible Then Exit Sub
+            EndEditOnMove()
             _topRow = Math.Max(0, Math.Min(_vs.Maximum - _vs.LargeChange + 1, _topRow - Math.Sign(e.Delta) * 3))
             Invalidate()
         End Sub
@@ -409,12 +391,19 @@ Namespace C1.Win.FlexGrid
 #Region "Keyboard"
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Select Case keyData And Keys.KeyCode
-                Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Home, Keys.End, Keys.PageUp, Keys.PageDown, Keys.Enter, Keys.Escape, Keys.F2
+                Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Home, Keys.End, Keys.PageUp, Keys.PageDown, Keys.F2
                     Return True
+                Case Keys.Enter
+                    Return KeyActionEnter <> KeyActionEnum.None
                 Case Keys.Tab
                     Return KeyActionTab <> KeyActionEnum.None AndAlso (keyData And Keys.Control) = 0
             End Select
             Return MyBase.IsInputKey(keyData)
+        End Function
+
+        ''' <summary>Typed characters belong to the grid (they open the editor), not to mnemonics.</summary>
+        Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+            Return True
         End Function
 
         ''' <summary>Keys pressed in the cell editor: Enter and Tab commit and move, Escape cancels.</summary>
@@ -423,10 +412,10 @@ Namespace C1.Win.FlexGrid
                 Dim forward As Boolean = (keyData And Keys.Shift) = 0
                 Select Case keyData And Keys.KeyCode
                     Case Keys.Enter
-                        If FinishEditing(False) Then MoveByKey(KeyActionEnter, True)
+                        If FinishEditing(False) Then MoveByKey(KeyActionEnter, True, False)
                         Return True
                     Case Keys.Tab
-                        If FinishEditing(False) Then MoveByKey(KeyActionTab, forward)
+                        If FinishEditing(False) Then MoveByKey(KeyActionTab, forward, True)
                         Return True
                     Case Keys.Escape
                         FinishEditing(True)
@@ -455,8 +444,8 @@ Namespace C1.Win.FlexGrid
                 Case Keys.PageDown : MoveCursor(page, 0, e.Shift)
                 Case Keys.Home : MoveCursor(If(e.Control, -Rows.Count, 0), -Cols.Count, e.Shift)
                 Case Keys.End : MoveCursor(If(e.Control, Rows.Count, 0), Cols.Count, e.Shift)
-                Case Keys.Tab : MoveByKey(KeyActionTab, Not e.Shift)
-                Case Keys.Enter : MoveByKey(KeyActionEnter, True)
+                Case Keys.Tab : MoveByKey(KeyActionTab, Not e.Shift, True)
+                Case Keys.Enter : MoveByKey(KeyActionEnter, True, False)
                 Case Keys.F2 : StartEditing(Nothing)
                 Case Keys.C, Keys.Insert
                     If AutoClipboard AndAlso e.Control Then Clipboard.SetDataObject(Clip) Else e.Handled = False
@@ -470,7 +459,14 @@ Namespace C1.Win.FlexGrid
         ''' <summary>A typed character opens the editor with that character as its text.</summary>
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
-            If e.Handled OrElse _editor IsNot Nothing OrElse AscW(e.KeyChar) < 32 Then Exit Sub
+            If e.Handled OrElse AscW(e.KeyChar) < 32 Then Exit Sub
+            If _editor IsNot Nothing Then
+                ' Keys typed before the editor had the focus go into it.
+                CObj(_editor).SelectedText = e.KeyChar.ToString
+                _editor.Focus()
+                e.Handled = True
+                Exit Sub
+            End If
             If StartEditing(e.KeyChar.ToString) Then e.Handled = True
         End Sub
 
@@ -495,7 +491,10 @@ Namespace C1.Win.FlexGrid
             Dim L As GridLayout = GetLayout()
             If L.ScrollRows.Count = 0 OrElse L.ScrollCols.Count = 0 Then Exit Sub
             Dim fromRow As Integer = If(extend, _rowSel, _row), fromCol As Integer = If(extend, _colSel, _col)
-            Dim kr As Integer = Math.Max(0, L.ScrollRows.IndexOf(fromRow)), kc As Integer = Math.Max(0, L.ScrollCols.IndexOf(fromCol))
+            ' From a fixed cell the first step lands on the first scrollable row or column.
+            Dim kr As Integer = L.ScrollRows.IndexOf(fromRow), kc As Integer = L.ScrollCols.IndexOf(fromCol)
+            If kr < 0 Then kr = If(dRow > 0, -1, 0)
+            If kc < 0 Then kc = If(dCol > 0, -1, 0)
             kr = Math.Max(0, Math.Min(L.ScrollRows.Count - 1, kr + dRow))
             kc = Math.Max(0, Math.Min(L.ScrollCols.Count - 1, kc + dCol))
             Dim r As Integer = L.ScrollRows(kr), c As Integer = L.ScrollCols(kc)
@@ -508,7 +507,7 @@ Namespace C1.Win.FlexGrid
         End Sub
 
         ''' <summary>What Tab or Enter does under its KeyAction setting.</summary>
-        Private Sub MoveByKey(action As KeyActionEnum, forward As Boolean)
+        Private Sub MoveByKey(action As KeyActionEnum, forward As Boolean, isTab As Boolean)
             Dim L As GridLayout = GetLayout()
             Select Case action
                 Case KeyActionEnum.MoveDown
@@ -526,7 +525,7 @@ Namespace C1.Win.FlexGrid
                     MoveTo(L.ScrollRows(kr), L.ScrollCols(kc), L.ScrollRows(kr), L.ScrollCols(kc))
                     ShowCell(_row, _col)
                 Case KeyActionEnum.None
-                    If action = KeyActionTab Then LeaveGrid(forward)
+                    If isTab Then LeaveGrid(forward)
             End Select
         End Sub
 
@@ -566,26 +565,40 @@ Namespace C1.Win.FlexGrid
                 cb.Items.AddRange(list.Split("|"c).Where(Function(s) s <> "").ToArray)
                 ed = cb
             Else
-                ed = New TextBox With {.BorderStyle = BorderStyle.None, .Multiline = False}
+                ed = New TextBox With {.BorderStyle = BorderStyle.None}
             End If
             ed.Font = StyleValue(_row, _col, False, "Font")
             ed.Text = If(initial, _editOriginal)
-            ed.Bounds = rc
             _editor = ed
+            PlaceEditor(rc)
             Controls.Add(ed)
             ed.BringToFront()
             ed.Focus()
             If TypeOf ed Is TextBox Then
                 Dim tb As TextBox = CType(ed, TextBox)
-                If initial IsNot Nothing Then tb.SelectionStart = tb.Text.Length Else tb.SelectAll()
+                If initial IsNot Nothing Then tb.Select(tb.Text.Length, 0) Else tb.SelectAll()
+            ElseIf initial IsNot Nothing Then
+                CType(ed, ComboBox).Select(ed.Text.Length, 0)
             End If
             AddHandler ed.Leave, AddressOf Editor_Leave
             Return True
         End Function
 
+        ''' <summary>Puts the editor over the cell; a TextBox keeps its own height, centred in the cell.</summary>
+        Private Sub PlaceEditor(cell As Rectangle)
+            Dim h As Integer = If(TypeOf _editor Is TextBox, Math.Min(cell.Height, _editor.PreferredSize.Height), _editor.Height)
+            Dim b As New Rectangle(cell.X + 1, cell.Y + Math.Max(0, (cell.Height - h) \ 2), cell.Width - 2, h)
+            If _editor.Location <> b.Location OrElse _editor.Width <> b.Width Then _editor.Bounds = b
+        End Sub
+
         ''' <summary>Leaving the editor commits it; an edit that validation refuses is dropped.</summary>
         Private Sub Editor_Leave(sender As Object, e As EventArgs)
             If _finishing OrElse sender IsNot _editor Then Exit Sub
+            EndEditOnMove()
+        End Sub
+
+        ''' <summary>Commits the open editor when the cursor or view moves away; a refused edit is dropped.</summary>
+        Friend Sub EndEditOnMove()
             If Not FinishEditing(False) Then FinishEditing(True)
         End Sub
 
