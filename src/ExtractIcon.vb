@@ -62,6 +62,9 @@ Public Class ExtractIcon
       ' The icon wraps the shell's handle without taking ownership, so callers release it through
       ' DisposeIcon.
       fileIcon = Icon.FromHandle(fi.hIcon)
+    Catch ex As TypeLoadException
+      ' No Windows shell here (DllNotFound/EntryPointNotFound): the file gets no icon, and no message.
+      fileIcon = Nothing
     Catch ex As Exception
       ErrorMsg("Unable to get file icon for " & strPath, ex)
       fileIcon = Nothing

@@ -145,7 +145,8 @@ Public Class MyFlexGrid
                 If CStr(Me(i, 0)) = Caption Then
                     ' Conversion order: the raw text if ReturnString is set; "True"/"False" as
                     ' they are; "Yes"/"No" mapped to True/False; the index in LookupArray (-1 when
-                    ' absent); otherwise Val, so "" gives "0" and "12abc" gives "12".
+                    ' absent); "NaN" (a missing value) as it is; otherwise Val, so "" gives "0"
+                    ' and "12abc" gives "12".
                     If ReturnString Then
                         Value = CStr(Me(i, 1)) : Exit Sub
                     ElseIf Me(i, 1) = "True" Or Me(i, 1) = "False" Then
@@ -156,6 +157,8 @@ Public Class MyFlexGrid
                     ElseIf Me(i, 1) = "No" Then
                         Value = CStr(False)
                         Exit Sub
+                    ElseIf Me(i, 1) = "NaN" Then
+                        Value = CStr(Double.NaN) : Exit Sub
                     ElseIf LookupArray IsNot Nothing Then
                         Value = CStr(Array.IndexOf(LookupArray, Me(i, 1)))
                         Exit Sub
@@ -724,8 +727,8 @@ Public Class MyFlexGrid
                     End If
                     Dim xl As New clsExcel
                     xl.ExportC1Chart(DirectCast(Me.ContextMenuCht.SourceControl, FlexChart), FontScaleFactor, "", Nothing)
-                    xl.Close()
                     xl.Save(.FileName)
+                    xl.Close()
                 End If
             End With
         ElseIf sMenuItem = "Print" Then
@@ -816,7 +819,7 @@ Public Class MyFlexGrid
         ev.Graphics.DrawString(TxtToPrint, fnt, Br, r.Right - TxtSize.Width, CSng(r.Bottom))
         Dim svPatt As C1.Chart.LinePatternEnum = cht.PlotStyle.LinePattern
         cht.PlotStyle.LinePattern = C1.Chart.LinePatternEnum.DashDotDot
-        cht.DrawChart(ev.Graphics, PrintBounds.Size)
+        cht.DrawChart(ev.Graphics, PrintBounds.Location, PrintBounds.Size)
         cht.PlotStyle.LinePattern = svPatt
         ev.HasMorePages = False
     End Sub

@@ -37,15 +37,18 @@ Partial Friend Class clsProject
     ''' <summary>
     ''' Members have no explicit values and number from 0 in declaration order, so inserting or
     ''' reordering one shifts every later value; this matters wherever these values are stored or
-    ''' used as indexes.
+    ''' used as indexes. SegmentNum through Chloride are the columns a custom table can show, listed by
+    ''' value in frmReport's variable list.
     ''' </summary>
     Public Enum enumReportVars
         SegmentNum
         SegmentName
         BranchName
         RMile
+        DSSeg_or_Bndry
         Volume
         Length
+        Width
         Depth
         Area
         Dispersion
@@ -83,6 +86,7 @@ Partial Friend Class clsProject
         Velocity
         Temp
         pH
+        pH_Used_for_Equil
         DOx
         DoDef
         DoSat
@@ -115,7 +119,6 @@ Partial Friend Class clsProject
         CalibrationChloride
         CalibrationNH3
         CalibrationSubstance
-        CalibrationpH
         DoStd
         DoStdNatural
         DoViolation
@@ -126,6 +129,7 @@ Partial Friend Class clsProject
         NH3Violation
         Salinity
         Chloride
+        CalibrationpH
         Alpha
         Beta
         EPrime
@@ -157,90 +161,8 @@ Partial Friend Class clsProject
         Vks
         ResTimeCBOD
         ResTimeConserv
-        ' SCAFFOLD BEGIN (owner "reports": reconcile)
-        Aa
-        AmmoniaCCC
-        AmmoniaCMC
-        AmmoniaREApH
-        Bb
-        BranchNum
-        CBODu
-        Cc
-        CmCl
-        Comment
-        DOFinal
-        DSSeg_or_Bndry
-        Factor
-        Flows
-        FWFlowDesc
-        InputGroup
-        K1_20
-        K1_T
-        K3_20
-        K3_T
-        Ka
-        KcBOD2_20
-        KcBOD2_T
-        KinfoDesc
-        Kinfo_CBOD2
-        Kinfo_CBOD2_Mgd
-        Kinfo_CBODu
-        Kinfo_CBODu_Mgd
-        Kinfo_Cl
-        Kinfo_Cl_Mgd
-        Kinfo_DOCpls
-        Kinfo_DOCpls_Bent
-        Kinfo_DOCpls_Lbd
-        Kinfo_DOCpls_PR
-        Kinfo_DOCpls_Shp
-        Kinfo_DOCpls_TNH3
-        Kinfo_DODef
-        Kinfo_DODef_Lbd
-        Kinfo_DOi
-        Kinfo_DOSat
-        Kinfo_NBODu
-        Kinfo_NBODu_Mgd
-        Kinfo_NH3
-        Kinfo_NH3_Mgd
-        Kinfo_oxystandard
-        Kinfo_Sal
-        Kinfo_Sal_Mgd
-        Kinfo_Substance
-        Kinfo_Substance_Mgd
-        Kinh3_20
-        Kinh3_T
-        Kpr_int
-        Ksod_int
-        KsubstanceK_20
-        KsubstanceK_T
-        Land_useName
-        Light
-        MarshCBODu
-        MarshNBODu
-        Marsh_DrainageArea
-        MOM
-        NBODu
-        NetPR
-        pH_Used_for_Equil
-        QEff
-        ResidenceTimeConserv
-        Runoff
-        RunoffCoef
-        SegmentDepth
-        SegmentVolume
-        SequenceNum
-        StreamYield_1
-        Tamb
-        Temperature
-        Tm
-        TNH3
-        Ttotal
-        Vol
-        Width
-        Wind
-        ' SCAFFOLD END
         ''' <summary>
-        ''' Null is last, so its value is 117, while an unset variable of this type defaults to 0,
+        ''' Null is last, so its value is 120, while an unset variable of this type defaults to 0,
         ''' which is SegmentNum, not Null.
         ''' </summary>
         Null

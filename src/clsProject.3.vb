@@ -45,7 +45,7 @@ Partial Friend Class clsProject
                         '2.12 file will always hold just one branch.
                         WriteLine(fil, "")
                         WriteLine(fil, "Boundary Conditions:")
-                        WriteLine(fil, "US Flow =", .USBoundary.Flow.Flow)
+                        WriteLine(fil, "US Flow =", .USBoundary.Flow.Flow / MGD_CFS)
                         WriteLine(fil, "DS RM =", ProjectData.DSBoundary.RMile)
                         WriteLine(fil, "-----", "CBODu", "DoDEF", "NBODu", "SALINITY")
                         With .USBoundary
@@ -102,7 +102,7 @@ Partial Friend Class clsProject
                          "CBODu", "DoDef", "NBODu", "Salin", "Flow")
                     For Count As Integer = 1 To .NumSegments
                         With .Segment(Count).Trib
-                            WriteLine(fil, "Seg No = ", Count, .CBOD, .DODef, .NBOD, .Salinity, .Flow.Flow)
+                            WriteLine(fil, "Seg No = ", Count, .CBOD, .DODef, .NBOD, .Salinity, .Flow.Flow / MGD_CFS)
                             intBranch += 1
                             If Not WriteProgress(intBranch, 100) Then Return False
                         End With

@@ -91,7 +91,7 @@ Partial Friend Class clsProject
         'Write project header
         With ProjectData
 
-            WriteHeader(nfile, False, True)
+            WriteHeader(nfile, False, False)
 
             ' WriteLine quotes strings and separates fields with commas, which Input reads back
             ' field by field. The readers skip this heading with LineInput.

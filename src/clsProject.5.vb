@@ -597,10 +597,6 @@ Partial Friend Class clsProject
                 Return False
             End If
 
-            ' Runs after the salinity solve, since saturation reads each segment's Salinity unless
-            ' the basis is chloride.
-            CalcDoSat()
-
             WriteProgress(100, 100, "", Nothing)
             '-----Chloride-----------------------------------------------------------------------------
             If .ChlorideFlag Then
@@ -617,6 +613,10 @@ Partial Friend Class clsProject
 
                 WriteProgress(100, 100, "", Nothing)
             End If
+
+            ' Runs after the salinity and chloride solves, since saturation reads each segment's
+            ' Salinity, or its Chloride when that is the basis.
+            CalcDoSat()
 
             '-----Ammonia-----------------------------------------------------------------------------
             If .ToxicFlag Then

@@ -108,9 +108,9 @@ Partial Friend Class clsProject
 
                         End If
                         ProjectData.CoefMatrix(SegNum, SegNum) = DSSec.Flow * DSSec.Alpha + DSSec.EPrime - USSec.Flow * USSec.Beta + USSec.EPrime
-                        For BranchLoopNum As Integer = 1 To ThisProject.ProjectData.NumBranches
+                        For BranchLoopNum As Integer = 1 To ProjectData.NumBranches
                             '*** loop through all branches ***
-                            With ThisProject.ProjectData.Branch(BranchLoopNum)
+                            With ProjectData.Branch(BranchLoopNum)
                                 ' Every branch that ends in this segment adds its
                                 ' downstream-section terms to this diagonal, so several
                                 ' tributary branches can join one segment.
@@ -215,7 +215,7 @@ Partial Friend Class clsProject
                             RHSDSSeg = (-.Flow * .Beta + .EPrime) * 8.34
                         End With
                         With ProjectData.DSBoundary
-                            ProjectData.Segment(DSSeg).RHS(VarNum) = RHSDSSeg * Choose(VarNum, .CBOD, .CBOD2, .DODef, .NBOD, .Salinity, .Chloride, .NH3, .Substance)
+                            ProjectData.Segment(DSSeg).RHS(VarNum) += RHSDSSeg * Choose(VarNum, .CBOD, .CBOD2, .DODef, .NBOD, .Salinity, .Chloride, .NH3, .Substance)
                         End With
                     End If
                     For SegNum As Integer = USSeg To DSSeg
@@ -232,12 +232,12 @@ Partial Friend Class clsProject
                                 Dim TempLoad As Double
                                 If VarNum = enumVarNum.DoDef Then
                                     '*** do for dodef only ***
-                                    If .DODef > ProjectData.Segment(SegNum).DOSat Then
+                                    If .DOx.DOx > ProjectData.Segment(SegNum).DOSat Then
                                         TempLoad = 0
-                                    ElseIf .DODef < 0 Then
-                                        TempLoad = -.DODef
+                                    ElseIf .DOx.DOx < 0 Then
+                                        TempLoad = -.DOx.DOx
                                     Else
-                                        TempLoad = ProjectData.Segment(SegNum).DOSat - .DODef
+                                        TempLoad = ProjectData.Segment(SegNum).DOSat - .DOx.DOx
                                     End If
                                 Else
                                     ' The -9999 entry is never reached, because DoDef is

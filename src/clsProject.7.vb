@@ -21,7 +21,11 @@ Partial Friend Class clsProject
                 Case enumReportVars.Volume
                     Return "Volume|MG"
                 Case enumReportVars.Length
-                    Return "Length|mi"
+                    Return "Length|ft"
+                Case enumReportVars.Width
+                    Return "Width|ft"
+                Case enumReportVars.DSSeg_or_Bndry
+                    Return "DS Seg.|or Bndry"
                 Case enumReportVars.Area
                     Return "Section|Area, 1000 sf"
                 Case enumReportVars.Dispersion
@@ -118,6 +122,8 @@ Partial Friend Class clsProject
                     Return .Substance.Name & "|mg/L"
                 Case enumReportVars.pH
                     Return "pH|Std. Units"
+                Case enumReportVars.pH_Used_for_Equil
+                    Return "pH Used|NH3 Equil."
                 Case enumReportVars.K1d
                     Return "K-CBOD|1/day"
                 Case enumReportVars.KCBOD2
@@ -411,7 +417,9 @@ Partial Friend Class clsProject
                         tmpStr = "Downstream Boundary"
 
                     Case enumReportVars.RMile
-                        tmpStr = .RMile
+                        ' The branch's own river mile: CalcRmile sets it for every branch, but the
+                        ' DSSection's only for branches that join another.
+                        tmpStr = ProjectData.Branch(BranchNum).RMile
 
                     Case enumReportVars.SumFlowSection, enumReportVars.SumFlow
                         ' Only flow is scaled in this row. Area, dispersion, alpha, beta and

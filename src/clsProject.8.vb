@@ -70,9 +70,8 @@ Partial Friend Class clsProject
             'Loop through each requested report
             For Each ReportNum In arReportNum
                 ' ReDim resets every column flag to False for each report, so flags never carry
-                ' over between reports. Indexes run from 0 to 116, and every enumReportVars value
-                ' used below must fit inside that range.
-                ReDim bPrintCol(116)
+                ' over between reports. There is one flag per enumReportVars value before Null.
+                ReDim bPrintCol(enumReportVars.Null - 1)
 
                 'Build the headings
                 With ProjectData
@@ -207,10 +206,10 @@ Partial Friend Class clsProject
 
                         Case enumReports.GeometryInput
                             rVar = "Estuary Geometry"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
                             bPrintCol(enumReportVars.RMile) = True
-                            bPrintCol(enumReportVars.InputGroup) = True
+                            bPrintCol(enumReportVars.Volume) = True
                             bPrintCol(enumReportVars.SegmentName) = True
                             bPrintCol(enumReportVars.Length) = True
                             bPrintCol(enumReportVars.Width) = True
@@ -218,51 +217,51 @@ Partial Friend Class clsProject
 
                         Case enumReports.WaterQualityInput
                             rVar = "Instream Water Quality & Oxygen Rates"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
                             bPrintCol(enumReportVars.pH) = True
                             bPrintCol(enumReportVars.pH_Used_for_Equil) = .ToxicFlag
                             bPrintCol(enumReportVars.SOD) = .SODFlag
-                            bPrintCol(enumReportVars.NetPR) = .NetPRFlag
-                            bPrintCol(enumReportVars.KinfoDesc) = True
+                            bPrintCol(enumReportVars.KPRInput) = .NetPRFlag
+                            bPrintCol(enumReportVars.K2Input) = True
 
                         Case enumReports.MarshFlowInput
                             rVar = "Marsh Freshwater Flows"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Flows) = True
-                            bPrintCol(enumReportVars.FWFlowDesc) = True
-                            bPrintCol(enumReportVars.Marsh_DrainageArea) = True
-                            bPrintCol(enumReportVars.StreamYield_1) = True
-                            bPrintCol(enumReportVars.Land_useName) = True
-                            bPrintCol(enumReportVars.RunoffCoef) = True
-                            bPrintCol(enumReportVars.Factor) = True
-                            bPrintCol(enumReportVars.Runoff) = True
-                            bPrintCol(enumReportVars.Comment) = True
+                            bPrintCol(enumReportVars.MarshFlowFixed) = True
+                            bPrintCol(enumReportVars.MarshFlowType) = True
+                            bPrintCol(enumReportVars.MarshFlowDrArea) = True
+                            bPrintCol(enumReportVars.MarshFlowFactor) = True
+                            bPrintCol(enumReportVars.MarshFlowPct1) = True
+                            bPrintCol(enumReportVars.MarshFlowPct2) = True
+                            bPrintCol(enumReportVars.MarshFlowPct3) = True
+                            bPrintCol(enumReportVars.MarshFlowUsedMgd) = True
+                            bPrintCol(enumReportVars.MarshFlowPct4) = True
 
                         Case enumReports.MarshLoadInput
                             rVar = "Marsh Loadings"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.MarshCBODu) = True
+                            bPrintCol(enumReportVars.MarshCBOD) = True
                             bPrintCol(enumReportVars.MarshCBOD2) = .CBOD2Flag
                             bPrintCol(enumReportVars.MarshChloride) = .ChlorideFlag
                             bPrintCol(enumReportVars.MarshSalinity) = True
-                            bPrintCol(enumReportVars.MarshNBODu) = True
+                            bPrintCol(enumReportVars.MarshNBOD) = True
                             bPrintCol(enumReportVars.MarshNH3) = .ToxicFlag
                             bPrintCol(enumReportVars.MarshDODef) = True
                             bPrintCol(enumReportVars.MarshSubstance) = .Substance.Flag
 
                         Case enumReports.DecayInput
                             rVar = "Decay Rates (Base e at 20°C)"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.pH) = True
-                            bPrintCol(enumReportVars.K1_20) = True
-                            bPrintCol(enumReportVars.KcBOD2_20) = .CBOD2Flag
-                            bPrintCol(enumReportVars.K3_20) = True
-                            bPrintCol(enumReportVars.Kinh3_20) = .ToxicFlag
-                            bPrintCol(enumReportVars.KsubstanceK_20) = .Substance.Flag
+                            bPrintCol(enumReportVars.pHInput) = True
+                            bPrintCol(enumReportVars.K1dInput) = True
+                            bPrintCol(enumReportVars.KCBOD2Input) = .CBOD2Flag
+                            bPrintCol(enumReportVars.K3dInput) = True
+                            bPrintCol(enumReportVars.KNH3Input) = .ToxicFlag
+                            bPrintCol(enumReportVars.KSubstanceInput) = .Substance.Flag
 
                         Case enumReports.WTFInput
                             tempfg = New MyFlexGrid
@@ -327,73 +326,73 @@ Partial Friend Class clsProject
 
                         Case enumReports.AllDataInput
                             rVar = "All Input Data"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
                             bPrintCol(enumReportVars.RMile) = True
                             bPrintCol(enumReportVars.SegmentName) = True
                             bPrintCol(enumReportVars.Width) = True
                             bPrintCol(enumReportVars.Depth) = True
-                            bPrintCol(enumReportVars.SequenceNum) = True
-                            bPrintCol(enumReportVars.InputGroup) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
+                            bPrintCol(enumReportVars.Volume) = True
                             bPrintCol(enumReportVars.DSSeg_or_Bndry) = True
-                            bPrintCol(enumReportVars.FWFlowDesc) = True
-                            bPrintCol(enumReportVars.Marsh_DrainageArea) = True
-                            bPrintCol(enumReportVars.StreamYield_1) = True
-                            bPrintCol(enumReportVars.Flows) = True
-                            bPrintCol(enumReportVars.Land_useName) = True
-                            bPrintCol(enumReportVars.RunoffCoef) = True
-                            bPrintCol(enumReportVars.Factor) = True
-                            bPrintCol(enumReportVars.Runoff) = True
-                            bPrintCol(enumReportVars.Comment) = True
-                            bPrintCol(enumReportVars.K1_20) = True
-                            bPrintCol(enumReportVars.KcBOD2_20) = .CBOD2Flag
-                            bPrintCol(enumReportVars.K3_20) = True
-                            bPrintCol(enumReportVars.Kinh3_20) = .ToxicFlag
-                            bPrintCol(enumReportVars.KsubstanceK_20) = .Substance.Flag
+                            bPrintCol(enumReportVars.MarshFlowType) = True
+                            bPrintCol(enumReportVars.MarshFlowDrArea) = True
+                            bPrintCol(enumReportVars.MarshFlowFactor) = True
+                            bPrintCol(enumReportVars.MarshFlowFixed) = True
+                            bPrintCol(enumReportVars.MarshFlowPct1) = True
+                            bPrintCol(enumReportVars.MarshFlowPct2) = True
+                            bPrintCol(enumReportVars.MarshFlowPct3) = True
+                            bPrintCol(enumReportVars.MarshFlowUsedMgd) = True
+                            bPrintCol(enumReportVars.MarshFlowPct4) = True
+                            bPrintCol(enumReportVars.K1dInput) = True
+                            bPrintCol(enumReportVars.KCBOD2Input) = .CBOD2Flag
+                            bPrintCol(enumReportVars.K3dInput) = True
+                            bPrintCol(enumReportVars.KNH3Input) = .ToxicFlag
+                            bPrintCol(enumReportVars.KSubstanceInput) = .Substance.Flag
                             bPrintCol(enumReportVars.SOD) = .SODFlag
-                            bPrintCol(enumReportVars.NetPR) = .NetPRFlag
-                            bPrintCol(enumReportVars.KinfoDesc) = True
-                            bPrintCol(enumReportVars.Comment) = True
+                            bPrintCol(enumReportVars.KPRInput) = .NetPRFlag
+                            bPrintCol(enumReportVars.K2Input) = True
+                            bPrintCol(enumReportVars.MarshFlowPct4) = True
 
                         Case enumReports.SegmentFinal
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Vol) = True
+                            bPrintCol(enumReportVars.Volume) = True
                             bPrintCol(enumReportVars.DODef) = True
                             bPrintCol(enumReportVars.DOx) = True
-                            bPrintCol(enumReportVars.Kinfo_DOi) = True
-                            bPrintCol(enumReportVars.CBODu) = True
+                            bPrintCol(enumReportVars.DoPctSat) = True
+                            bPrintCol(enumReportVars.CBOD) = True
                             bPrintCol(enumReportVars.CBOD2) = .CBOD2Flag
-                            bPrintCol(enumReportVars.NBODu) = True
-                            bPrintCol(enumReportVars.TNH3) = .ToxicFlag
+                            bPrintCol(enumReportVars.NBOD) = True
+                            bPrintCol(enumReportVars.NH3) = .ToxicFlag
                             bPrintCol(enumReportVars.Salinity) = True
                             bPrintCol(enumReportVars.Chloride) = .ChlorideFlag
 
                         Case enumReports.NaturalConditions
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Wind) = True
-                            bPrintCol(enumReportVars.Light) = True
+                            bPrintCol(enumReportVars.DoStdNatural) = True
+                            bPrintCol(enumReportVars.DoViolation) = True
                             bPrintCol(enumReportVars.DOx) = True
-                            bPrintCol(enumReportVars.CBODu) = True
+                            bPrintCol(enumReportVars.CBOD) = True
 
                         Case enumReports.SectionTransport
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
                             bPrintCol(enumReportVars.RMile) = True
                             bPrintCol(enumReportVars.Vks) = True
-                            bPrintCol(enumReportVars.Tm) = True
-                            bPrintCol(enumReportVars.Ttotal) = True
-                            bPrintCol(enumReportVars.QEff) = True
+                            bPrintCol(enumReportVars.Alpha) = True
+                            bPrintCol(enumReportVars.Beta) = True
+                            bPrintCol(enumReportVars.EPrime) = True
 
                         Case enumReports.SegmentTransport
                             If .NumBranches = 1 And False Then
-                                bPrintCol(enumReportVars.BranchNum) = True
+                                bPrintCol(enumReportVars.SegmentNum) = True
                                 bPrintCol(enumReportVars.BranchName) = True
 
-                                bPrintCol(enumReportVars.Aa) = True
-                                bPrintCol(enumReportVars.Bb) = True
-                                bPrintCol(enumReportVars.Cc) = True
+                                bPrintCol(enumReportVars.Ai1) = True
+                                bPrintCol(enumReportVars.Ai3) = True
+                                bPrintCol(enumReportVars.Ai4) = True
                                 bPrintCol(enumReportVars.K2) = True
                             Else
                                 'build the headings
@@ -422,190 +421,190 @@ Partial Friend Class clsProject
                             End If
 
                         Case enumReports.RateCoefficients
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Temperature) = True
-                            bPrintCol(enumReportVars.K1_T) = True
-                            bPrintCol(enumReportVars.KcBOD2_T) = .CBOD2Flag
-                            bPrintCol(enumReportVars.K3_T) = True
-                            bPrintCol(enumReportVars.Kinh3_T) = .ToxicFlag
-                            bPrintCol(enumReportVars.KsubstanceK_T) = .Substance.Flag
-                            bPrintCol(enumReportVars.Ka) = True
-                            bPrintCol(enumReportVars.Ksod_int) = .SODFlag
-                            bPrintCol(enumReportVars.Kpr_int) = True
+                            bPrintCol(enumReportVars.Temp) = True
+                            bPrintCol(enumReportVars.K1d) = True
+                            bPrintCol(enumReportVars.KCBOD2) = .CBOD2Flag
+                            bPrintCol(enumReportVars.K3d) = True
+                            bPrintCol(enumReportVars.KNH3) = .ToxicFlag
+                            bPrintCol(enumReportVars.KSubstance) = .Substance.Flag
+                            bPrintCol(enumReportVars.K2) = True
+                            bPrintCol(enumReportVars.SOD) = .SODFlag
+                            bPrintCol(enumReportVars.KPR) = True
 
                         Case enumReports.Salinity
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_Sal) = True
-                            bPrintCol(enumReportVars.Kinfo_Sal_Mgd) = True
+                            bPrintCol(enumReportVars.RHS_Salinity) = True
+                            bPrintCol(enumReportVars.Vk_Salinity) = True
                             bPrintCol(enumReportVars.Salinity) = True
 
                         Case enumReports.Chloride
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_Cl) = True
-                            bPrintCol(enumReportVars.Kinfo_Cl_Mgd) = True
+                            bPrintCol(enumReportVars.RHS_Chloride) = True
+                            bPrintCol(enumReportVars.Vk_Chloride) = True
                             bPrintCol(enumReportVars.Chloride) = True
 
                         Case enumReports.NH3
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_NH3) = True
-                            bPrintCol(enumReportVars.Kinfo_NH3_Mgd) = True
-                            bPrintCol(enumReportVars.TNH3) = True
+                            bPrintCol(enumReportVars.RHS_NH3) = True
+                            bPrintCol(enumReportVars.Vk_NH3) = True
+                            bPrintCol(enumReportVars.NH3) = True
 
                         Case enumReports.Substance
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_Substance) = True
-                            bPrintCol(enumReportVars.Kinfo_Substance_Mgd) = True
+                            bPrintCol(enumReportVars.RHS_Substance) = True
+                            bPrintCol(enumReportVars.Vk_Substance) = True
                             bPrintCol(enumReportVars.Substance) = True
 
                         Case enumReports.CBOD
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_CBODu) = True
-                            bPrintCol(enumReportVars.Kinfo_CBODu_Mgd) = True
-                            bPrintCol(enumReportVars.CBODu) = True
+                            bPrintCol(enumReportVars.RHS_CBOD) = True
+                            bPrintCol(enumReportVars.Vk_CBOD) = True
+                            bPrintCol(enumReportVars.CBOD) = True
 
                         Case enumReports.CBOD2
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_CBOD2) = True
-                            bPrintCol(enumReportVars.Kinfo_CBOD2_Mgd) = True
+                            bPrintCol(enumReportVars.RHS_CBOD2) = True
+                            bPrintCol(enumReportVars.Vk_CBOD2) = True
                             bPrintCol(enumReportVars.CBOD2) = True
 
                         Case enumReports.NBOD
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_NBODu) = True
-                            bPrintCol(enumReportVars.Kinfo_NBODu_Mgd) = True
-                            bPrintCol(enumReportVars.NBODu) = True
+                            bPrintCol(enumReportVars.RHS_NBOD) = True
+                            bPrintCol(enumReportVars.Vk_NBOD) = True
+                            bPrintCol(enumReportVars.NBOD) = True
 
                         Case enumReports.DODeficitCouplings
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_DOCpls) = True
-                            bPrintCol(enumReportVars.Kinfo_DOCpls_Lbd) = .CBOD2Flag
-                            bPrintCol(enumReportVars.Kinfo_DOCpls_TNH3) = True
-                            bPrintCol(enumReportVars.Kinfo_DOCpls_Bent) = .SODFlag
-                            bPrintCol(enumReportVars.Kinfo_DOCpls_PR) = .NetPRFlag
-                            bPrintCol(enumReportVars.Kinfo_DOCpls_Shp) = True
+                            bPrintCol(enumReportVars.Cpl_CBOD) = True
+                            bPrintCol(enumReportVars.Cpl_CBOD2) = .CBOD2Flag
+                            bPrintCol(enumReportVars.Cpl_NBOD) = True
+                            bPrintCol(enumReportVars.Cpl_SOD) = .SODFlag
+                            bPrintCol(enumReportVars.Cpl_NPR) = .NetPRFlag
+                            bPrintCol(enumReportVars.Vks) = True
 
                         Case enumReports.DODeficit
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_DODef) = True
-                            bPrintCol(enumReportVars.Kinfo_DODef_Lbd) = True
+                            bPrintCol(enumReportVars.RHS_DoDef) = True
+                            bPrintCol(enumReportVars.Vk_DoDef) = True
                             bPrintCol(enumReportVars.DODef) = True
 
                         Case enumReports.DOResults
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_DOSat) = True
-                            bPrintCol(enumReportVars.Kinfo_DOi) = True
+                            bPrintCol(enumReportVars.DoSat) = True
+                            bPrintCol(enumReportVars.DoPctSat) = True
                             bPrintCol(enumReportVars.DOx) = True
                             bPrintCol(enumReportVars.DOstd) = True
                             bPrintCol(enumReportVars.Chloride) = .ChlorideFlag
                             bPrintCol(enumReportVars.Salinity) = Not .ChlorideFlag
-                            bPrintCol(enumReportVars.Temperature) = True
+                            bPrintCol(enumReportVars.Temp) = True
 
                         Case enumReports.Custom
                             rVar = "Custom Table"
                             For i = 0 To bPrintCol.Length - 1
                                 Select Case i
-                                    Case enumReportVars.BranchNum To enumReportVars.SequenceNum, enumReportVars.Length To enumReportVars.Chloride
+                                    Case enumReportVars.SegmentNum To enumReportVars.Chloride
                                         ' Each custom column's choice is read from the registry
                                         ' under its heading text. Renaming a heading therefore
-                                        ' loses the saved choice. Only the two enum ranges listed
-                                        ' can be switched on; every other column stays off.
+                                        ' loses the saved choice. Only the enum range listed can be
+                                        ' switched on; every other column stays off.
                                         bPrintCol(i) = CBool(GetSetting("GAEST", "CustomReportVars", GetReportHdg(CType(i, enumReportVars)), "False"))
                                 End Select
                             Next i
 
                         Case enumReports.CalculatedSegmentRpt
                             rVar = "Calculated Segment Results"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
 
                             bPrintCol(enumReportVars.DOx) = True
                             bPrintCol(enumReportVars.Chloride) = .ChlorideFlag
                             bPrintCol(enumReportVars.Salinity) = True
-                            bPrintCol(enumReportVars.CBODu) = True
+                            bPrintCol(enumReportVars.CBOD) = True
                             bPrintCol(enumReportVars.CBOD2) = .CBOD2Flag
-                            bPrintCol(enumReportVars.NBODu) = True
-                            bPrintCol(enumReportVars.TNH3) = .ToxicFlag
+                            bPrintCol(enumReportVars.NBOD) = True
+                            bPrintCol(enumReportVars.NH3) = .ToxicFlag
                             bPrintCol(enumReportVars.Substance) = .Substance.Flag
 
                         Case enumReports.ProcessedSegmentRpt
                             rVar = "Processed Segment Data"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Vol) = True
+                            bPrintCol(enumReportVars.Volume) = True
                             bPrintCol(enumReportVars.Area) = True
-                            bPrintCol(enumReportVars.Temperature) = True
-                            bPrintCol(enumReportVars.K1_T) = True
-                            bPrintCol(enumReportVars.KcBOD2_T) = .CBOD2Flag
-                            bPrintCol(enumReportVars.K3_T) = True
-                            bPrintCol(enumReportVars.Kinh3_T) = .ToxicFlag
-                            bPrintCol(enumReportVars.KsubstanceK_T) = .Substance.Flag
+                            bPrintCol(enumReportVars.Temp) = True
+                            bPrintCol(enumReportVars.K1d) = True
+                            bPrintCol(enumReportVars.KCBOD2) = .CBOD2Flag
+                            bPrintCol(enumReportVars.K3d) = True
+                            bPrintCol(enumReportVars.KNH3) = .ToxicFlag
+                            bPrintCol(enumReportVars.KSubstance) = .Substance.Flag
 
                         Case enumReports.DoSummaryRpt
                             rVar = "Dissolved Oxygen Summary"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Kinfo_DOSat) = True
-                            bPrintCol(enumReportVars.Kinfo_DOi) = True
+                            bPrintCol(enumReportVars.DoSat) = True
+                            bPrintCol(enumReportVars.DoPctSat) = True
                             bPrintCol(enumReportVars.DOx) = True
                             bPrintCol(enumReportVars.DODef) = True
-                            bPrintCol(enumReportVars.Light) = True
-                            bPrintCol(enumReportVars.Kinfo_oxystandard) = True
+                            bPrintCol(enumReportVars.DoViolation) = True
+                            bPrintCol(enumReportVars.DoStd) = True
 
                         Case enumReports.DecayRatesRpt
                             rVar = "Rates: BOD, TNH3, Arbitrary Substance (Base e at T °C)"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Temperature) = True
-                            bPrintCol(enumReportVars.K1_T) = True
-                            bPrintCol(enumReportVars.KcBOD2_T) = .CBOD2Flag
-                            bPrintCol(enumReportVars.K3_T) = True
-                            bPrintCol(enumReportVars.Kinh3_T) = .ToxicFlag
-                            bPrintCol(enumReportVars.KsubstanceK_T) = .Substance.Flag
-                            bPrintCol(enumReportVars.Ksod_int) = .SODFlag
-                            bPrintCol(enumReportVars.Kpr_int) = .NetPRFlag
+                            bPrintCol(enumReportVars.Temp) = True
+                            bPrintCol(enumReportVars.K1d) = True
+                            bPrintCol(enumReportVars.KCBOD2) = .CBOD2Flag
+                            bPrintCol(enumReportVars.K3d) = True
+                            bPrintCol(enumReportVars.KNH3) = .ToxicFlag
+                            bPrintCol(enumReportVars.KSubstance) = .Substance.Flag
+                            bPrintCol(enumReportVars.SOD) = .SODFlag
+                            bPrintCol(enumReportVars.KPR) = .NetPRFlag
 
                         Case enumReports.ReaerationRpt
                             rVar = "Rates: Reaeration, SOD, Net P/R (Base e at T °C)"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Temperature) = True
-                            bPrintCol(enumReportVars.Ka) = True
-                            bPrintCol(enumReportVars.Ksod_int) = .SODFlag
-                            bPrintCol(enumReportVars.Kpr_int) = .NetPRFlag
+                            bPrintCol(enumReportVars.Temp) = True
+                            bPrintCol(enumReportVars.K2) = True
+                            bPrintCol(enumReportVars.SOD) = .SODFlag
+                            bPrintCol(enumReportVars.KPR) = .NetPRFlag
 
                         Case enumReports.AmmoniaRpt
                             rVar = "Ammonia Toxicity Results"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
-                            bPrintCol(enumReportVars.Temperature) = True
-                            bPrintCol(enumReportVars.TNH3) = True
+                            bPrintCol(enumReportVars.Temp) = True
                             bPrintCol(enumReportVars.NH3) = True
-                            bPrintCol(enumReportVars.Tamb) = True
-                            bPrintCol(enumReportVars.AmmoniaREApH) = True
-                            bPrintCol(enumReportVars.AmmoniaCCC) = True
-                            bPrintCol(enumReportVars.AmmoniaCMC) = True
+                            bPrintCol(enumReportVars.NH3) = True
+                            bPrintCol(enumReportVars.NH3Violation) = True
+                            bPrintCol(enumReportVars.pH_Used_for_Equil) = True
+                            bPrintCol(enumReportVars.CCC) = True
+                            bPrintCol(enumReportVars.CMC) = True
 
                         Case enumReports.ResTimeRpt
                             rVar = "Computed Residence Time by Method of Moments"
-                            bPrintCol(enumReportVars.BranchNum) = True
+                            bPrintCol(enumReportVars.SegmentNum) = True
                             bPrintCol(enumReportVars.BranchName) = True
                             bPrintCol(enumReportVars.RMile) = True
                             bPrintCol(enumReportVars.DODef) = True
-                            bPrintCol(enumReportVars.CBODu) = True
+                            bPrintCol(enumReportVars.CBOD) = True
                             bPrintCol(enumReportVars.Substance) = True
-                            bPrintCol(enumReportVars.CmCl) = True
-                            bPrintCol(enumReportVars.MOM) = True
+                            bPrintCol(enumReportVars.ResTimeCBOD) = True
+                            bPrintCol(enumReportVars.ResTimeConserv) = True
                     End Select
 
                     'Print the column headings
@@ -842,9 +841,9 @@ Partial Friend Class clsProject
                                     Case enumReports.DecayRatesRpt
                                         frmPrint.AddGridContents("", "Theta~Rate Thetas~- - -" & .K1d.ToString("~0.000") &
                                                             IIf(ProjectData.CBOD2Flag, .KCBOD2.ToString("~0.000"), "") &
-                                                            .K3d.ToString("~0.000") & IIf(ProjectData.Substance.Flag, .Ksubstance.ToString("~0.000"), "") &
+                                                            .K3d.ToString("~0.000") &
                                                             IIf(ProjectData.SODFlag, .Ksod.ToString("~0.000"), "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), "") &
-                                                            IIf(ProjectData.ToxicFlag, .Knh3.ToString("~0.000"), ""), 1, 9, 0)
+                                                            IIf(ProjectData.ToxicFlag, .Knh3.ToString("~0.000"), "") & IIf(ProjectData.Substance.Flag, .Ksubstance.ToString("~0.000"), ""), 1, 9, 0)
                                     Case enumReports.ReaerationInput
 
                                         ' For the reaeration input footnote, the SOD theta is
@@ -854,7 +853,7 @@ Partial Friend Class clsProject
                                                            IIf(ProjectData.SODFlag, .Ksod.ToString("~- - -~0.000") & "~- - -", "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), "") & "~" & Dashes & .K2.ToString("~0.000"), 1, 11, 0)
 
                                     Case enumReports.ReaerationRpt
-                                        frmPrint.AddGridContents("", "Theta~Rate Thetas~- - -~" & .K2.ToString("~0.000") &
+                                        frmPrint.AddGridContents("", "Theta~Rate Thetas~- - -" & .K2.ToString("~0.000") &
                                                                  IIf(ProjectData.SODFlag, .Ksod.ToString("~0.000"), "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), ""), 1, 6, 0)
                                 End Select
                             End With

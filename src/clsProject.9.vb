@@ -480,6 +480,7 @@ Partial Friend Class clsProject
             'Copy arrays
             ReDim OutStruct.Description(Description.Length)
             System.Array.Copy(Description, OutStruct.Description, Description.Length)
+            ReDim OutStruct.ReportHeading(ReportHeading.Length - 1)
             System.Array.Copy(ReportHeading, OutStruct.ReportHeading, ReportHeading.Length)
             ReDim OutStruct.NumBranchType(NumBranchType.Length)
             System.Array.Copy(NumBranchType, OutStruct.NumBranchType, NumBranchType.Length)
@@ -491,6 +492,9 @@ Partial Friend Class clsProject
 
             ReDim OutStruct.Segment(Segment.Length - 1)
             System.Array.Copy(Segment, OutStruct.Segment, Segment.Length)
+            For I = 0 To NumSegments
+                OutStruct.Segment(I) = Segment(I).Copy
+            Next I
 
             ReDim OutStruct.WTF(WTF.Length - 1)
             For I = 1 To NumWTFs
@@ -508,12 +512,11 @@ Partial Friend Class clsProject
             System.Array.Copy(LandUse, OutStruct.LandUse, LandUse.Length)
 
             ' OutStruct.CoefMatrix is still the source's matrix here, so this tests whether the
-            ' source has one. The source must be sized 0 to NumSegments in both dimensions, or
-            ' Array.Copy throws. Array.Copy treats a 2-D array as one row-major run; for example,
-            ' 3 segments copy 4 × 4 = 16 elements.
+            ' source has one. It keeps the size of the last run, which segments added or removed
+            ' since then do not change. Array.Copy treats a 2-D array as one row-major run.
             If OutStruct.CoefMatrix IsNot Nothing Then
-                ReDim OutStruct.CoefMatrix(NumSegments, NumSegments)
-                System.Array.Copy(CoefMatrix, OutStruct.CoefMatrix, (NumSegments + 1) * (NumSegments + 1))
+                ReDim OutStruct.CoefMatrix(UBound(CoefMatrix, 1), UBound(CoefMatrix, 2))
+                System.Array.Copy(CoefMatrix, OutStruct.CoefMatrix, CoefMatrix.Length)
             End If
 
             'Copy all others that have sub-structures.
@@ -750,6 +753,7 @@ Partial Friend Class clsProject
             Dim OutStruct As New structWTF
             OutStruct.Initialize(UBound(PctDist))
             OutStruct = Me
+            ReDim OutStruct.PctDist(UBound(PctDist))
             Array.Copy(PctDist, OutStruct.PctDist, PctDist.Length)
             OutStruct.Flow = Flow.Copy
             Return OutStruct
@@ -770,6 +774,7 @@ Partial Friend Class clsProject
             Dim OutStruct As New structO2Injection
             OutStruct.Initialize(UBound(PctDist))
             OutStruct = Me
+            ReDim OutStruct.PctDist(UBound(PctDist))
             Array.Copy(PctDist, OutStruct.PctDist, PctDist.Length)
             Return OutStruct
         End Function
@@ -1047,6 +1052,7 @@ Partial Friend Class clsProject
             Dim OutStruct As New structFlow
             OutStruct.Initialize()
             OutStruct = Me
+            ReDim OutStruct.LandUsePct(UBound(LandUsePct))
             Array.Copy(LandUsePct, OutStruct.LandUsePct, LandUsePct.Length)
             Return OutStruct
         End Function

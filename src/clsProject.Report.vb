@@ -14,10 +14,9 @@ Partial Friend Class clsProject
 
       Dim factor As structScaleFactor = ProjectData.ScaleFactor
 
-      ' Toxicity limits are computed only for variables whose enum value lies between NH3Violation
-      ' and Alpha. Any other VarNum leaves CCC and CMC at 0, so any use of them must stay inside
-      ' that range.
-      If VarNum >= enumReportVars.NH3Violation And VarNum <= enumReportVars.Alpha Then
+      ' Toxicity limits are computed only for the toxicity variables, CCC through NH3Violation.
+      ' Any other VarNum leaves CCC and CMC at 0.
+      If VarNum >= enumReportVars.CCC And VarNum <= enumReportVars.NH3Violation Then
         CalcTox1989(SegmentNum, CCC, CMC)
       End If
 
@@ -38,6 +37,11 @@ Partial Friend Class clsProject
           Case enumReportVars.BranchName : strValue = ProjectData.Branch(intBranchNum).Name
           Case enumReportVars.RMile : strValue = .USSection.RMile
           Case enumReportVars.Length : strValue = .Length
+          ' Mean width in feet: volume (MG, 7.48052 gallons per cubic foot) over length times depth
+          ' (ft).
+          Case enumReportVars.Width : strValue = .Volume * 1000000.0 / 7.48052 / (.Length * .Depth)
+          ' The last segment of a branch flows to a segment of another branch or out at the mouth.
+          Case enumReportVars.DSSeg_or_Bndry : strValue = IIf(.DSSegment = EOM, "DsBdy", CStr(.DSSegment))
           Case enumReportVars.Volume : strValue = .Volume
           Case enumReportVars.Area : strValue = .USSection.Area
           Case enumReportVars.Dispersion : strValue = .USSection.Dispersion
@@ -123,6 +127,10 @@ Partial Friend Class clsProject
           Case enumReportVars.DoViolation : strValue = IIf(.DOx < .DoStd.CalcMinDO, "Yes", Dashes)
           Case enumReportVars.CCC : strValue = CCC
           Case enumReportVars.CMC : strValue = CMC
+          ' The criteria are the unionized limits divided by the unionized fraction, so CCC gives
+          ' that fraction back; a CCC of -1 (salinity above the criteria's range) gives dashes.
+          Case enumReportVars.PctUnionized : strValue = IIf(CCC > 0, ProjectData.NH3Crit.CCC / CCC * 100, Dashes)
+          Case enumReportVars.NH3Unionized : strValue = IIf(CCC > 0, .NH3 * ProjectData.NH3Crit.CCC / CCC, Dashes)
           ' The segment is flagged only when NH3 strictly exceeds the smaller of the two criteria.
           ' For example, NH3 1.2 against CCC 1.5 and CMC 5 is not a violation.
           Case enumReportVars.NH3Violation : strValue = IIf(.NH3 > Min(CCC, CMC), "Yes", Dashes)
@@ -131,6 +139,8 @@ Partial Friend Class clsProject
           Case enumReportVars.SalinityPPT : strValue = .Salinity / 1000
           Case enumReportVars.Chloride : strValue = .Chloride
           Case enumReportVars.pH : strValue = .pH
+          ' CalcTox1989 shifts the pH by its scale factor before the ammonia equilibrium.
+          Case enumReportVars.pH_Used_for_Equil : strValue = .pH + factor.pH
           Case enumReportVars.Alpha : strValue = .USSection.Alpha
           Case enumReportVars.Beta : strValue = .USSection.Beta
           Case enumReportVars.EPrime : strValue = .USSection.EPrime
@@ -174,10 +184,10 @@ Partial Friend Class clsProject
           ' the earlier format. Length and Volume therefore get three decimals.
           Case enumReportVars.Length, enumReportVars.Volume, enumReportVars.Area, enumReportVars.Dispersion, enumReportVars.Depth, enumReportVars.SumFlow, enumReportVars.DepthUsed, enumReportVars.SumArea, enumReportVars.MarshFlowFactor, enumReportVars.Velocity, enumReportVars.Alpha, enumReportVars.Beta 'Three decimals
             strValue = String.Format("{0:0.000}", Val(strValue))
-          Case enumReportVars.SegmentNum
+          Case enumReportVars.SegmentNum, enumReportVars.DSSeg_or_Bndry
             strValue = String.Format("{0}", Val(strValue))
           Case enumReportVars.Length, enumReportVars.Volume, enumReportVars.Chloride, enumReportVars.Salinity,
-           enumReportVars.SOD, enumReportVars.DoStd, enumReportVars.DoStdNatural, enumReportVars.CCC, enumReportVars.CMC, enumReportVars.NH3Violation 'No decimals
+           enumReportVars.SOD, enumReportVars.DoStd, enumReportVars.DoStdNatural, enumReportVars.CCC, enumReportVars.CMC, enumReportVars.NH3Violation, enumReportVars.Width 'No decimals
             strValue = String.Format("{0:0}", Val(strValue))
           Case enumReportVars.Temp, enumReportVars.TempInput, enumReportVars.DoPctSat, enumReportVars.SalinityPPT, enumReportVars.Vks 'One decimal
             strValue = String.Format("{0:0.0}", Val(strValue))

@@ -80,6 +80,8 @@ Partial Friend Class clsProject
                     .BranchType = enumBranchType.btMainStem
                 Else
                     ProjectData.Branch(ProjectData.NumBranches) = ProjectData.Branch(ProjectData.NumBranches - 1)
+                    ' The copy gets its own land-use array rather than sharing the previous branch's.
+                    .USBoundary.Flow.LandUsePct = .USBoundary.Flow.LandUsePct.Clone
                 End If
                 .Name = Name
                 .NumSegments = numSegmentsAdded

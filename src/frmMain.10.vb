@@ -165,6 +165,7 @@ Partial Public Class frmMain
                     For i = 1 To ThisProject.ProjectData.NumSegments
                         .SetRow(r, i, ThisProject.ProjectData.Segment(i).USSection.Name)
                     Next
+                    LoadSegmentPercents(c = 1)
                     CheckSegmentPercents(c = 1)
                 End With
             Next c
@@ -239,10 +240,10 @@ Partial Public Class frmMain
         End With
     End Sub
 
-    Private Sub SaveBranch(ByVal LastSelectedIndex As Integer)
-        ' Skip the save when the same branch is re-picked, nothing was selected before, the grids
-        ' were never loaded, or SkipSave is set.
-        If (cboBranch.SelectedIndex = LastSelectedIndex) Or (LastSelectedIndex = -1) Or (fgGeneral.Cols.Count = 0) Or SkipSave Then
+    Private Sub SaveBranch(ByVal LastSelectedIndex As Integer, Optional ByVal Shown As Boolean = False)
+        ' Skip the save when the same branch is re-picked (unless Shown asks for the branch still
+        ' shown), nothing was selected before, the grids were never loaded, or SkipSave is set.
+        If (cboBranch.SelectedIndex = LastSelectedIndex And Not Shown) Or (LastSelectedIndex = -1) Or (fgGeneral.Cols.Count = 0) Or SkipSave Then
             Exit Sub
         End If
         ' The grids still hold the previously selected branch, so everything is written back under

@@ -167,6 +167,7 @@ Partial Public Class frmMain
 
         If Target Like "*Create*" Then
             ' Copy current model, set as default version
+            SaveForm()
             Dim dlg As New frmAddScenario
             dlg.ShowDialog(Me)
             If dlg.DialogResult = DialogResult.OK Then
@@ -271,10 +272,11 @@ Partial Public Class frmMain
                         ' must start with its 1-based version number. A number of 3 gives array
                         ' index 2.
                         Dim Index As Integer = CInt(Val(verDialog.lstVersions.SelectedItems(i)) - 1)
-                        ' Each later version's data moves down one slot. The array keeps its
-                        ' length, and the old last slot is left in place beyond NumProjects.
+                        ' Each later version moves down one slot with its previous run. The
+                        ' array keeps its length, and the old last slot is left in place beyond
+                        ' NumProjects.
                         For k As Integer = Index To NumProjects - 2
-                            Project(k).ProjectData = Project(k + 1).ProjectData.Copy
+                            Project(k) = Project(k + 1)
                         Next k
                         NumProjects -= 1
                     End If
@@ -284,6 +286,9 @@ Partial Public Class frmMain
                     cboVersion.Items.Add(Project(i).ProjectData.Name)
                 Next i
                 cboVersion.SelectedIndex = 0          ' Set versions tab to
+                ' With one version left the selection change does not switch versions.
+                ThisProject = Project(0)
+                LoadForm()
                 EnableMenus(True)
                 ThisProject.ProjectData.Modified = True
             End If
@@ -532,6 +537,11 @@ Partial Public Class frmMain
                         .DSSection.Name &= " (Joined to segment " & CStr(.DSConfluenceSegment) & ")"
                         .RMile = ThisProject.ProjectData.Segment(.DSConfluenceSegment).RMile
                     End With
+                    ' The joined branches sit below the branch they flow into, as AddBranch sets them.
+                    Dim Level As Integer = ThisProject.ProjectData.Branch(ThisProject.CalcBN(ThisProject.ProjectData.Branch(NumOrig + 1).DSConfluenceSegment)).BranchType + 1
+                    For b As Integer = NumOrig + 1 To ThisProject.ProjectData.NumBranches
+                        ThisProject.ProjectData.Branch(b).BranchType += Level
+                    Next b
                     ' Derived values are recalculated after the join and before the form is
                     ' reloaded.
                     ThisProject.CalcProcess(False)

@@ -268,7 +268,7 @@ NextBranch:
                                     .Trib.CBOD = s1.Trib.CBOD / (newSegs + 1)
                                     .Trib.CBOD2 = s1.Trib.CBOD2 / (newSegs + 1)
                                     .Trib.DODef = s1.Trib.DODef / (newSegs + 1)
-                                    .Trib.Flow.Flow = s1.Trib.Flow.Flow / (newSegs + 1)
+                                    .Trib.Chloride = s1.Trib.Chloride / (newSegs + 1)
                                     .Trib.NBOD = s1.Trib.NBOD / (newSegs + 1)
                                     .Trib.NH3 = s1.Trib.NH3 / (newSegs + 1)
                                     .Trib.Salinity = s1.Trib.Salinity / (newSegs + 1)
@@ -513,9 +513,10 @@ NextBranch:
         Dim a = New frmResTime()
         a.ShowDialog(Me)
         Call LoadForm()
+        Call EnableMenus(True)
     End Sub
 
-    Private Sub fgStandards_ValidateEdit(sender As Object, e As C1.Win.FlexGrid.ValidateEditEventArgs) Handles fgStandards.ValidateEdit
+    Private Sub fgStandards_ValidateEdit(sender As Object, e As C1.Win.FlexGrid.ValidateEditEventArgs) Handles fgStandards.ValidateEdit, fgGeneral.ValidateEdit, fgKinetics.ValidateEdit, fgScaleFactors.ValidateEdit, fgSections.ValidateEdit, fgSegments.ValidateEdit, fgTribs.ValidateEdit
         ValidateGrid(CType(sender, MyFlexGrid), e, ErrorProvider)
     End Sub
 

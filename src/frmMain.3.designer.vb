@@ -151,6 +151,7 @@ Partial Class frmMain
     tpStandards.Controls.Add(Me.btnImportStd)
     tpStandards.Location = New Drawing.Point(4, 4)
     tpStandards.Name = "tpStandards"
+    tpStandards.Padding = New Padding(0, 0, 0, 32)
     tpStandards.Size = New Size(781, 433)
     tpStandards.TabIndex = 8
     tpStandards.Text = "Standards"
@@ -239,7 +240,7 @@ Partial Class frmMain
     '
     Me.btnImportStd.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
     Me.HelpProvider.SetHelpString(Me.btnImportStd, resources.GetString("btnImportStd.HelpString"))
-    Me.btnImportStd.Location = New Drawing.Point(950, 205)
+    Me.btnImportStd.Location = New Drawing.Point(634, 405)
     Me.btnImportStd.Name = "btnImportStd"
     Me.HelpProvider.SetShowHelp(Me.btnImportStd, True)
     Me.btnImportStd.Size = New Size(144, 25)

@@ -132,7 +132,7 @@ Partial Public Class frmMain
         Me.txtLandUseDesc.Text = resources.GetString("txtLandUseDesc.Text")
         Me.btnReset.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.HelpProvider.SetHelpString(Me.btnReset, "Reset all error bounds and selections to defaults settings.")
-        Me.btnReset.Location = New System.Drawing.Point(1248, 580)
+        Me.btnReset.Location = New System.Drawing.Point(692, 456)
         Me.btnReset.Name = "btnReset"
         Me.HelpProvider.SetShowHelp(Me.btnReset, True)
         Me.btnReset.Size = New System.Drawing.Size(86, 28)

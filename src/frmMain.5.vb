@@ -75,7 +75,7 @@ Partial Public Class frmMain
         Me.tpScaleFactors.Controls.Add(Me.btnResetAll)
         Me.tpScaleFactors.Location = New System.Drawing.Point(4, 4)
         Me.tpScaleFactors.Name = "tpScaleFactors"
-        Me.tpScaleFactors.Padding = New System.Windows.Forms.Padding(8)
+        Me.tpScaleFactors.Padding = New System.Windows.Forms.Padding(8, 8, 8, 44)
         Me.tpScaleFactors.Size = New System.Drawing.Size(786, 490)
         Me.tpScaleFactors.TabIndex = 3
         Me.tpScaleFactors.Text = "Scale Factors"
@@ -117,9 +117,9 @@ Partial Public Class frmMain
         '
         Me.lblScaleFactorWarning.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lblScaleFactorWarning.Location = New System.Drawing.Point(10, 586)
+        Me.lblScaleFactorWarning.Location = New System.Drawing.Point(10, 458)
         Me.lblScaleFactorWarning.Name = "lblScaleFactorWarning"
-        Me.lblScaleFactorWarning.Size = New System.Drawing.Size(1199, 20)
+        Me.lblScaleFactorWarning.Size = New System.Drawing.Size(645, 20)
         Me.lblScaleFactorWarning.TabIndex = 1
         Me.lblScaleFactorWarning.Text = "Warning: ?? scale factors have non-default values."
         Me.lblScaleFactorWarning.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -127,7 +127,7 @@ Partial Public Class frmMain
         'btnResetAll
         '
         Me.btnResetAll.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnResetAll.Location = New System.Drawing.Point(1219, 584)
+        Me.btnResetAll.Location = New System.Drawing.Point(663, 454)
         Me.btnResetAll.Name = "btnResetAll"
         Me.btnResetAll.Size = New System.Drawing.Size(115, 28)
         Me.btnResetAll.TabIndex = 2
@@ -140,6 +140,7 @@ Partial Public Class frmMain
         Me.tpErrors.Controls.Add(Me.btnReset)
         Me.tpErrors.Location = New System.Drawing.Point(4, 4)
         Me.tpErrors.Name = "tpErrors"
+        Me.tpErrors.Padding = New System.Windows.Forms.Padding(0, 0, 0, 36)
         Me.tpErrors.Size = New System.Drawing.Size(786, 490)
         Me.tpErrors.TabIndex = 4
         Me.tpErrors.Text = "Errors/Warnings"

@@ -98,6 +98,7 @@ Partial Public Class frmMain
 
         ' set focus to TabMain and initialize 
         TabMain.Select()
+        EnableMenus(False)
 
         ' Open file specified by the command line
         FileName = Microsoft.VisualBasic.Command().Replace(Chr(34), "")
@@ -324,13 +325,14 @@ Partial Public Class frmMain
             Else
                 SaveForm()
             End If
-            ' Tab 3 loads the properties and draws the network, and tab 4 only sets up the chart
-            ' context menu. Every other tab reloads the whole form.
+            ' Tab 3 loads the properties and draws the network, and tab 4 sets up the chart context
+            ' menu and redraws the profile. Every other tab reloads the whole form.
             If TabMain.SelectedIndex = 3 Then
                 LoadProperties()
                 DrawNetwork()
             ElseIf TabMain.SelectedIndex = 4 Then
                 SetupChartContextMenu(chtProfile, False, False)
+                DrawGraph()
             Else
                 LoadForm()
             End If

@@ -42,6 +42,7 @@ Partial Public Class frmMain
                 optDOSalinity.Checked = (.DOSatBasis = clsProject.enumDOSatBasis.sbSalinity)
                 optStdNone.Checked = (.DOStd.DOStdType = clsProject.enumDOStd.doNone)
                 optStdFixed.Checked = (.DOStd.DOStdType = clsProject.enumDOStd.doGlobal)
+                optStdUser.Checked = (.DOStd.DOStdType = clsProject.enumDOStd.doBySegment)
                 optStdNatural.Checked = (.DOStd.DOStdType = clsProject.enumDOStd.doNatural)
                 optStdCoastal.Checked = (.DOStd.DOStdType = clsProject.enumDOStd.doCoastal)
                 txtMinDO.Text = .DOStd.MinDO
@@ -310,6 +311,7 @@ Partial Public Class frmMain
                     .Cols(0).TextAlignFixed = TextAlignEnum.CenterBottom
                     .Cols(1).TextAlign = TextAlignEnum.GeneralBottom
                 End With
+                UpdateScaleFactorLabel()
 
                 With fgBounds
                     .Cols.Count = 4

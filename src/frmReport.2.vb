@@ -122,15 +122,14 @@ Partial Public Class frmReport
                 cbo.SelectedIndex = IIf(.NumBranches = 0, -1, 0)
             Next
 
-            ' The pages are reassigned here to fix the tab order.
+            ' The pages are reassigned here to fix the tab order. Cleared and added again in order:
+            ' Mono's TabPages(i) = page refuses a page that is already in the collection. The
+            ' index chosen by the caller (5 for partitions) is kept.
             With TabMain
-                .TabPages(0) = tpDOSummary
-                .TabPages(1) = tpComputedResults
-                .TabPages(2) = tpMatrix
-                .TabPages(3) = tpErrors
-                .TabPages(4) = tpGraphs
-                .TabPages(5) = tpPartitions
-                .TabPages(6) = tpCalibration
+                Dim SelTab As Integer = .SelectedIndex
+                .TabPages.Clear()
+                .TabPages.AddRange({tpDOSummary, tpComputedResults, tpMatrix, tpErrors, tpGraphs, tpPartitions, tpCalibration})
+                .SelectedIndex = SelTab
             End With
 
             With cboCategoryTable
@@ -214,12 +213,12 @@ Partial Public Class frmReport
         End With
 
         lstVariables.Items.Clear()
-        ' Only SegmentNum..SegmentVolume and SegmentDepth..DOFinal are listed, so a list index
-        ' does not equal the enum value. Each check state is stored under its raw heading,
-        ' including any "|", and defaults to checked.
-        For rv As clsProject.enumReportVars = clsProject.enumReportVars.SegmentNum To clsProject.enumReportVars.ResidenceTimeConserv
+        ' SegmentNum..Chloride are listed in enum order from 0, so a list index equals the enum
+        ' value. Each check state is stored under its raw heading, including any "|", and defaults
+        ' to checked.
+        For rv As clsProject.enumReportVars = clsProject.enumReportVars.SegmentNum To clsProject.enumReportVars.ResTimeConserv
             Select Case rv
-                Case clsProject.enumReportVars.SegmentNum To clsProject.enumReportVars.SegmentVolume, clsProject.enumReportVars.SegmentDepth To clsProject.enumReportVars.DOFinal
+                Case clsProject.enumReportVars.SegmentNum To clsProject.enumReportVars.Chloride
                     lstVariables.Items.Add(ThisProject.GetReportHdg(rv).Replace("|", " "))
                     lstVariables.SetItemChecked(lstVariables.Items.Count - 1, CBool(GetSetting("GAEST", "CustomReportVars", ThisProject.GetReportHdg(rv), "True")))
             End Select

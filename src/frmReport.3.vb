@@ -11,7 +11,6 @@ Partial Public Class frmReport
     ''' </summary>
     Private Sub Output(ByVal outputTo As modGaEst.enumOutput)
         Dim frmOptions As New frmPrintOptions
-        Dim FileName As String
         Dim sErrors As String
         frmOptions.OutputTo = outputTo
         'this displays the check box as being checked when the report tab is grids
@@ -186,7 +185,7 @@ Partial Public Class frmReport
                         If outputTo = modGaEst.enumOutput.outputExcel Then
                             Dim oExcel As New clsExcel
                             oExcel.ExportC1Chart(chtPartition, FontScaleFactor, sBranchText & cboCategoryPart.Text, Nothing)
-                            oExcel.Save(FileName)
+                            oExcel.Save(frmOptions.FileName)
                             oExcel.Close()
                         ElseIf outputTo = modGaEst.enumOutput.outputPrint Then
                             PrintChart(chtPartition, False)
@@ -237,7 +236,7 @@ Partial Public Class frmReport
                         If outputTo = modGaEst.enumOutput.outputExcel Then
                             Dim oExcel As New clsExcel
                             oExcel.ExportC1Chart(chtCalibration, FontScaleFactor, sBranchText & cboCategoryCal.Text, Nothing)
-                            oExcel.Save(FileName)
+                            oExcel.Save(frmOptions.FileName)
                             oExcel.Close()
                         ElseIf outputTo = modGaEst.enumOutput.outputPrint Then
                             PrintChart(chtCalibration, False)

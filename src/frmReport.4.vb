@@ -266,7 +266,9 @@ Partial Public Class frmReport
                 ' This runs inside the branch loop, so limits are reapplied once per plotted
                 ' branch. Each time it sees only the series added so far.
                 If GraphOptions.AutoX Then SetAxisLimits(mycht, mycht.AxisX, Not RegressionLine)
-                If GraphOptions.AutoY Then SetAxisLimits(mycht, mycht.AxisY, Not RegressionLine)
+                ' A minimum released above for negative values (NaN, or below 0 from an earlier
+                ' branch) is not forced back to zero, so negative differences stay in view.
+                If GraphOptions.AutoY Then SetAxisLimits(mycht, mycht.AxisY, Not RegressionLine And mycht.AxisY.Min >= 0)
                 ' Section labels are placed after the axis limits are applied, because
                 ' AddBottomLabel reads AxisY.ActualMin.
                 If GraphOptions.Label_sections Then
@@ -282,7 +284,9 @@ Partial Public Class frmReport
                     ' "EOM" instead.
                     If UpStreamSegment = 9999 Then
                         With ConstituentData.Branch(i).DSSection
-                            AddBottomLabel(mycht, mylyr, .RMile, "EOM. " & .Name)
+                            ' The mouth lies at the branch's river mile; CalcRmile does not set
+                            ' DSSection.RMile at the end of the model.
+                            AddBottomLabel(mycht, mylyr, ConstituentData.Branch(i).RMile, "EOM. " & .Name)
                         End With
                     Else
                         With ConstituentData.Segment(UpStreamSegment).USSection

@@ -246,6 +246,15 @@ Partial Public Class frmReport
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' The charts' designer menu (shown until a graph tab replaces it) copies, prints and exports
+    ''' the chart it was opened on, as the chart menu of SetupChartContextMenu does.
+    ''' </summary>
+    Private Sub mnuPopupItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles mnuCopy.Click, mnuPrint.Click, mnuExcel.Click
+        modCommon.mnu_Click(sender, e)
+    End Sub
+
     Private Sub mnuFilePageSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles msFilePageSetup.Click
         modCommon.PageSetup()

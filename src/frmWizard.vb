@@ -372,6 +372,7 @@ Public Class frmWizard
                 .Branch(b) = DefaultProject.ProjectData.Branch(1).Copy
                 With .Branch(b)
                     .Name = BuildProject.ProjectData.Branch(b).Name
+                    .BranchType = BuildProject.ProjectData.Branch(b).BranchType
                     .NumSegments = BuildProject.ProjectData.Branch(b).NumSegments
                     .USSegment = BuildProject.ProjectData.Branch(b).USSegment
                     .DSConfluenceSegment = BuildProject.ProjectData.Branch(b).DSConfluenceSegment

@@ -331,7 +331,7 @@ Module modCommon
 
     End Sub
 
-    Private Sub mnu_Click(sender As Object, e As EventArgs)
+    Friend Sub mnu_Click(sender As Object, e As EventArgs)
 
         Dim mnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         ' Menu items are told apart by caption, so "Export to &Excel..." becomes "Export to
@@ -452,14 +452,15 @@ Module modCommon
         Dim MarginsRatio As Double = MarginBounds.Width / MarginBounds.Height
         Dim tw As Double
         Dim th As Double
+        Dim DrawRect As Rectangle
         If PaneRatio > MarginsRatio Then
             th = MarginBounds.Height / PaneRatio * MarginsRatio
             Dim Top As Double = MarginBounds.Y + (MarginBounds.Height - th) / 2
-            Dim DrawRect As New Rectangle(MarginBounds.X, Top, MarginBounds.Width, th)
+            DrawRect = New Rectangle(MarginBounds.X, Top, MarginBounds.Width, th)
         Else
             tw = MarginBounds.Width * PaneRatio / MarginsRatio
             Dim Left As Double = MarginBounds.X + (MarginBounds.Width - tw) / 2
-            Dim DrawRect As New Rectangle(Left, MarginBounds.Y, tw, MarginBounds.Height)
+            DrawRect = New Rectangle(Left, MarginBounds.Y, tw, MarginBounds.Height)
         End If
 
         'Draw the header and footer in Arial 8 point
@@ -469,7 +470,7 @@ Module modCommon
         Dim Size As SizeF
 
         ' Header lines sit just above the top margin and footer lines just below the bottom
-        ' margin; the chart fills the margin bounds.
+        ' margin; the chart fills DrawRect inside the margin bounds.
         CS = FileName
         Size = ev.Graphics.MeasureString(CS, font_arial_9_regular)
         ev.Graphics.DrawString(CS, font_arial_9_regular, TB, MarginBounds.Left, MarginBounds.Top - Size.Height)
@@ -488,7 +489,7 @@ Module modCommon
 
         Dim Flag As Integer = cht.PlotStyle.LinePattern
         cht.PlotStyle.LinePattern = C1.Chart.LinePatternEnum.DashDotDot
-        cht.DrawChart(ev.Graphics, MarginBounds.Location, MarginBounds.Size)
+        cht.DrawChart(ev.Graphics, DrawRect.Location, DrawRect.Size)
 
         cht.PlotStyle.LinePattern = Flag
 
@@ -566,6 +567,10 @@ Module modCommon
             Dim Proc As New ProcessStartInfo(filename, Arguments)
             Proc.UseShellExecute = True
             Process.Start(Proc)
+        Catch ex As Exception When Environment.OSVersion.Platform = PlatformID.Unix AndAlso IO.File.Exists(filename)
+            ' Mono's shell execute does not reach the desktop's opener on Linux, so the document
+            ' goes to xdg-open directly, with the path in Unix form.
+            Process.Start(New ProcessStartInfo("xdg-open", Chr(34) & IO.Path.GetFullPath(filename).Replace("\", "/") & Chr(34)) With {.UseShellExecute = False})
         Catch ex As Exception
             Throw New Exception(String.Format("Unable to find this document ({0}) or possibly run the program associated with it. For example, to view a PDF document, you must have Adobe Acrobat Reader installed (or a similar program).", filename))
         End Try
@@ -599,6 +604,7 @@ Module modCommon
         Static LastPercent As Integer
         Static SavedStatusText As String
 
+        If frm IsNot Nothing Then ProgressForm = frm
         If ProgressForm Is Nothing Then Return True
 
         WriteProgress = True
@@ -607,7 +613,6 @@ Module modCommon
         ' 200 gives 25; the result is clamped to 0 through 100.
         Dim Percent As Integer = Max(0, Min(100, CInt(Value * 100 / (MaxValue + 1.0E-06))))
 
-        If frm IsNot Nothing Then ProgressForm = frm
         With ProgressForm
 
             ' A negative Value or 100 percent ends progress and hides the bar; 0 starts a run,

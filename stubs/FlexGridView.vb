@@ -354,6 +354,14 @@ Namespace C1.Win.FlexGrid
             _dragging = True
         End Sub
 
+        ''' <summary>The row under the mouse pointer, -1 when there is none.</summary>
+        Public ReadOnly Property MouseRow As Integer
+            Get
+                Dim r, c As Integer, rc As Rectangle
+                Return If(HitTest(PointToClient(MousePosition), r, c, rc), r, -1)
+            End Get
+        End Property
+
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             Dim r, c As Integer, rc As Rectangle

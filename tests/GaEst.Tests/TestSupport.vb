@@ -94,8 +94,13 @@ Friend Module TestSupport
             Next
         End Sub
 
+        ''' <summary>
+        ''' The texts of a dialog and its controls; a message box draws its message itself, so the
+        ''' string fields of the form are read too.
+        ''' </summary>
         Private Function AllText(c As Control) As IEnumerable(Of String)
-            Return {c.Text}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllText(x)))
+            Dim own = c.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(c)))
+            Return {c.Text}.Concat(own).Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllText(x)))
         End Function
 
         Friend ReadOnly Property AllTexts As String

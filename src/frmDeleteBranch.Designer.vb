@@ -1,0 +1,95 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDeleteBranch
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents lblBranch As System.Windows.Forms.Label
+    Friend WithEvents lstBranch As System.Windows.Forms.ListBox
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblBranch = New System.Windows.Forms.Label()
+        Me.lstBranch = New System.Windows.Forms.ListBox()
+        Me.btnOK = New System.Windows.Forms.Button()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'lblBranch
+        '
+        Me.lblBranch.AutoSize = True
+        Me.lblBranch.Location = New System.Drawing.Point(10, 10)
+        Me.lblBranch.Name = "lblBranch"
+        Me.lblBranch.Size = New System.Drawing.Size(140, 15)
+        Me.lblBranch.TabIndex = 0
+        Me.lblBranch.Text = "&Branch to delete:"
+        '
+        'lstBranch
+        '
+        Me.lstBranch.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lstBranch.HorizontalScrollbar = True
+        Me.lstBranch.IntegralHeight = False
+        Me.lstBranch.ItemHeight = 15
+        Me.lstBranch.Location = New System.Drawing.Point(10, 30)
+        Me.lstBranch.Name = "lstBranch"
+        Me.lstBranch.Size = New System.Drawing.Size(344, 169)
+        Me.lstBranch.TabIndex = 1
+        '
+        'btnOK
+        '
+        Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.Location = New System.Drawing.Point(170, 209)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(89, 27)
+        Me.btnOK.TabIndex = 2
+        Me.btnOK.Text = "OK"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Location = New System.Drawing.Point(265, 209)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(89, 27)
+        Me.btnCancel.TabIndex = 3
+        Me.btnCancel.Text = "Cancel"
+        '
+        'frmDeleteBranch
+        '
+        Me.AcceptButton = Me.btnOK
+        Me.CancelButton = Me.btnCancel
+        Me.ClientSize = New System.Drawing.Size(364, 246)
+        Me.Controls.Add(Me.lblBranch)
+        Me.Controls.Add(Me.lstBranch)
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Font = New System.Drawing.Font("Segoe UI", 9.0!)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmDeleteBranch"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Delete Branch"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class

@@ -1,0 +1,21 @@
+Public Class frmInsertBranch
+    ''' <summary>
+    ''' Lists where the new branch can discharge: the end of the model (9999) or a segment. Each
+    ''' item starts with that number, which the caller reads with Val.
+    ''' </summary>
+    Private Sub frmInsertBranch_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        With lstSegment
+            .Items.Clear()
+            .Items.Add(clsProject.EOM & " - End of Model")
+            For s As Integer = 1 To ThisProject.ProjectData.NumSegments
+                .Items.Add(s & " - " & ThisProject.ProjectData.Segment(s).USSection.Name)
+            Next
+            ' The first branch ends the model; a later one joins a segment, the first by default.
+            .SelectedIndex = IIf(ThisProject.ProjectData.NumBranches = 0, 0, Math.Min(1, .Items.Count - 1))
+        End With
+    End Sub
+
+    Private Sub lstSegment_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstSegment.DoubleClick
+        btnOK.PerformClick()
+    End Sub
+End Class

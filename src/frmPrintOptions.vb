@@ -1,0 +1,67 @@
+''' <summary>
+''' Asks what to output (this grid or graph, this tab with all its categories, or all tabs, with or
+''' without the graphs) and where to send it. The caller sets OutputTo, IsGrid and TabName first
+''' and reads OutputTo and the option buttons after OK.
+''' </summary>
+Public Class frmPrintOptions
+    Friend OutputTo As enumOutput
+    Public IsGrid As Boolean
+    Public TabName As String
+    Private sFileName As String
+
+    Private Sub frmPrintOptions_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        optPreview.Checked = OutputTo = enumOutput.outputPreview
+        optPrint.Checked = OutputTo = enumOutput.outputPrint
+        optFile.Checked = OutputTo = enumOutput.outputFile
+        optExcel.Checked = OutputTo = enumOutput.outputExcel
+        optThisGrid.Text = IIf(IsGrid, "This &grid only", "This gr&aph only")
+        optThisTab.Text = "This &tab (" & TabName & "), all categories"
+        ' Grid tabs start with the graphs included, graph tabs without.
+        chkAllGraphs.Checked = IsGrid
+        ' The choice of the last output is offered again: 0 this grid, 1 this tab, 2 all tabs.
+        Select Case GetSetting("GAEST", "PrintOptions", "Scope", "1")
+            Case "0" : optThisGrid.Checked = True
+            Case "2" : optAllTabs.Checked = True
+            Case Else : optThisTab.Checked = True
+        End Select
+        chkAllGraphs.Enabled = optAllTabs.Checked
+    End Sub
+
+    Private Sub optAllTabs_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optAllTabs.CheckedChanged
+        chkAllGraphs.Enabled = optAllTabs.Checked
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        OutputTo = IIf(optPrint.Checked, enumOutput.outputPrint, IIf(optFile.Checked, enumOutput.outputFile, IIf(optExcel.Checked, enumOutput.outputExcel, enumOutput.outputPreview)))
+        SaveSetting("GAEST", "PrintOptions", "Scope", IIf(optThisGrid.Checked, "0", IIf(optAllTabs.Checked, "2", "1")))
+    End Sub
+
+    Private Sub btnPageSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPageSetup.Click
+        PageSetup()
+    End Sub
+
+    ''' <summary>
+    ''' The workbook for a chart or diagram sent to Excel on its own, asked for the first time it is
+    ''' read; "" when the user cancels, and the workbook then opens unsaved.
+    ''' </summary>
+    Public ReadOnly Property FileName As String
+        Get
+            If sFileName Is Nothing Then
+                sFileName = ""
+                Dim dlg As New SaveFileDialog
+                With dlg
+                    .Filter = "Excel Files (*.xlsx)|*.xlsx"
+                    .DefaultExt = "xlsx"
+                    .AddExtension = True
+                    .FileName = GetSetting("GAEST", "Output", "ExcelFile", "")
+                    If .ShowDialog = DialogResult.OK AndAlso .FileName <> "" Then
+                        sFileName = .FileName
+                        FixFilename(sFileName)
+                        SaveSetting("GAEST", "Output", "ExcelFile", sFileName)
+                    End If
+                End With
+            End If
+            Return sFileName
+        End Get
+    End Property
+End Class

@@ -1,0 +1,164 @@
+Imports System.IO
+Imports System.Net
+Imports System.Threading
+
+''' <summary>
+''' Help menu jobs, through the menu items as the main window wires them.
+''' </summary>
+Public Class HelpTests
+
+    <Fact>
+    Public Sub ContextHelpTogglesTheHelpButtonAndControlsHaveHelpStrings()
+        Dim f = OpenMain(DataFile("example.est"))
+        f.msHelpWhatsThis.PerformClick()
+        Assert.True(f.HelpButton)
+        Assert.True(f.msHelpWhatsThis.Checked)
+        Assert.False(f.MaximizeBox)
+        f.msHelpWhatsThis.PerformClick()
+        Assert.False(f.HelpButton)
+        Assert.NotEqual("", f.HelpProvider.GetHelpString(f.chkSOD))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub EachManualOpensItsDocumentFromTheHelpFolder()
+        ' A stand-in xdg-open records what it is asked to open.
+        Dim bin As String = TempFolder(), log As String = Path.Combine(bin, "opened.txt")
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & log & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Try
+            Dim f = OpenMain()
+            ' The program's folder is the test's own, where the build copies the help folder too.
+            Dim appDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+            ManualFileBackground = ManualFileBackground.Replace(Application.StartupPath, appDir)
+            ManualFileSelriNix = ManualFileSelriNix.Replace(Application.StartupPath, appDir)
+            ManualFileTALVONOR = ManualFileTALVONOR.Replace(Application.StartupPath, appDir)
+            ManualFileRB3 = ManualFileRB3.Replace(Application.StartupPath, appDir)
+            ManualFileNH3 = ManualFileNH3.Replace(Application.StartupPath, appDir)
+            VersionFile = VersionFile.Replace(Application.StartupPath, appDir)
+            For Each item In {f.msHelpIntroduction, f.msHelpProcedures, f.msHelpBrunswick, f.msHelpO2Dynamics, f.msHelpEPA1999, f.msHelpVersionHistory}
+                item.PerformClick()
+            Next
+            Dim deadline = Now.AddSeconds(10)
+            While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < 6) AndAlso Now < deadline
+                Thread.Sleep(100)
+            End While
+            Dim opened = File.ReadAllLines(log).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(p) p).ToArray
+            Assert.Equal({"AmmoniaSalt1989.pdf", "Brunswick.pdf", "GaEst Background.pdf", "GaEst RB3.pdf", "SelriNix.pdf", "Version History.txt"}, opened)
+            Assert.All(File.ReadAllLines(log), Sub(p) Assert.True(File.Exists(p), p))
+            f.Dispose()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TechnicalSupportAndAboutShowTheirTexts()
+        Dim f = OpenMain()
+        Dim version As String = ""
+        Using d As New DialogCloser(DialogResult.OK, Sub(dlg) If TypeOf dlg Is frmAbout Then version = CType(dlg, frmAbout).lblVersion.Text)
+            f.msHelpTechSupport.PerformClick()
+            f.msHelpAbout.PerformClick()
+            Assert.Contains("Technical support", d.AllTexts)
+        End Using
+        Assert.StartsWith("Version: 4.0.0.1;", version)
+        f.Dispose()
+    End Sub
+
+    ''' <summary>Sets the update location through Help > Configure Updates, as a user does.</summary>
+    Private Sub ConfigureUpdates(f As frmMain, Location As String, Optional Automatic As Boolean = False)
+        Using New DialogCloser(DialogResult.OK, Sub(dlg)
+                                                      CType(dlg, frmUpdateOptions).txtUpdateLocation.Text = Location
+                                                      CType(dlg, frmUpdateOptions).chkAutoUpdate.Checked = Automatic
+                                                  End Sub)
+            f.msHelpConfigure.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConfigureUpdatesKeepsTheLocationInTheRegistry()
+        Dim f = OpenMain()
+        ConfigureUpdates(f, "http://localhost:1/Download/")
+        Assert.Equal("http://localhost:1/Download/", GetSetting("GAEST", "Updates", "Location"))
+        Assert.Equal("False", GetSetting("GAEST", "Updates", "AutoUpdates"))
+        f.Dispose()
+    End Sub
+
+    ''' <summary>Serves a web folder listing of the given setup files and their contents.</summary>
+    Private Function Serve(ParamArray Files() As String) As HttpListener
+        Dim port As Integer = New Random().Next(20000, 60000)
+        Dim l As New HttpListener
+        l.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        l.Start()
+        Dim t As New Thread(Sub()
+                                Try
+                                    While l.IsListening
+                                        Dim c = l.GetContext()
+                                        Dim name = Uri.UnescapeDataString(c.Request.Url.AbsolutePath.Trim("/"c))
+                                        Dim body = Text.Encoding.ASCII.GetBytes(If(name = "", String.Join("", Files.Select(Function(x) "<a href=""" & x & """>" & x & "</a>")), "setup program " & name))
+                                        c.Response.ContentLength64 = body.Length
+                                        If c.Request.HttpMethod <> "HEAD" Then c.Response.OutputStream.Write(body, 0, body.Length)
+                                        c.Response.Close()
+                                    End While
+                                Catch
+                                End Try
+                            End Sub) With {.IsBackground = True}
+        t.Start()
+        Return l
+    End Function
+
+    <Fact>
+    Public Sub CheckForUpdatesOffersAndDownloadsANewerSetup()
+        Dim l = Serve("Setup GaEst 4_0_0_1.exe", "Setup GaEst 4_0_0_2.exe")
+        Dim setupDir As String = Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Setup Files")
+        If Directory.Exists(setupDir) Then Directory.Delete(setupDir, True)
+        Try
+            Dim f = OpenMain()
+            ' With automatic checking on, the check runs when a window is shown.
+            ConfigureUpdates(f, l.Prefixes.First, True)
+            Dim shown = OpenMain()
+            Using d As New DialogCloser(DialogResult.Cancel)
+                shown.Show()
+                Dim deadline = Now.AddSeconds(10)
+                While d.Texts.Count = 0 AndAlso Now < deadline
+                    Application.DoEvents()
+                End While
+                Assert.Contains("Version 4.0.0.2", d.AllTexts)
+            End Using
+            shown.Dispose()
+            ConfigureUpdates(f, l.Prefixes.First)
+            Using d As New DialogCloser(DialogResult.OK)
+                f.msHelpUpdates.PerformClick()
+                Assert.Contains("Version 4.0.0.2", d.AllTexts)
+            End Using
+            Assert.Equal("setup program Setup GaEst 4_0_0_2.exe", File.ReadAllText(Path.Combine(setupDir, "Setup GaEst 4_0_0_2.exe")))
+            Assert.NotEqual("", CStr(GetType(frmMain).GetField("ShutdownCommandline", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+        Finally
+            l.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdatesSaysUpToDateOrReportsAMissingLocation()
+        Dim l = Serve("Setup GaEst 4_0_0_1.exe")
+        Try
+            Dim f = OpenMain()
+            ConfigureUpdates(f, l.Prefixes.First)
+            Using d As New DialogCloser(DialogResult.Cancel)
+                f.msHelpUpdates.PerformClick()
+                Assert.Contains("is up-to-date", d.AllTexts)
+            End Using
+            ' A folder location, as typed on Windows (no forward slash, which would make it a web address).
+            ConfigureUpdates(f, "no such update folder")
+            Using d As New DialogCloser(DialogResult.Cancel)
+                f.msHelpUpdates.PerformClick()
+                Assert.Contains("does not exist", d.AllTexts)
+            End Using
+            f.Dispose()
+        Finally
+            l.Stop()
+        End Try
+    End Sub
+End Class

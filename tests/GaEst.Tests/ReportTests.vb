@@ -1,0 +1,332 @@
+Imports System.IO
+Imports ClosedXML.Excel
+
+''' <summary>
+''' Formal reports (BuildReport), the report document frmPrint with its destinations, the output
+''' and report options dialogs and the Excel workbooks, driven through the menus as a user would.
+''' </summary>
+Public Class ReportTests
+
+    ''' <summary>Answers a save dialog: types the name into its file box and presses its Save button.</summary>
+    Private Shared Sub SaveAs(d As Form, FileName As String)
+        Dim all = AllControls(d)
+        all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+        all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+    End Sub
+
+    Private Shared Function AllControls(c As Control) As List(Of Control)
+        Dim l As New List(Of Control) From {c}
+        For Each k As Control In c.Controls : l.AddRange(AllControls(k)) : Next
+        Return l
+    End Function
+
+    ''' <summary>Runs a menu item; the options dialog of its type is set by Options, a save dialog gets FileName.</summary>
+    Private Shared Function Run(Item As ToolStripItem, FileName As String, Optional Options As Action(Of Form) = Nothing) As DialogCloser
+        Dim dc As New DialogCloser(DialogResult.OK, Sub(d)
+                                                        If d.GetType.Assembly Is GetType(frmPrint).Assembly Then
+                                                            Options(d)
+                                                        ElseIf d.Text = "Save As" Then
+                                                            SaveAs(d, FileName)
+                                                        End If
+                                                    End Sub)
+        Using dc
+            Item.PerformClick()
+        End Using
+        Return dc
+    End Function
+
+    ''' <summary>The Report Options dialog, as the user fills it in and presses OK.</summary>
+    Private Shared Sub SetReportOptions(f As frmMain, Output As String, Header As Boolean, Optional Heading3 As String = Nothing)
+        Run(f.msReportsOptions, "", Sub(d)
+                                        With CType(d, frmReportOptions)
+                                            If Heading3 IsNot Nothing Then .txtHeading3.Text = Heading3
+                                            .chkHeader.Checked = Header
+                                            .chkFooter.Checked = True
+                                            CType(.frameSendTo.Controls("opt" & Output), RadioButton).Checked = True
+                                            .btnOK.PerformClick()
+                                        End With
+                                    End Sub)
+    End Sub
+
+    Private Shared Function Cells(Line As String) As String()
+        Return Line.Split(ChrW(9))
+    End Function
+
+    <Fact>
+    Public Sub InputReportGoesToTextFileWithTheReportOptions()
+        Dim f = OpenMain(DataFile("reports.est"))
+        Dim txt = Path.Combine(TempFolder, "geometry.txt")
+        SetReportOptions(f, "File", True, "Third line")
+        Assert.Equal("3", GetSetting("GAEST", "Reports", "Output"))
+        Assert.Equal("Third line", ThisProject.ProjectData.ReportHeading(2))
+        Run(f.msReportsGeometry, txt)
+        Dim lines = File.ReadAllLines(txt)
+        Assert.Equal({"Reports Test Estuary", "Heading line two", "Third line", "Estuary Geometry"}, lines.Take(4))
+        Dim hdg = Cells(lines(4))
+        Assert.Equal({"Seg. No.", "Upstream Section Name", "Branch Name", "River Mile", "Volume MG", "Length ft", "Width ft", "Depth ft"}, hdg)
+        For Each l In lines.Skip(5).Where(Function(x) IsNumeric(Cells(x)(0)) Or Cells(x)(0) = "DsBdy")
+            Assert.Equal(hdg.Length, Cells(l).Length)
+        Next
+        ' Segment 1: 651.66 MG over 5280 ft by 12 ft is 1375 ft wide.
+        Assert.Equal({"1", "Head of tide", "Main Stem", "13.00", "651.660", "5280.000", "1375", "12.000"}, Cells(lines.First(Function(x) x.StartsWith("1" & vbTab))))
+        ' The main stem ends at the downstream boundary, river mile 10.
+        Assert.Equal("10", Cells(lines.First(Function(x) x.StartsWith("DsBdy")))(3))
+        ' Without the heading lines the report starts with its title.
+        SetReportOptions(f, "File", False)
+        Run(f.msReportsGeometry, txt & "2")
+        Assert.Equal("Estuary Geometry", File.ReadAllLines(txt & "2")(0))
+    End Sub
+
+    ''' <summary>The main window and its results window after Model > Run.</summary>
+    Private Shared Function RunModel(ByRef f As frmMain) As frmReport
+        For Each r In Application.OpenForms.OfType(Of frmReport).ToList : r.Close() : Next
+        f = OpenMain(DataFile("reports.est"))
+        Using New DialogCloser(DialogResult.Yes)
+            f.msModelRun.PerformClick()
+        End Using
+        Return Application.OpenForms.OfType(Of frmReport).Single
+    End Function
+
+    <Fact>
+    Public Sub EveryReportShowsUnderEachHeadingTheValueItNames()
+        Dim f As frmMain = Nothing
+        RunModel(f)
+        Dim vars = [Enum].GetValues(GetType(clsProject.enumReportVars)).Cast(Of clsProject.enumReportVars).ToList
+        For Each v In vars.Where(Function(x) x <= clsProject.enumReportVars.Chloride)
+            SaveSetting("GAEST", "CustomReportVars", ThisProject.GetReportHdg(v), "True")
+        Next
+        Dim Checked As Integer = 0
+        For Each rpt As clsProject.enumReports In [Enum].GetValues(GetType(clsProject.enumReports))
+            ' The matrix has a column per segment; the input summaries and facility tables are
+            ' built for printing only.
+            ' ReaerationInput is on no menu and has no columns.
+            If ItemIn(rpt, clsProject.enumReports.SegmentTransport, clsProject.enumReports.GeneralInput, clsProject.enumReports.BranchInput,
+                      clsProject.enumReports.WTFInput, clsProject.enumReports.O2InjInput, clsProject.enumReports.ReaerationInput) Then Continue For
+            Dim fg As New MyFlexGrid
+            Using dc As New DialogCloser
+                ThisProject.BuildReport({rpt}, fg, enumOutput.outputNone)
+                Assert.True(dc.Texts.Count = 0, rpt.ToString & ": " & dc.AllTexts)
+            End Using
+            For c = 0 To fg.Cols.Count - 1
+                Dim hdg = CStr(fg(0, c)).Replace(vbLf, "|")
+                Dim named = vars.Where(Function(x) ThisProject.GetReportHdg(x) = hdg).ToList
+                Assert.True(named.Any, rpt.ToString & ": " & hdg)
+                For r = 1 To fg.Rows.Count - 1
+                    If Not IsNumeric(fg(r, 0)) Then Continue For
+                    Dim seg = CInt(fg(r, 0))
+                    Assert.Contains(CStr(fg(r, c)), named.Select(Function(x) ThisProject.GetReportVar(x, seg).Replace("- - -", "")))
+                    Checked += 1
+                Next
+            Next
+        Next
+        Assert.True(Checked > 1000, CStr(Checked))
+    End Sub
+
+    <Fact>
+    Public Sub CustomTableShowsTheCheckedVariables()
+        Dim f As frmMain = Nothing
+        Dim rf = RunModel(f)
+        rf.TabMain.SelectedIndex = 1
+        rf.cboCategoryTable.SelectedIndex = rf.cboCategoryTable.Items.Count - 1
+        rf.btnVarNone.PerformClick()
+        For Each v In {"Width ft", "DO mg/L"}
+            rf.lstVariables.SetItemChecked(rf.lstVariables.Items.IndexOf(v), True)
+        Next
+        CallPrivate(rf, "FillTable")
+        Assert.Equal({"Seg." & vbLf & "No.", "Width" & vbLf & "ft", "DO" & vbLf & "mg/L"}, Enumerable.Range(0, rf.fgDetails.Cols.Count).Select(Function(c) CStr(rf.fgDetails(0, c))))
+    End Sub
+
+    ''' <summary>The pages of the print preview that the chart's Print... opens, printed again to images.</summary>
+    Private Shared Function ChartPages(cht As C1.Win.Chart.FlexChart) As Bitmap
+        Dim pt = cht.PointToScreen(New Point(5, 5))
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cht, {Message.Create(cht.Handle, &H7B, cht.Handle, New IntPtr(pt.Y << 16 Or pt.X))})
+        Dim page As Bitmap = Nothing
+        Using New DialogCloser(DialogResult.OK, Sub(d)
+                                                    Dim pc As New Printing.PreviewPrintController
+                                                    CType(d, PrintPreviewDialog).Document.PrintController = pc
+                                                    CType(d, PrintPreviewDialog).Document.Print()
+                                                    page = New Bitmap(pc.GetPreviewPageInfo.Single.Image, 850, 1100)
+                                                End Sub)
+            cht.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Print...").PerformClick()
+        End Using
+        Return page
+    End Function
+
+    <Fact>
+    Public Sub ChartsPrintInsideTheMarginsAtTheirOwnShape()
+        Dim f = OpenMain(DataFile("reports.est"))
+        f.Show()
+        f.TabMain.SelectedIndex = 4
+        f.chtProfile.Size = New Size(800, 400)
+        f.TabMain.SelectedIndex = 2
+        f.TabBranch.SelectedIndex = 2
+        f.fgSegments.mnuFGShowGraph.PerformClick()
+        Dim cht = f.fgSegments.Parent.Controls.OfType(Of C1.Win.Chart.FlexChart).Single(Function(c) c.Tag Is f.fgSegments)
+        cht.Size = New Size(800, 400)
+        For Each page In {ChartPages(f.chtProfile), ChartPages(cht)}
+            Dim Blank = Function(x0 As Integer, y0 As Integer, x1 As Integer, y1 As Integer) Enumerable.Range(0, (x1 - x0) * (y1 - y0)).All(Function(i) page.GetPixel(x0 + i Mod (x1 - x0), y0 + i \ (x1 - x0)).GetBrightness > 0.9)
+            ' A chart twice as wide as high spans the margins and is centred at half their height.
+            Assert.False(Blank(150, 400, 700, 650))
+            Assert.True(Blank(150, 760, 700, 950))
+            Assert.True(Blank(0, 100, 45, 1000))
+        Next
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RateThetasStandUnderTheirRates()
+        Dim f As frmMain = Nothing
+        Dim rf = RunModel(f)
+        SetReportOptions(f, "File", False)
+        Dim dir = TempFolder()
+        With ThisProject.ProjectData.Theta
+            Dim theta As New Dictionary(Of String, Double) From {{"K-CBOD 1/day", .K1d}, {"K-CBOD2 1/day", .KCBOD2}, {"K-NBOD 1/day", .K3d},
+                {"K-NH3 1/day", .Knh3}, {"K-TNH3 1/day", .Knh3}, {"K-Fecal 1/day", .Ksubstance}, {"Reaeration 1/day", .K2}, {"Segment SOD mg/L", .Ksod}, {"Net P/R mg/L/d", .Kpr}}
+            For Each item In {f.msReportsDecay, rf.msReportDecayRates, rf.msReportReaeration}
+                Dim txt = Path.Combine(dir, item.Name & ".txt")
+                Run(item, txt)
+                Dim lines = File.ReadAllLines(txt)
+                Dim hdg = Cells(lines(1))
+                Dim th = Cells(lines.Single(Function(x) x.StartsWith("Theta")))
+                Assert.Equal("Rate Thetas", th(hdg.ToList.IndexOf("Branch Name")))
+                For c = 2 To th.Length - 1
+                    If th(c) <> "- - -" Then Assert.Equal(theta(hdg(c)).ToString("0.000"), th(c))
+                Next
+                Assert.True(th.Length > 4, item.Text)
+            Next
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ResultsReportsCombineIntoOneWorkbookOfComputedValues()
+        Dim f As frmMain = Nothing
+        Dim rf = RunModel(f)
+        Dim xlsx = Path.Combine(TempFolder, "results.xlsx")
+        Run(rf.msReportMultiple, xlsx, Sub(d)
+                                           With CType(d, frmMultipleReports)
+                                               For i = 0 To .lstReports.Items.Count - 1
+                                                   .lstReports.SetItemChecked(i, i = 0 Or i = 4)
+                                               Next
+                                               .optExcel.Checked = True
+                                               .chkCombine.Checked = True
+                                               .btnMultiple.PerformClick()
+                                           End With
+                                       End Sub)
+        Using wb As New XLWorkbook(xlsx)
+            Dim ws = wb.Worksheets.Single
+            Dim titles = ws.CellsUsed.Select(Function(c) c.GetString).ToList
+            Assert.Contains("Calculated Segment Results", titles)
+            Assert.Contains("Dissolved Oxygen Summary", titles)
+            Dim hdr = ws.CellsUsed.First(Function(c) c.GetString = "DO" & vbLf & "mg/L")
+            Dim seg1 = ws.Column(1).CellsUsed.First(Function(c) c.GetString = "1")
+            Assert.Equal(Math.Round(ThisProject.ProjectData.Segment(1).DOx, 2), seg1.WorksheetRow.Cell(hdr.Address.ColumnNumber).GetDouble)
+            Assert.Equal(ThisProject.ProjectData.Segment(1).DOx.ToString("0.00"), seg1.WorksheetRow.Cell(hdr.Address.ColumnNumber).GetFormattedString)
+        End Using
+    End Sub
+
+    ''' <summary>The output options dialog: what to output, without the graphs, then OK.</summary>
+    Private Shared Function Options(Opt As String) As Action(Of Form)
+        Return Sub(d)
+                   With CType(d, frmPrintOptions)
+                       CType(.frameWhat.Controls(Opt), RadioButton).Checked = True
+                       .chkAllGraphs.Checked = False
+                       .btnOK.PerformClick()
+                   End With
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub MainWindowSendsItsTabsToTextAndTheSameCellsToExcel()
+        Dim f = OpenMain(DataFile("reports.est"))
+        Dim dir = TempFolder()
+        Run(f.msFileText, Path.Combine(dir, "all.txt"), Options("optAllTabs"))
+        Dim all = File.ReadAllText(Path.Combine(dir, "all.txt"))
+        For Each s In {vbTab & "Model Name:" & vbTab & "Reports Test Estuary", "Program Switches", "Rate Thetas", "Scale Factors", "Segments", "Network Diagram"}
+            Assert.Contains(s, all)
+        Next
+        f.TabMain.SelectedIndex = 1
+        Run(f.msFileText, Path.Combine(dir, "tab.txt"), Options("optThisTab"))
+        Run(f.msFileExcel, Path.Combine(dir, "tab.xlsx"), Options("optThisTab"))
+        Dim lines = File.ReadAllLines(Path.Combine(dir, "tab.txt"))
+        Assert.Contains("Program Switches", lines)
+        Assert.DoesNotContain("Model Name:", lines(0))
+        Using wb As New XLWorkbook(Path.Combine(dir, "tab.xlsx"))
+            Dim ws = wb.Worksheets.Single
+            For r = 0 To lines.Length - 1
+                Dim expect = Cells(lines(r))
+                For c = 0 To expect.Length - 1
+                    Assert.Equal(expect(c), ws.Cell(r + 1, c + 1).GetFormattedString.Replace(vbLf, " "))
+                Next
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportPrintsPagedOnTheGlobalPageSettings()
+        Dim f = OpenMain(DataFile("reports.est"))
+        Dim frm As New frmPrint
+        frm.Initialize(True)
+        Dim fg As New MyFlexGrid
+        fg.SetHeadings("No.~Name")
+        For i = 1 To 150 : fg.AddRow(i & "~Row " & i) : Next
+        frm.AddGridContents("Long Table", fg, 0, False)
+        Dim pic As New Bitmap(600, 400)
+        Using g = Graphics.FromImage(pic) : g.Clear(Color.Blue) : End Using
+        frm.AddImage(pic, "Picture")
+        frm.AddGridContents("", "~Last:~line", 1, 2, 0)
+        Dim pc As New Printing.PreviewPrintController
+        frm.pdReport.PrintController = pc
+        frm.Print(enumOutput.outputPrint)
+        Assert.Same(PageSettings, frm.pdReport.DefaultPageSettings)
+        Dim pages = pc.GetPreviewPageInfo
+        Assert.InRange(pages.Length, 3, 5)
+        ' Text on every page, and the picture on the last one or the one before.
+        Dim Count = Function(p As Printing.PreviewPageInfo, Test As Func(Of Color, Boolean))
+                        Using bmp As New Bitmap(p.Image, 170, 220)
+                            Return Enumerable.Range(0, 170 * 220).Count(Function(i) Test(bmp.GetPixel(i Mod 170, i \ 170)))
+                        End Using
+                    End Function
+        Assert.All(pages, Sub(p) Assert.True(Count(p, Function(c) c.R < 160 And c.B < 160) > 20))
+        Assert.True(pages.Skip(pages.Length - 2).Sum(Function(p) Count(p, Function(c) c.B > 200 And c.R < 80)) > 1000)
+    End Sub
+
+    <Fact>
+    Public Sub GraphsGoToExcelAsTheirDataAndPicture()
+        Dim f As frmMain = Nothing
+        Dim rf = RunModel(f)
+        ' The results window's calibration graph, sent on its own.
+        Dim xlsx = Path.Combine(TempFolder, "cal.xlsx")
+        rf.TabMain.SelectedIndex = 6
+        rf.TabCal.SelectedIndex = 1
+        Run(rf.msFileSendToExcel, xlsx, Sub(d)
+                                            CType(d, frmPrintOptions).optThisGrid.Checked = True
+                                            CType(d, frmPrintOptions).btnOK.PerformClick()
+                                        End Sub)
+        Using wb As New XLWorkbook(xlsx)
+            Dim ws = wb.Worksheets.Single
+            Assert.StartsWith("Calibration--", ws.Cell(1, 1).GetString)
+            Assert.Equal(1, ws.Pictures.Count)
+            Dim ys = rf.chtCalibration.Series(0).GetValues(0)
+            Dim i0 = Array.FindIndex(ys, Function(v) Not Double.IsNaN(v))
+            Assert.Equal(ys(i0), ws.Cell(4 + i0, 2).GetDouble, 9)
+        End Using
+        ' A grid column shown as a graph, exported from the graph's own menu.
+        f.Show()
+        f.TabMain.SelectedIndex = 2
+        f.TabBranch.SelectedIndex = 2
+        f.fgSegments.Col = 2
+        f.fgSegments.mnuFGShowGraph.PerformClick()
+        Dim cht = f.fgSegments.Parent.Controls.OfType(Of C1.Win.Chart.FlexChart).Single(Function(c) c.Tag Is f.fgSegments)
+        ' The chart's context menu, opened as a right click opens it (WM_CONTEXTMENU).
+        Dim pt = cht.PointToScreen(New Point(5, 5))
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cht, {Message.Create(cht.Handle, &H7B, cht.Handle, New IntPtr(pt.Y << 16 Or pt.X))})
+        xlsx = Path.Combine(TempFolder, "grid.xlsx")
+        Run(f.fgSegments.mnuChtExcel, xlsx)
+        f.Close()
+        Using wb As New XLWorkbook(xlsx)
+            Dim ws = wb.Worksheets.Single
+            Assert.Equal(CDbl(f.fgSegments(1, 2)), ws.Cell(4, 2).GetDouble, 2)
+            Assert.Equal(1, ws.Pictures.Count)
+        End Using
+    End Sub
+End Class
