@@ -44,6 +44,9 @@ Public Class MyPrintPreviewDialog
     ' renaming a menu item breaks this match.
     Select Case mnu.Text.Replace("...", "").Replace("&", "")
       Case "Print"
+        ' Mono's preview leaves its own print controller on the document; the printer needs the
+        ' standard one back.
+        Document.PrintController = New Drawing.Printing.StandardPrintController
         Document.Print()
         Me.Close()
       Case "Page Setup"

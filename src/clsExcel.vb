@@ -45,7 +45,8 @@ Public Class clsExcel
     End Sub
 
     ''' <summary>
-    ''' Pastes the picture on the clipboard into the current sheet below its last used row. When the
+    ''' Pastes the picture on the clipboard into the current sheet below its last used row, always
+    ''' as a copy: a saved workbook has no linked picture, so Link changes nothing. When the
     ''' clipboard gives no picture back (Mono's clipboard cannot), the user is told and nothing is
     ''' pasted.
     ''' </summary>
@@ -55,7 +56,6 @@ Public Class clsExcel
             ErrorMsg("The clipboard holds no picture to paste into the workbook.", Nothing)
             Exit Sub
         End If
-        If Sheet Is Nothing Then AddSheet("Sheet1")
         AddPicture(img, NextRow())
     End Sub
 
@@ -146,7 +146,7 @@ Public Class clsExcel
     ''' <summary>
     ''' The first row below everything used on the current sheet.
     ''' </summary>
-    Friend Function NextRow() As Integer
+    Private Function NextRow() As Integer
         Dim used As IXLRow = CurrentSheet.LastRowUsed()
         Return If(used Is Nothing, 1, used.RowNumber() + 2)
     End Function

@@ -611,6 +611,7 @@ Partial Friend Class clsProject
                     If ItemIn(ReportNum, enumReports.GeneralInput, enumReports.BranchInput, enumReports.WTFInput, enumReports.O2InjInput) = False Then
                         'the column headings
                         rHead = ""
+                        nRows = 0
                         For i = 0 To bPrintCol.Length - 1
                             If bPrintCol(i) Then
                                 ' Columns appear in enumReportVars order, not in the order the
@@ -621,10 +622,9 @@ Partial Friend Class clsProject
                                 nRows = nRows + 1
                             End If
                         Next i
-                        ' nRows counts selected columns and is not reset at the start of each
-                        ' report. With one or no column, the whole call ends here. The destination
-                        ' grid is cleared, the preview form is discarded, and any later reports in
-                        ' arReportNum are not built.
+                        ' nRows counts this report's selected columns. With one or no column, the
+                        ' whole call ends here. The destination grid is cleared, the preview form
+                        ' is discarded, and any later reports in arReportNum are not built.
                         If nRows <= 1 Then
                             ErrorMsg("You must select one or more variables on the Computed Results tab, Custom Table category, in order to display the custom table.", Nothing)
                             fgDest.Clear()

@@ -79,9 +79,7 @@ Partial Friend Class clsProject
                 If ProjectData.NumBranches = 1 Then 'main stem
                     .BranchType = enumBranchType.btMainStem
                 Else
-                    ProjectData.Branch(ProjectData.NumBranches) = ProjectData.Branch(ProjectData.NumBranches - 1)
-                    ' The copy gets its own land-use array rather than sharing the previous branch's.
-                    .USBoundary.Flow.LandUsePct = .USBoundary.Flow.LandUsePct.Clone
+                    ProjectData.Branch(ProjectData.NumBranches) = ProjectData.Branch(ProjectData.NumBranches - 1).Copy
                 End If
                 .Name = Name
                 .NumSegments = numSegmentsAdded

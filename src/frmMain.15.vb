@@ -12,11 +12,23 @@ Partial Public Class frmMain
     Dim PctWTF(), PctO2() As Double
 
     ''' <summary>
+    ''' True from the Network tab on until another tab but Profiles is shown: the properties grid
+    ''' is then the one that holds the user's edits.
+    ''' </summary>
+    Dim PropertiesInUse As Boolean
+
+    ''' <summary>
     ''' Writes every tab back into ThisProject.ProjectData; the reverse of LoadForm. Does nothing
     ''' while LoadForm fills the form, or when no project has been loaded.
     ''' </summary>
     Private Sub SaveForm()
         If ThisProject Is Nothing OrElse SkipSave Then Exit Sub
+        ' After the Network tab, its properties grid holds the edits and the other tabs' controls are
+        ' out of date until they are shown again.
+        If PropertiesInUse Then
+            If cboSegmentProp.SelectedIndex >= 0 Then SaveProperties(cboSegmentProp.SelectedIndex)
+            Exit Sub
+        End If
         Dim r, c As Integer
         With ThisProject.ProjectData
             If .Description Is Nothing Then Exit Sub

@@ -337,6 +337,7 @@ Partial Public Class frmMain
                 LoadForm()
             End If
             LastSelectedIndex_TabControl = TabMain.SelectedIndex
+            If TabMain.SelectedIndex <> 4 Then PropertiesInUse = (TabMain.SelectedIndex = 3)
         Catch ex As Exception
             ErrorMsg("", ex)
         End Try

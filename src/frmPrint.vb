@@ -15,7 +15,7 @@ Public Class frmPrint
     Private TextRows As New HashSet(Of Integer)
     ' Blocks (first and last row) that start on a new page rather than break, when they fit one.
     Private Blocks As New List(Of Point)
-    ' The layout made when printing starts.
+    ' The layout, made as the first page prints.
     Private Pages As New List(Of List(Of Integer))
     Private ColWidth() As Single
     Private RowHeight() As Single

@@ -58,7 +58,7 @@ Partial Class frmPrintOptions
         Me.optThisGrid.Name = "optThisGrid"
         Me.optThisGrid.Size = New System.Drawing.Size(270, 22)
         Me.optThisGrid.TabIndex = 0
-        Me.optThisGrid.Text = "This &grid only"
+        Me.optThisGrid.Text = "Only the &grid or graph shown"
         '
         'optThisTab
         '

@@ -14,8 +14,7 @@ Public Class frmPrintOptions
         optPrint.Checked = OutputTo = enumOutput.outputPrint
         optFile.Checked = OutputTo = enumOutput.outputFile
         optExcel.Checked = OutputTo = enumOutput.outputExcel
-        optThisGrid.Text = IIf(IsGrid, "This &grid only", "This gr&aph only")
-        optThisTab.Text = "This &tab (" & TabName & "), all categories"
+        optThisTab.Text = "This &tab (" & TabName.Trim & "), all categories"
         ' Grid tabs start with the graphs included, graph tabs without.
         chkAllGraphs.Checked = IsGrid
         ' The choice of the last output is offered again: 0 this grid, 1 this tab, 2 all tabs.

@@ -444,6 +444,15 @@ Module modCommon
 
     Private Sub pd_PrintChart(sender As Object, ev As Drawing.Printing.PrintPageEventArgs)
 
+        ' Mono's printer graphics draw text larger than they measure it and drop text far from the
+        ' origin, so the page is drawn on a picture (200 dots per inch, units of 1/100 inch as on
+        ' the printer) that is then printed.
+        Dim PageGraphics As Graphics = ev.Graphics
+        Dim bmp As New Bitmap(ev.PageBounds.Width * 2, ev.PageBounds.Height * 2)
+        bmp.SetResolution(100, 100)
+        ev = New Drawing.Printing.PrintPageEventArgs(Graphics.FromImage(bmp), ev.MarginBounds, ev.PageBounds, ev.PageSettings)
+        ev.Graphics.Clear(Color.White)
+        ev.Graphics.ScaleTransform(2, 2)
         Dim MarginBounds As Rectangle = ev.MarginBounds
 
         'Replace the Margin Bounds rectangle with one having a width:height ratio matching that of the Transect 
@@ -492,6 +501,9 @@ Module modCommon
         cht.DrawChart(ev.Graphics, DrawRect.Location, DrawRect.Size)
 
         cht.PlotStyle.LinePattern = Flag
+        ev.Graphics.Dispose()
+        PageGraphics.DrawImage(bmp, ev.PageBounds)
+        bmp.Dispose()
 
         ' Always a single page, matching the "Page 1 of 1" footer.
         ev.HasMorePages = False

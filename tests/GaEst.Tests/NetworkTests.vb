@@ -62,6 +62,22 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
+    Public Sub SavingFromTheNetworkTabKeepsAPropertyEdit()
+        Dim f = OpenNetworkTab()
+        Dim pt As PointF = ThisProject.ProjectData.Segment(4).Pt
+        CallPrivate(f, "picNetwork_MouseUp", f.picNetwork, New MouseEventArgs(MouseButtons.Left, 1, CInt(pt.X), CInt(pt.Y), 0))
+        Dim fg = f.fgSegmentProp
+        fg(Enumerable.Range(1, fg.Rows.Count - 1).First(Function(r) CStr(fg(r, 0)) = "Depth (ft)"), 1) = "7.5"
+        FileName = Path.Combine(TempFolder(), "saved.est")
+        f.msFileSave.PerformClick()
+        Dim est As String = FileName
+        f.Dispose()
+        f = OpenMain(est)
+        Assert.Equal(7.5, ThisProject.ProjectData.Segment(4).Depth)
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub NetworkMenuAppendsSegmentsToTheChosenBranch()
         Dim f = OpenNetworkTab()
         f.cboSegmentProp.SelectedIndex = f.cboSegmentProp.FindString("Branch 2.")

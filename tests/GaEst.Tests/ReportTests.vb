@@ -127,13 +127,20 @@ Public Class ReportTests
         Dim f As frmMain = Nothing
         Dim rf = RunModel(f)
         rf.TabMain.SelectedIndex = 1
-        rf.cboCategoryTable.SelectedIndex = rf.cboCategoryTable.Items.Count - 1
-        rf.btnVarNone.PerformClick()
-        For Each v In {"Width ft", "DO mg/L"}
-            rf.lstVariables.SetItemChecked(rf.lstVariables.Items.IndexOf(v), True)
+        For i = 1 To rf.lstVariables.Items.Count - 1
+            rf.lstVariables.SetItemChecked(i, {"Width ft", "DO mg/L"}.Contains(CStr(rf.lstVariables.Items(i))))
         Next
-        CallPrivate(rf, "FillTable")
+        ' Choosing the category saves the checks and builds the table.
+        rf.cboCategoryTable.SelectedIndex = rf.cboCategoryTable.Items.Count - 1
         Assert.Equal({"Seg." & vbLf & "No.", "Width" & vbLf & "ft", "DO" & vbLf & "mg/L"}, Enumerable.Range(0, rf.fgDetails.Cols.Count).Select(Function(c) CStr(rf.fgDetails(0, c))))
+        ' With no variable chosen, a combined report stops at the custom table instead of showing
+        ' the table before it again.
+        SaveSetting("GAEST", "CustomReportVars", "Width|ft", "False")
+        SaveSetting("GAEST", "CustomReportVars", "DO|mg/L", "False")
+        Using dc As New DialogCloser
+            ThisProject.BuildReport({clsProject.enumReports.DoSummaryRpt, clsProject.enumReports.Custom}, New MyFlexGrid, enumOutput.outputNone)
+            Assert.Contains("You must select", dc.AllTexts)
+        End Using
     End Sub
 
     ''' <summary>The pages of the print preview that the chart's Print... opens, printed again to images.</summary>

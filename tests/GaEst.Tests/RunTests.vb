@@ -15,9 +15,9 @@ Public Class RunTests
     End Sub
 
     ''' <summary>The main window on example.est, run once with F5; returns its results window.</summary>
-    Private Shared Function RunExample(ByRef f As frmMain) As frmReport
+    Private Shared Function RunExample() As frmReport
         CloseReports()
-        f = OpenMain(DataFile("example.est"))
+        Dim f = OpenMain(DataFile("example.est"))
         Using dc As New DialogCloser
             f.msModelRun.PerformClick()
             Assert.Empty(dc.Texts)
@@ -27,8 +27,7 @@ Public Class RunTests
 
     <Fact>
     Public Sub RunGivesConsistentProfileAndDOSummary()
-        Dim f As frmMain = Nothing
-        Dim r = RunExample(f)
+        Dim r = RunExample()
         With ThisProject.ProjectData
             For i = 1 To .NumSegments
                 With .Segment(i)
@@ -132,8 +131,7 @@ Public Class RunTests
 
     <Fact>
     Public Sub ResultsWindowTablesGraphsAndCalibration()
-        Dim f As frmMain = Nothing
-        Dim r = RunExample(f)
+        Dim r = RunExample()
         ' Graph Options: computed data off, section labels on
         Using dc As New DialogCloser(DialogResult.OK, Sub(d)
                                                           CType(d, frmGraphOptions).lstDisplay.SetItemChecked(0, False)
@@ -180,8 +178,7 @@ Public Class RunTests
 
     <Fact>
     Public Sub ChartMenusPrintTheChart()
-        Dim f As frmMain = Nothing
-        Dim r = RunExample(f)
+        Dim r = RunExample()
         Using dc As New DialogCloser
             ' the designer menu, then the one a graph tab puts on the chart; each opened as a
             ' right-click on the chart opens it (Mono sets the source control first)
@@ -198,8 +195,7 @@ Public Class RunTests
 
     <Fact>
     Public Sub SaveAsWritesNaturalDOFile()
-        Dim f As frmMain = Nothing
-        Dim r = RunExample(f)
+        Dim r = RunExample()
         Dim ndo = Path.Combine(TempFolder(), "natural.ndo")
         ' types the name in the save dialog and presses Save
         Using New DialogCloser(DialogResult.OK, Sub(d)
