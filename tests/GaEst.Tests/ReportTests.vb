@@ -21,19 +21,23 @@ Public Class ReportTests
     End Function
 
     ''' <summary>Runs a menu item; the options dialog of its type is set by Options, a save dialog gets FileName.</summary>
-    Private Shared Function Run(Item As ToolStripItem, FileName As String, Optional Options As Action(Of Form) = Nothing) As DialogCloser
-        Dim dc As New DialogCloser(DialogResult.OK, Sub(d)
-                                                        If d.GetType.Assembly Is GetType(frmPrint).Assembly Then
-                                                            Options(d)
-                                                        ElseIf d.Text = "Save As" Then
-                                                            SaveAs(d, FileName)
-                                                        End If
-                                                    End Sub)
-        Using dc
+    Private Shared Sub Run(Item As ToolStripItem, FileName As String, Optional Options As Action(Of Form) = Nothing)
+        Using New DialogCloser(DialogResult.OK, Sub(d)
+                                                    If d.GetType.Assembly Is GetType(frmPrint).Assembly Then
+                                                        Options(d)
+                                                    ElseIf d.Text = "Save As" Then
+                                                        SaveAs(d, FileName)
+                                                    End If
+                                                End Sub)
             Item.PerformClick()
         End Using
-        Return dc
-    End Function
+    End Sub
+
+    ''' <summary>Opens a control's context menu as a right click does (WM_CONTEXTMENU).</summary>
+    Private Shared Sub OpenContextMenu(c As Control)
+        Dim pt = c.PointToScreen(New Point(5, 5))
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {Message.Create(c.Handle, &H7B, c.Handle, New IntPtr(pt.Y << 16 Or pt.X))})
+    End Sub
 
     ''' <summary>The Report Options dialog, as the user fills it in and presses OK.</summary>
     Private Shared Sub SetReportOptions(f As frmMain, Output As String, Header As Boolean, Optional Heading3 As String = Nothing)
@@ -145,8 +149,7 @@ Public Class ReportTests
 
     ''' <summary>The pages of the print preview that the chart's Print... opens, printed again to images.</summary>
     Private Shared Function ChartPages(cht As C1.Win.Chart.FlexChart) As Bitmap
-        Dim pt = cht.PointToScreen(New Point(5, 5))
-        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cht, {Message.Create(cht.Handle, &H7B, cht.Handle, New IntPtr(pt.Y << 16 Or pt.X))})
+        OpenContextMenu(cht)
         Dim page As Bitmap = Nothing
         Using New DialogCloser(DialogResult.OK, Sub(d)
                                                     Dim pc As New Printing.PreviewPrintController
@@ -324,9 +327,7 @@ Public Class ReportTests
         f.fgSegments.Col = 2
         f.fgSegments.mnuFGShowGraph.PerformClick()
         Dim cht = f.fgSegments.Parent.Controls.OfType(Of C1.Win.Chart.FlexChart).Single(Function(c) c.Tag Is f.fgSegments)
-        ' The chart's context menu, opened as a right click opens it (WM_CONTEXTMENU).
-        Dim pt = cht.PointToScreen(New Point(5, 5))
-        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cht, {Message.Create(cht.Handle, &H7B, cht.Handle, New IntPtr(pt.Y << 16 Or pt.X))})
+        OpenContextMenu(cht)
         xlsx = Path.Combine(TempFolder, "grid.xlsx")
         Run(f.fgSegments.mnuChtExcel, xlsx)
         f.Close()
