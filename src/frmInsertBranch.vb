@@ -1,5 +1,10 @@
 Public Class frmInsertBranch
     ''' <summary>
+    ''' The segment to select when the list opens; the end of the model (9999) leaves the default.
+    ''' </summary>
+    Public DSSegment As Integer = clsProject.EOM
+
+    ''' <summary>
     ''' Lists where the new branch can discharge: the end of the model (9999) or a segment. Each
     ''' item starts with that number, which the caller reads with Val.
     ''' </summary>
@@ -12,6 +17,7 @@ Public Class frmInsertBranch
             Next
             ' The first branch ends the model; a later one joins a segment, the first by default.
             .SelectedIndex = IIf(ThisProject.ProjectData.NumBranches = 0, 0, Math.Min(1, .Items.Count - 1))
+            If DSSegment >= 1 And DSSegment <= ThisProject.ProjectData.NumSegments Then .SelectedIndex = DSSegment
         End With
     End Sub
 

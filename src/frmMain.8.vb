@@ -382,7 +382,9 @@ Partial Public Class frmMain
 
     Private Sub AddBranch(Optional ByVal DSSegment As Integer = 9999)
         Try
+            SaveForm()
             Dim oFrm As New frmInsertBranch
+            oFrm.DSSegment = DSSegment
             If oFrm.ShowDialog = DialogResult.OK Then
                 ' Val turns empty or non-numeric input into 0.
                 ThisProject.AddBranch(oFrm.txtBranchName.Text, Val(oFrm.lstSegment.SelectedItem), Val(oFrm.txtNumSegments.Text))
@@ -404,6 +406,7 @@ Partial Public Class frmMain
 
     Private Sub DeleteBranch(Optional ByVal ThisBranch As Integer = 0)
         Try
+            SaveForm()
             Dim oFrm As New frmDeleteBranch
             ' 0 means no preselection, and the dialog keeps its own default. Val of a blank or
             ' non-numeric cell also gives 0.
@@ -427,6 +430,7 @@ Partial Public Class frmMain
 
     Private Sub DeleteSegment(Optional ByVal ThisSegment As Integer = 0)
         Try
+            SaveForm()
             Dim oFrm As New frmDeleteSegment
             If ThisSegment <> 0 Then oFrm.ThisSegment = ThisSegment
             If oFrm.ShowDialog = DialogResult.OK Then
@@ -467,6 +471,7 @@ Partial Public Class frmMain
 
     Private Sub InsertSegment(ByVal r As Integer, Optional ByVal forceAfter As Boolean = False, Optional ByVal NumSegments As Integer = 1)
         Try
+            SaveForm()
             Dim oFrm As New frmInsertSegment
             oFrm.txtNumSegments.Text = NumSegments
             If forceAfter Then

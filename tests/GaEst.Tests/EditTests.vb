@@ -167,19 +167,22 @@ Public Class EditTests
     Public Sub BranchesAreAddedAndDeletedThroughTheirDialogs()
         Dim f = OpenMain(DataFile("edit2.est"))
         Dim closer As DialogCloser = Nothing
+        Dim offered As Object = Nothing
         closer = New DialogCloser(DialogResult.OK,
             Sub(frm)
                 If TypeOf frm Is frmInsertBranch Then
                     With CType(frm, frmInsertBranch)
                         .txtBranchName.Text = "Side Canal"
-                        .lstSegment.SelectedIndex = 3
+                        offered = .lstSegment.SelectedItem
                         .txtNumSegments.Text = "2"
                     End With
                 End If
                 closer.Answer = If(TypeOf frm Is frmInsertBranch OrElse TypeOf frm Is frmDeleteBranch, DialogResult.OK, DialogResult.Yes)
             End Sub)
         Using closer
-            CallPrivate(f, "AddBranch", 9999)
+            ' The segment the branch is added at is chosen in the dialog when it opens.
+            CallPrivate(f, "AddBranch", 3)
+            Assert.StartsWith("3 - ", CStr(offered))
             With ThisProject.ProjectData
                 Assert.Equal(3, .NumBranches)
                 Assert.Equal("Side Canal", .Branch(3).Name)
@@ -212,7 +215,10 @@ Public Class EditTests
                 closer.Answer = If(TypeOf frm Is frmInsertSegment OrElse TypeOf frm Is frmDeleteSegment, DialogResult.OK, DialogResult.Yes)
             End Sub)
         Using closer
+            ' An edit not yet saved is kept through the insertion's reload.
+            f.txtProjDesc1.Text = "Edited before inserting"
             CallPrivate(f, "InsertSegment", 2, False, 1)
+            Assert.Equal("Edited before inserting", ThisProject.ProjectData.Description(0))
             Assert.Equal("2 - Mid river", offered)
             Assert.Equal(6, ThisProject.ProjectData.NumSegments)
             Assert.Equal("Added reach", ThisProject.ProjectData.Segment(3).USSection.Name)
