@@ -461,10 +461,6 @@ Partial Friend Class clsProject
             StdFileName = ""
             StdModified = False
 
-            'Other project files list
-            NumOtherProjectFiles = 0
-            ReDim OtherProjectFiles(0)
-
         End Sub
 
         Friend Function Copy() As structProject

@@ -119,6 +119,9 @@ Partial Public Class frmMain
             FileName = ""
             NumProjects = 0
             Project = Nothing
+            ' The Other Project Files list belongs to the project file, not to each version.
+            NumOtherProjectFiles = 0
+            ReDim OtherProjectFiles(0)
             cboVersion.Items.Clear()
             Me.Text = "Georgia Estuary Editor"
             StatusBarPanelText.Text = "Select File|Open to open an existing project or Model|Create/Build to create a new one."

@@ -205,6 +205,14 @@ Partial Public Class frmMain
         If SaveIfModified() = False Then e.Cancel = True
     End Sub
 
+    ''' <summary>
+    ''' Mono validates every control when the window closes, Windows only the one being left; the
+    ''' grids' checks assume the latter.
+    ''' </summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     Private Sub frmMain_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closed
         SaveWindowPos("GAEST", Me)
         ' save mru list 

@@ -122,10 +122,10 @@ Public Class frmPrint
                     pdReport.Print()
                 End If
             Case enumOutput.outputFile
-                Dim sFile As String = AskFileName("Text Files (*.txt)|*.txt|All Files (*.*)|*.*", "TextFile")
+                Dim sFile As String = AskFileName("Text Files (*.txt)|*.txt|All Files (*.*)|*.*")
                 If sFile <> "" Then SaveText(sFile)
             Case enumOutput.outputExcel
-                Dim sFile As String = AskFileName("Excel Files (*.xlsx)|*.xlsx", "ExcelFile")
+                Dim sFile As String = AskFileName("Excel Files (*.xlsx)|*.xlsx")
                 If sFile <> "" Then SaveWorkbook(sFile)
         End Select
     End Sub
@@ -165,15 +165,13 @@ Public Class frmPrint
         Return If(cs Is Nothing, fgPrint.Font, cs.Font)
     End Function
 
-    ' The save dialog, starting from the last file of this kind; "" when cancelled.
-    Private Function AskFileName(ByVal Filter As String, ByVal Key As String) As String
+    ' The save dialog; "" when cancelled.
+    Private Function AskFileName(ByVal Filter As String) As String
         Dim dlg As New SaveFileDialog
         With dlg
             .Filter = Filter
             .AddExtension = True
-            .FileName = GetSetting("GAEST", "Output", Key, "")
             If .ShowDialog = DialogResult.OK AndAlso .FileName <> "" Then
-                SaveSetting("GAEST", "Output", Key, .FileName)
                 Return .FileName
             End If
         End With

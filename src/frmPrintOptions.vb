@@ -17,12 +17,7 @@ Public Class frmPrintOptions
         optThisTab.Text = "This &tab (" & TabName.Trim & "), all categories"
         ' Grid tabs start with the graphs included, graph tabs without.
         chkAllGraphs.Checked = IsGrid
-        ' The choice of the last output is offered again: 0 this grid, 1 this tab, 2 all tabs.
-        Select Case GetSetting("GAEST", "PrintOptions", "Scope", "1")
-            Case "0" : optThisGrid.Checked = True
-            Case "2" : optAllTabs.Checked = True
-            Case Else : optThisTab.Checked = True
-        End Select
+        optThisTab.Checked = True
         chkAllGraphs.Enabled = optAllTabs.Checked
     End Sub
 
@@ -32,7 +27,6 @@ Public Class frmPrintOptions
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         OutputTo = IIf(optPrint.Checked, enumOutput.outputPrint, IIf(optFile.Checked, enumOutput.outputFile, IIf(optExcel.Checked, enumOutput.outputExcel, enumOutput.outputPreview)))
-        SaveSetting("GAEST", "PrintOptions", "Scope", IIf(optThisGrid.Checked, "0", IIf(optAllTabs.Checked, "2", "1")))
     End Sub
 
     Private Sub btnPageSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPageSetup.Click
@@ -52,11 +46,9 @@ Public Class frmPrintOptions
                     .Filter = "Excel Files (*.xlsx)|*.xlsx"
                     .DefaultExt = "xlsx"
                     .AddExtension = True
-                    .FileName = GetSetting("GAEST", "Output", "ExcelFile", "")
                     If .ShowDialog = DialogResult.OK AndAlso .FileName <> "" Then
                         sFileName = .FileName
                         FixFilename(sFileName)
-                        SaveSetting("GAEST", "Output", "ExcelFile", sFileName)
                     End If
                 End With
             End If

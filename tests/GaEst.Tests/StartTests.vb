@@ -26,6 +26,14 @@ Public Class StartTests
             Assert.False(item.Enabled, item.Name)
         Next
         Assert.True(f.msFileOpen.Enabled)
+        ' Mono's close validates every control through ValidateChildren; with no project open that
+        ' must pass, and File > Exit closes the window.
+        Assert.True(f.ValidateChildren())
+        f.Show()
+        Using New DialogCloser(DialogResult.OK)
+            f.msFileExit.PerformClick()
+        End Using
+        Assert.True(f.IsDisposed)
     End Sub
 
 End Class

@@ -27,6 +27,10 @@ Friend Module TestSupport
     ''' opens a file named on the command line (ReadProject, the version box, LoadForm).
     ''' </summary>
     Friend Function OpenMain(Optional FilePath As String = Nothing) As frmMain
+        ' Windows start at their default size, whatever size an earlier test closed them at.
+        For Each Section As String In {"frmMain", "frmReport", "frmCalcGraph", "frmWizard", "PrintPreview"}
+            If GetSetting("GAEST", Section, "W") <> "" Then DeleteSetting("GAEST", Section)
+        Next
         Dim f As New frmMain
         ' The test host's own command line is not a model file: Initialize reports that, and the
         ' closer answers its message.
@@ -34,6 +38,9 @@ Friend Module TestSupport
             f.Initialize()
         End Using
         FileName = ""
+        ' Without a file the model globals are as the program starts them, whatever an earlier test
+        ' left.
+        If FilePath Is Nothing Then ThisProject = Nothing : Project = Nothing : NumProjects = 0
         If FilePath IsNot Nothing Then
             Dim selVer As Integer = 0
             If Not ReadProject(FilePath, False, False, selVer) Then Throw New IOException("ReadProject failed: " & FilePath)

@@ -20,6 +20,7 @@ Public Class ToolsTests
     <Fact>
     Public Sub CreateNewVersionIsSelectedAndEditedApart()
         Dim f = OpenMain(DataFile("example.est"))
+        NumOtherProjectFiles = 1 : OtherProjectFiles = {"", DataFile("example.est")}
         Using Closer(Sub(d)
                          Dim a = TryCast(d, frmAddScenario)
                          If a IsNot Nothing Then a.txtName.Text = "Copy A" : a.btnOK.PerformClick()
@@ -31,6 +32,8 @@ Public Class ToolsTests
         Assert.Same(Project(1), ThisProject)
         Assert.Equal("Copy A", ThisProject.ProjectData.Name)
         Assert.True(f.msVersionCompare.Enabled)
+        ' The project's Other Project Files list is kept.
+        Assert.Equal(1, NumOtherProjectFiles)
         ThisProject.ProjectData.Segment(3).Trib.Flow.LandUsePct(2) = 40
         Assert.Equal(100.0, Project(0).ProjectData.Segment(3).Trib.Flow.LandUsePct(2))
     End Sub
@@ -64,6 +67,20 @@ Public Class ToolsTests
         Assert.True(ReadProject(path, False, False, 0))
         Assert.Equal({"C", "B"}, Project.Take(NumProjects).Select(Function(p) p.ProjectData.Name))
         Assert.False(Project(0).ProjectData.SODFlag)
+    End Sub
+
+    <Fact>
+    Public Sub RemovingAllButOneVersionShowsTheOneLeft()
+        Dim f = OpenMain(DataFile("tools_versions.est"))
+        Using Closer(Sub(d)
+                         Dim v = TryCast(d, frmVersions)
+                         If v IsNot Nothing Then v.lstVersions.SetSelected(0, True) : v.lstVersions.SetSelected(2, True)
+                     End Sub)
+            f.msVersionRemove.PerformClick()
+        End Using
+        Assert.Equal(1, NumProjects)
+        Assert.Same(Project(0), ThisProject)
+        Assert.Equal("B", f.txtProjName.Text)
     End Sub
 
     <Fact>
