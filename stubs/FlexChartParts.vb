@@ -75,15 +75,10 @@ Namespace C1.Win.Chart
             End Set
         End Property
 
-        ' The limits in use: Min/Max when set, else the data's range widened to whole ticks.
+        ' The lower limit in use: Min when set, else the data's range widened to whole ticks.
         Public ReadOnly Property ActualMin As Double
             Get
                 Return Limits()(0)
-            End Get
-        End Property
-        Public ReadOnly Property ActualMax As Double
-            Get
-                Return Limits()(1)
             End Get
         End Property
 
