@@ -780,15 +780,8 @@ Public Class MyFlexGrid
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub pd_PrintChart(ByVal sender As System.Object, ByVal ev As PrintPageEventArgs)
         ' Print the chart scaled to fit on the page.
-        ' Mono's printer graphics draw text larger than they measure it and drop text far from the
-        ' origin, so the page is drawn on a picture (200 dots per inch, units of 1/100 inch as on
-        ' the printer) that is then printed.
-        Dim PageGraphics As Graphics = ev.Graphics
-        Dim bmp As New Bitmap(ev.PageBounds.Width * 2, ev.PageBounds.Height * 2)
-        bmp.SetResolution(100, 100)
-        ev = New PrintPageEventArgs(Graphics.FromImage(bmp), ev.MarginBounds, ev.PageBounds, ev.PageSettings)
-        ev.Graphics.Clear(Color.White)
-        ev.Graphics.ScaleTransform(2, 2)
+        Dim PageEv As PrintPageEventArgs = ev, bmp As Bitmap = Nothing
+        ev = PagePicture(PageEv, bmp)
         Dim PrintBounds As Rectangle
         Dim r As Rectangle = ev.MarginBounds
 
@@ -830,10 +823,8 @@ Public Class MyFlexGrid
         cht.PlotStyle.LinePattern = C1.Chart.LinePatternEnum.DashDotDot
         cht.DrawChart(ev.Graphics, PrintBounds.Location, PrintBounds.Size)
         cht.PlotStyle.LinePattern = svPatt
-        ev.Graphics.Dispose()
-        PageGraphics.DrawImage(bmp, ev.PageBounds)
-        bmp.Dispose()
         ev.HasMorePages = False
+        PrintPagePicture(PageEv, ev, bmp)
     End Sub
 
     Private Sub ContextMenuFG_Popup(sender As Object, e As EventArgs) Handles ContextMenuFG.Opening

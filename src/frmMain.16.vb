@@ -181,6 +181,8 @@ Partial Public Class frmMain
     ''' header and footer as the printed charts.
     ''' </summary>
     Private Sub pd_PrintNetwork(sender As Object, ev As PrintPageEventArgs)
+        Dim PageEv As PrintPageEventArgs = ev, bmp As Bitmap = Nothing
+        ev = PagePicture(PageEv, bmp)
         Dim r As Rectangle = ev.MarginBounds
         Dim img As Image = picNetwork.Image
         Dim Ratio As Double = Math.Min(r.Width / img.Width, r.Height / img.Height)
@@ -198,6 +200,7 @@ Partial Public Class frmMain
         End Using
         ev.Graphics.DrawImage(img, r.Left, r.Top, CInt(img.Width * Ratio), CInt(img.Height * Ratio))
         ev.HasMorePages = False
+        PrintPagePicture(PageEv, ev, bmp)
     End Sub
 #End Region
 

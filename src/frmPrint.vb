@@ -287,22 +287,14 @@ Public Class frmPrint
         If Page.Count > 0 OrElse Pages.Count = 0 Then Pages.Add(Page)
     End Sub
 
-    ' Mono's printer graphics draw text larger than they measure it and drop text laid out away
-    ' from the origin, so each page is drawn on a picture of 200 dots per inch (in units of 1/100
-    ' inch, as on the printer) and printed as that picture.
+    ' Each page is printed as a picture (modCommon.PagePicture).
     Private Sub pdReport_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs) Handles pdReport.PrintPage
-        Using bmp As New Bitmap(ev.PageBounds.Width * 2, ev.PageBounds.Height * 2)
-            bmp.SetResolution(100, 100)
-            Using g As Graphics = Graphics.FromImage(bmp)
-                g.Clear(Color.White)
-                g.ScaleTransform(2, 2)
-                g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
-                DrawPage(g, ev.MarginBounds)
-            End Using
-            ev.Graphics.DrawImage(bmp, ev.PageBounds)
-        End Using
+        Dim bmp As Bitmap = Nothing
+        Dim Drawn As PrintPageEventArgs = PagePicture(ev, bmp)
+        DrawPage(Drawn.Graphics, ev.MarginBounds)
         PageNum += 1
-        ev.HasMorePages = PageNum < Pages.Count
+        Drawn.HasMorePages = PageNum < Pages.Count
+        PrintPagePicture(ev, Drawn, bmp)
     End Sub
 
     Private Sub DrawPage(ByVal g As Graphics, ByVal b As Rectangle)

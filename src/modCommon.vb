@@ -442,17 +442,33 @@ Module modCommon
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's printer graphics draw text larger than they measure it and drop text far from the
+    ''' origin, so a page is drawn on a picture (200 dots per inch, in units of 1/100 inch as on the
+    ''' printer) and printed as that picture: page printing draws on the event arguments this
+    ''' returns, then calls PrintPagePicture.
+    ''' </summary>
+    Friend Function PagePicture(Page As Drawing.Printing.PrintPageEventArgs, ByRef Picture As Bitmap) As Drawing.Printing.PrintPageEventArgs
+        Picture = New Bitmap(Page.PageBounds.Width * 2, Page.PageBounds.Height * 2)
+        Picture.SetResolution(100, 100)
+        Dim g As Graphics = Graphics.FromImage(Picture)
+        g.Clear(Color.White)
+        g.ScaleTransform(2, 2)
+        g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
+        Return New Drawing.Printing.PrintPageEventArgs(g, Page.MarginBounds, Page.PageBounds, Page.PageSettings)
+    End Function
+
+    Friend Sub PrintPagePicture(Page As Drawing.Printing.PrintPageEventArgs, Drawn As Drawing.Printing.PrintPageEventArgs, Picture As Bitmap)
+        Drawn.Graphics.Dispose()
+        Page.Graphics.DrawImage(Picture, Page.PageBounds)
+        Picture.Dispose()
+        Page.HasMorePages = Drawn.HasMorePages
+    End Sub
+
     Private Sub pd_PrintChart(sender As Object, ev As Drawing.Printing.PrintPageEventArgs)
 
-        ' Mono's printer graphics draw text larger than they measure it and drop text far from the
-        ' origin, so the page is drawn on a picture (200 dots per inch, units of 1/100 inch as on
-        ' the printer) that is then printed.
-        Dim PageGraphics As Graphics = ev.Graphics
-        Dim bmp As New Bitmap(ev.PageBounds.Width * 2, ev.PageBounds.Height * 2)
-        bmp.SetResolution(100, 100)
-        ev = New Drawing.Printing.PrintPageEventArgs(Graphics.FromImage(bmp), ev.MarginBounds, ev.PageBounds, ev.PageSettings)
-        ev.Graphics.Clear(Color.White)
-        ev.Graphics.ScaleTransform(2, 2)
+        Dim PageEv As Drawing.Printing.PrintPageEventArgs = ev, bmp As Bitmap = Nothing
+        ev = PagePicture(PageEv, bmp)
         Dim MarginBounds As Rectangle = ev.MarginBounds
 
         'Replace the Margin Bounds rectangle with one having a width:height ratio matching that of the Transect 
@@ -501,12 +517,10 @@ Module modCommon
         cht.DrawChart(ev.Graphics, DrawRect.Location, DrawRect.Size)
 
         cht.PlotStyle.LinePattern = Flag
-        ev.Graphics.Dispose()
-        PageGraphics.DrawImage(bmp, ev.PageBounds)
-        bmp.Dispose()
 
         ' Always a single page, matching the "Page 1 of 1" footer.
         ev.HasMorePages = False
+        PrintPagePicture(PageEv, ev, bmp)
     End Sub
 
     <DebuggerStepThrough()>
