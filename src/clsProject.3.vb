@@ -108,8 +108,11 @@ Partial Friend Class clsProject
                         End With
                     Next Count
                     Dim Index As Integer
-                    For Index = 1 To .NumWTFs
-                        With .WTF(Index)
+                    ' The layout always holds three WTF blocks: the model's own, then empty ones.
+                    Dim EmptyWTF As structWTF
+                    EmptyWTF.Initialize(.NumSegments)
+                    For Index = 1 To 3
+                        With If(Index <= .NumWTFs, .WTF(Index), EmptyWTF)
                             WriteLine(fil, "")
                             WriteLine(fil, "WTF #" & Index & " Data:")
                             WriteLine(fil, "Name =", .Name)
@@ -292,8 +295,11 @@ Partial Friend Class clsProject
                     Next Counter
 
                     Dim Index As Integer
-                    For Index = 1 To .NumWTFs
-                        With .WTF(Index)
+                    ' The layout always holds three WTF blocks: the model's own, then empty ones.
+                    Dim EmptyWTF As structWTF
+                    EmptyWTF.Initialize(.NumSegments)
+                    For Index = 1 To 3
+                        With If(Index <= .NumWTFs, .WTF(Index), EmptyWTF)
                             WriteLine(fil, "")
                             WriteLine(fil, "WTF #" & Index & " Data:")
                             WriteLine(fil, "Name =", .Name.Replace(ControlChars.Quote, "''"))

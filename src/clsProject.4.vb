@@ -20,7 +20,8 @@ Partial Friend Class clsProject
 
         'Read project data
         With ProjectData
-            If Not ReadHeader(ProjectData, nfile, DistanceFromUS, False) Then
+            ' The file's own name, date and counts go into a header of its own, not the model's.
+            If Not ReadHeader(New structProject, nfile, DistanceFromUS, False) Then
                 FileClose(nfile)
                 Return False
             End If
@@ -144,7 +145,8 @@ Partial Friend Class clsProject
 
         'Read project data
         With ProjectData
-            If Not ReadHeader(ProjectData, nfile, DistanceFromUS, False) Then
+            ' The file's own name, date and counts go into a header of its own, not the model's.
+            If Not ReadHeader(New structProject, nfile, DistanceFromUS, False) Then
                 FileClose(nfile)
                 Return False
             End If
@@ -338,12 +340,12 @@ Partial Friend Class clsProject
 
             Next
 
-            ' One inch of screen, g.DpiX pixels, converted to user units gives the miles per inch
-            ' shown. The label is placed at ymax + 50, the same margin that was added to the
-            ' bitmap height.
+            ' One inch of screen, g.DpiX pixels, converted to a distance in user units (feet) gives
+            ' the miles per inch shown. The label is placed at ymax + 50, the same margin that was
+            ' added to the bitmap height.
             With ScaledPicture
                 'Draw scale description
-                DrawText(g, "Horizontal Scale: 1""=" & Math.Round(.ScaleX(1 * g.DpiX, clsScaledPicture.ScaleUnits.PixelsToUser), 2) & " mi", 0, CInt(.ScaleY(ymax + 50, clsScaledPicture.ScaleUnits.UserToPixels)), 0.0#, StringAlignment.Near, StringAlignment.Far, Nothing, Nothing)
+                DrawText(g, "Horizontal Scale: 1""=" & Math.Round(.ScaleDistX(1 * g.DpiX, clsScaledPicture.ScaleUnits.PixelsToUser) / 5280, 2) & " mi", 0, CInt(.ScaleY(ymax + 50, clsScaledPicture.ScaleUnits.UserToPixels)), 0.0#, StringAlignment.Near, StringAlignment.Far, Nothing, Nothing)
 
             End With
 

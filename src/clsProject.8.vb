@@ -192,16 +192,15 @@ Partial Friend Class clsProject
                                                IIf(.ChlorideFlag, "~Chloride|mg/L", "") &
                                                IIf(.ToxicFlag, "~TNH3|mg/L", "") &
                                                IIf(.Substance.Flag, "~" & .Substance.Name & "|mg/L", ""))
-                            For i = 1 To .NumBranches
-                                With .Branch(i).USBoundary
-                                    tempfg.AddRow(i & "~" & "Downstream Boundary" & .CBOD.ToString("~0.00") &
-                                                  IIf(ProjectData.CBOD2Flag, .CBOD2.ToString("~0.00"), "") &
-                                                  .NBOD.ToString("~0.00") & .DODef.ToString("~0.00") & .Salinity.ToString("~0.00") &
-                                                  IIf(ProjectData.ChlorideFlag, .Chloride.ToString("~0.00"), "") &
-                                                  IIf(ProjectData.ToxicFlag, .NH3.ToString("~0.00"), "") &
-                                                  IIf(ProjectData.Substance.Flag, .Substance.ToString("~0.000e00"), ""))
-                                End With
-                            Next i
+                            ' One row: the model's own downstream boundary.
+                            With .DSBoundary
+                                tempfg.AddRow("~" & "Downstream Boundary" & .CBOD.ToString("~0.00") &
+                                              IIf(ProjectData.CBOD2Flag, .CBOD2.ToString("~0.00"), "") &
+                                              .NBOD.ToString("~0.00") & .DODef.ToString("~0.00") & .Salinity.ToString("~0.00") &
+                                              IIf(ProjectData.ChlorideFlag, .Chloride.ToString("~0.00"), "") &
+                                              IIf(ProjectData.ToxicFlag, .NH3.ToString("~0.00"), "") &
+                                              IIf(ProjectData.Substance.Flag, .Substance.ToString("~0.000e00"), ""))
+                            End With
                             frmPrint.AddGridContents("Downstream Model Boundary Water Quality", tempfg, 0, True)
 
                         Case enumReports.GeometryInput

@@ -187,7 +187,7 @@ Partial Friend Class clsProject
           Case enumReportVars.SegmentNum, enumReportVars.DSSeg_or_Bndry
             strValue = String.Format("{0}", Val(strValue))
           Case enumReportVars.Length, enumReportVars.Volume, enumReportVars.Chloride, enumReportVars.Salinity,
-           enumReportVars.SOD, enumReportVars.DoStd, enumReportVars.DoStdNatural, enumReportVars.CCC, enumReportVars.CMC, enumReportVars.NH3Violation, enumReportVars.Width 'No decimals
+           enumReportVars.DoStd, enumReportVars.DoStdNatural, enumReportVars.CCC, enumReportVars.CMC, enumReportVars.NH3Violation, enumReportVars.Width 'No decimals
             strValue = String.Format("{0:0}", Val(strValue))
           Case enumReportVars.Temp, enumReportVars.TempInput, enumReportVars.DoPctSat, enumReportVars.SalinityPPT, enumReportVars.Vks 'One decimal
             strValue = String.Format("{0:0.0}", Val(strValue))

@@ -137,7 +137,7 @@ Public Class clsUpdates
                         End If
                     Else
                         If MessageBox.Show($"Unable to download new setup file from Update Location specified in program preferences ({UpdateLocation}); do you want to download and install the updates manually?", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
-                            Diagnostics.Process.Start(_WebsiteURL)
+                            StartProcess(_WebsiteURL)
                         End If
                     End If
                 End If
@@ -159,7 +159,7 @@ Public Class clsUpdates
                         Case DialogResult.Cancel
                             SaveSetting("GAEST", "IgnoreUpgrade", NewMajorVersion.ToString(2), "true")
                         Case DialogResult.Yes
-                            Diagnostics.Process.Start(_WebsiteURL)
+                            StartProcess(_WebsiteURL)
                         Case Else
                     End Select
                 End If
@@ -168,7 +168,7 @@ Public Class clsUpdates
             Return False
         Catch ex As Exception
             If MessageBox.Show($"Unable to download new setup file from Update Location specified in program preferences ({UpdateLocation}); do you want to download and install the updates manually?{vbCr}{vbCr}(The detailed error message was: {ex.Message}){vbCr}{vbCr}If this message reoccurs, you can disable automatic checking for updates under program preferences.", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
-                Diagnostics.Process.Start(_WebsiteURL)
+                StartProcess(_WebsiteURL)
             End If
         Finally
             RaiseEvent ProgressComplete()

@@ -311,6 +311,12 @@ Partial Public Class frmMain
         OtherFilesCommand("Open")
     End Sub
 
+    Private Sub lvFileList_MouseDown(sender As Object, e As MouseEventArgs) Handles lvFileList.MouseDown
+        ' Under Mono a click selects an item without focusing the list, so the Delete key would not
+        ' reach it.
+        lvFileList.Focus()
+    End Sub
+
     Private Sub lvFileList_KeyUp(sender As Object, e As KeyEventArgs) Handles lvFileList.KeyUp
         If e.KeyCode = Keys.Delete Then OtherFilesCommand("Remove")
     End Sub
