@@ -11,10 +11,10 @@ Public Class frmDensify
         ' dialog stays open.
         If optSegmentNumberMultiplier.Checked And Val(txtMultiplier.Text) < 1 Then
             MessageBox.Show("Please enter a multiplier of 1 or more.", "Enhance Model Grid", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            DialogResult = DialogResult.None
         ElseIf optMinLength.Checked And Val(txtMinLength.Text) <= 0 Then
             MessageBox.Show("Please enter a length greater than 0.", "Enhance Model Grid", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            DialogResult = DialogResult.None
+        Else
+            DialogResult = DialogResult.OK
         End If
     End Sub
 End Class
