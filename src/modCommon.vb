@@ -593,11 +593,13 @@ Module modCommon
             Dim Proc As New ProcessStartInfo(filename, Arguments)
             Proc.UseShellExecute = True
             Process.Start(Proc)
-        Catch ex As Exception When Environment.OSVersion.Platform = PlatformID.Unix AndAlso (IO.File.Exists(filename.Trim(Chr(34))) Or filename Like "*://*")
-            ' Mono's shell execute does not reach the desktop's opener on Linux, so the web page or
-            ' document goes to xdg-open directly, a path in Unix form and without its quotes.
-            If Not filename Like "*://*" Then filename = IO.Path.GetFullPath(filename.Trim(Chr(34))).Replace("\", "/")
-            Process.Start(New ProcessStartInfo("xdg-open", Chr(34) & filename & Chr(34)) With {.UseShellExecute = False})
+        Catch ex As Exception When Environment.OSVersion.Platform = PlatformID.Unix AndAlso (IO.File.Exists(filename.Trim(Chr(34))) Or filename Like "*://*" Or filename Like "www.*")
+            ' Mono's shell execute does not reach the desktop's opener on Linux, so xdg-open gets the
+            ' document as a Unix path without its quotes, or the web page as an address (a bare
+            ' "www." name as http, as Windows reads it).
+            Dim Target As String = IIf(filename Like "www.*", "http://" & filename, filename)
+            If IO.File.Exists(filename.Trim(Chr(34))) Then Target = IO.Path.GetFullPath(filename.Trim(Chr(34))).Replace("\", "/")
+            Process.Start(New ProcessStartInfo("xdg-open", Chr(34) & Target & Chr(34)) With {.UseShellExecute = False})
         Catch ex As Exception
             Throw New Exception(String.Format("Unable to find this document ({0}) or possibly run the program associated with it. For example, to view a PDF document, you must have Adobe Acrobat Reader installed (or a similar program).", filename))
         End Try
