@@ -98,9 +98,9 @@ Public Class clsExcel
         Dim fnt As Font = Chart.Font
         Try
             Chart.Font = New Font(fnt.FontFamily, CSng(fnt.SizeInPoints * FontScale), fnt.Style, GraphicsUnit.Point)
-            Using g As Graphics = Graphics.FromImage(bmp)
-                Chart.DrawChart(g, bmp.Size)
-            End Using
+            Dim g As Graphics = Graphics.FromImage(bmp)
+            Chart.DrawChart(g, bmp.Size)
+            g.Dispose()
         Finally
             Chart.Font = fnt
         End Try

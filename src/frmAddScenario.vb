@@ -12,10 +12,6 @@ Public Class frmAddScenario
         txtName.Text = "Copy of " & Project(lstVersions.SelectedIndex).ProjectData.Name
     End Sub
 
-    Private Sub lstVersions_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstVersions.DoubleClick
-        btnOK.PerformClick()
-    End Sub
-
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         ' The copy is appended as the last version; the caller lists and selects it.
         NumProjects += 1

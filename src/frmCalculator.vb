@@ -38,7 +38,9 @@ Public Class frmCalculator
         btnGraphBOD.Enabled = True
     End Sub
 
-    ''' <summary>The Lu that fits the data best for rate k: Sum(BOD f) / Sum(f²), f = 1 - e^(-k t).</summary>
+    ''' <summary>
+    ''' The Lu that fits the data best for rate k: Sum(BOD f) / Sum(f²), f = 1 - e^(-k t).
+    ''' </summary>
     Private Function UltimateBOD(k As Double) As Double
         Dim bf, ff As Double
         For i As Integer = 0 To Days.Count - 1
@@ -62,7 +64,7 @@ Public Class frmCalculator
             Measured.Add(New clsChartData(Days(i), BODs(i), i + 1))
         Next
         For i As Integer = 0 To 50
-            Dim t As Double = Days.Max * i / 50
+            Dim t As Double = Max(Days.ToArray) * i / 50
             Fitted.Add(New clsChartData(t, Lu * (1 - Math.Exp(-K * t)), 0))
         Next
         ShowGraph("LtBod Calculator Graph", String.Format("Lu = {0:0.00} mg/L, k = {1:0.0000} /day", Lu, K), "Day", "BOD, mg/L", False,
@@ -80,7 +82,7 @@ Public Class frmCalculator
             If .ShowDialog(Me) <> DialogResult.OK Then Exit Sub
             UseChloride = .optComputedChloride.Checked Or .optCalibrationChloride.Checked
             Calibration = .optCalibrationSalinity.Checked Or .optCalibrationChloride.Checked
-            DataName = .grpPopulateGraphWithTheseData.Controls.OfType(Of RadioButton).First(Function(o) o.Checked).Text.Replace("&", "")
+            DataName = IIf(Calibration, "Calibration ", "Computed ") & IIf(UseChloride, "Chloride", "Salinity")
         End With
         ' River miles, flows, Alpha and Beta as a run makes them
         If Not ThisProject.CalcProcess(False) Then Exit Sub
@@ -170,7 +172,9 @@ Public Class frmCalculator
         frm.ShowDialog(Me)
     End Sub
 
-    ''' <summary>Points with a marker, or a line when Marker is None.</summary>
+    ''' <summary>
+    ''' Points with a marker, or a line when Marker is None.
+    ''' </summary>
     Private Function MakeSeries(Name As String, Data As List(Of clsChartData), Marker As C1.Chart.SymbolMarker) As C1.Win.Chart.Series
         Dim s As New C1.Win.Chart.Series
         s.Name = Name : s.DataSource = Data : s.BindingX = "X" : s.Binding = "Y" : s.SymbolMarker = Marker

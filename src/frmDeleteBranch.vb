@@ -19,8 +19,4 @@ Public Class frmDeleteBranch
     Private Sub lstBranch_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstBranch.SelectedIndexChanged
         ThisBranch = lstBranch.SelectedIndex + 1
     End Sub
-
-    Private Sub lstBranch_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstBranch.DoubleClick
-        btnOK.PerformClick()
-    End Sub
 End Class

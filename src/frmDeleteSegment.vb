@@ -19,8 +19,4 @@ Public Class frmDeleteSegment
     Private Sub lstSegment_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstSegment.SelectedIndexChanged
         ThisSegment = lstSegment.SelectedIndex + 1
     End Sub
-
-    Private Sub lstSegment_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstSegment.DoubleClick
-        btnOK.PerformClick()
-    End Sub
 End Class

@@ -20,8 +20,4 @@ Public Class frmInsertBranch
             If DSSegment >= 1 And DSSegment <= ThisProject.ProjectData.NumSegments Then .SelectedIndex = DSSegment
         End With
     End Sub
-
-    Private Sub lstSegment_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstSegment.DoubleClick
-        btnOK.PerformClick()
-    End Sub
 End Class

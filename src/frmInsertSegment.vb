@@ -13,8 +13,4 @@ Public Class frmInsertSegment
             If InsSegment >= 1 And InsSegment <= .NumSegments Then lstSegment.SelectedIndex = InsSegment - 1
         End With
     End Sub
-
-    Private Sub lstSegment_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstSegment.DoubleClick
-        btnOK.PerformClick()
-    End Sub
 End Class

@@ -244,29 +244,21 @@ Partial Public Class frmMain
         End With
     End Sub
 
-    ' Each category combo saves the category its grid still holds, then shows the new one.
-    Private Sub cboBoundaryCat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboBoundaryCat.SelectedIndexChanged
-        Static LastCat As Integer = -1
+    ' Each category combo saves the category its grid still holds (kept in its Tag), then shows
+    ' the new one.
+    Private Sub cboCat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboBoundaryCat.SelectedIndexChanged, cboSegmentCat.SelectedIndexChanged, cboTribCat.SelectedIndexChanged
         If ThisProject Is Nothing OrElse cboBranch.SelectedIndex = -1 Then Exit Sub
-        If LastCat <> -1 Then SaveBoundaryCat(cboBranch.SelectedIndex, LastCat)
-        LastCat = cboBoundaryCat.SelectedIndex
-        LoadBoundaryCat()
-    End Sub
-
-    Private Sub cboSegmentCat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSegmentCat.SelectedIndexChanged
-        Static LastCat As Integer = -1
-        If ThisProject Is Nothing OrElse cboBranch.SelectedIndex = -1 Then Exit Sub
-        If LastCat <> -1 Then SaveSegmentCat(cboBranch.SelectedIndex, LastCat)
-        LastCat = cboSegmentCat.SelectedIndex
-        LoadSegmentCat()
-    End Sub
-
-    Private Sub cboTribCat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTribCat.SelectedIndexChanged
-        Static LastCat As Integer = -1
-        If ThisProject Is Nothing OrElse cboBranch.SelectedIndex = -1 Then Exit Sub
-        If LastCat <> -1 Then SaveTribCat(cboBranch.SelectedIndex, LastCat)
-        LastCat = cboTribCat.SelectedIndex
-        LoadTribCat()
+        With CType(sender, ComboBox)
+            If .Tag IsNot Nothing Then
+                If sender Is cboBoundaryCat Then SaveBoundaryCat(cboBranch.SelectedIndex, .Tag)
+                If sender Is cboSegmentCat Then SaveSegmentCat(cboBranch.SelectedIndex, .Tag)
+                If sender Is cboTribCat Then SaveTribCat(cboBranch.SelectedIndex, .Tag)
+            End If
+            .Tag = .SelectedIndex
+        End With
+        If sender Is cboBoundaryCat Then LoadBoundaryCat()
+        If sender Is cboSegmentCat Then LoadSegmentCat()
+        If sender Is cboTribCat Then LoadTribCat()
     End Sub
 
     ''' <summary>
@@ -367,28 +359,32 @@ Partial Public Class frmMain
     ''' of another version, which is what an .ndo file holds.
     ''' </summary>
     Private Sub btnImportStd_Click(sender As Object, e As EventArgs) Handles btnImportStd.Click
-        Dim oFrm As New frmImportDoStd
-        If oFrm.ShowDialog(Me) = DialogResult.OK Then
-            SaveForm()
-            With ThisProject.ProjectData
-                If oFrm.optImportFromDOStandardFile.Checked Then
-                    If ThisProject.ReadStdData(oFrm.txtFilename.Text) Then .DOStd.Notes = "Natural DO imported from " & oFrm.txtFilename.Text
-                Else
-                    For i As Integer = 0 To NumProjects - 1
-                        If Project(i).ProjectData.Name = oFrm.lstVersion.SelectedItem Then
-                            For s As Integer = 1 To Math.Min(.NumSegments, Project(i).ProjectData.NumSegments)
-                                .Segment(s).DoStd.MinDO = Project(i).ProjectData.Segment(s).DOx
-                            Next
-                            .DOStd.Notes = "Natural DO imported from model version " & Project(i).ProjectData.Name
-                            Exit For
-                        End If
-                    Next
-                End If
-                .Modified = True
-            End With
-            LoadForm()
-        End If
-        oFrm.Dispose()
+        Try
+            Dim oFrm As New frmImportDoStd
+            If oFrm.ShowDialog(Me) = DialogResult.OK Then
+                SaveForm()
+                With ThisProject.ProjectData
+                    If oFrm.optImportFromDOStandardFile.Checked Then
+                        If ThisProject.ReadStdData(oFrm.txtFilename.Text) Then .DOStd.Notes = "Natural DO imported from " & oFrm.txtFilename.Text
+                    Else
+                        For i As Integer = 0 To NumProjects - 1
+                            If Project(i).ProjectData.Name = oFrm.lstVersion.SelectedItem Then
+                                For s As Integer = 1 To Math.Min(.NumSegments, Project(i).ProjectData.NumSegments)
+                                    .Segment(s).DoStd.MinDO = Project(i).ProjectData.Segment(s).DOx
+                                Next
+                                .DOStd.Notes = "Natural DO imported from model version " & Project(i).ProjectData.Name
+                                Exit For
+                            End If
+                        Next
+                    End If
+                    .Modified = True
+                End With
+                LoadForm()
+            End If
+            oFrm.Dispose()
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
 End Class

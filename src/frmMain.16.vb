@@ -84,13 +84,13 @@ Partial Public Class frmMain
     Private Function NetworkItemAt(ByVal X As Integer, ByVal Y As Integer) As Integer
         Dim Prefix As String = ""
         With ThisProject.ProjectData
-            Using g As Graphics = picNetwork.CreateGraphics, BranchFont As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
-                For b As Integer = 1 To .NumBranches
-                    ' A branch name is drawn centred on Pt and just above it.
-                    Dim Size As SizeF = g.MeasureString(.Branch(b).Name, BranchFont)
-                    If Math.Abs(X - .Branch(b).Pt.X) < Size.Width / 2 And Y > .Branch(b).Pt.Y - Size.Height And Y < .Branch(b).Pt.Y Then Prefix = "Branch " & b & ".*"
-                Next
-            End Using
+            Dim g As Graphics = picNetwork.CreateGraphics, BranchFont As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
+            For b As Integer = 1 To .NumBranches
+                ' A branch name is drawn centred on Pt and just above it.
+                Dim Size As SizeF = g.MeasureString(.Branch(b).Name, BranchFont)
+                If Math.Abs(X - .Branch(b).Pt.X) < Size.Width / 2 And Y > .Branch(b).Pt.Y - Size.Height And Y < .Branch(b).Pt.Y Then Prefix = "Branch " & b & ".*"
+            Next
+            g.Dispose() : BranchFont.Dispose()
             For s As Integer = 1 To .NumSegments
                 If Math.Abs(X - .Segment(s).Pt.X) < 10 And Math.Abs(Y - .Segment(s).Pt.Y) < 20 Then Prefix = "Segment " & s & ".*"
             Next
@@ -133,28 +133,32 @@ Partial Public Class frmMain
     ''' dialogs keep their own defaults and segments are appended to the main stem.
     ''' </summary>
     Private Sub NetworkCommand(ByVal Txt As String)
-        Dim Branch As Integer = If(cboSegmentProp.Text Like "Branch*", Val(cboSegmentProp.Text.Substring(6)), 0)
-        Dim Segment As Integer = If(cboSegmentProp.Text Like "Segment*", Val(cboSegmentProp.Text.Substring(7)), 0)
-        If Segment <> 0 Then Branch = ThisProject.CalcBN(Segment)
-        ' Edits still in the grid are written back before the model changes and the form reloads.
-        SaveProperties(cboSegmentProp.SelectedIndex)
-        Select Case Txt
-            Case "Add Branch"
-                AddBranch(If(Segment = 0, clsProject.EOM, Segment))
-            Case "Delete Branch"
-                DeleteBranch(Branch)
-            Case "Append Segments"
-                InsertSegment(ThisProject.ProjectData.Branch(If(Branch = 0, 1, Branch)).DSSegment, True, 1)
-            Case "Insert Segment"
-                InsertSegment(If(Segment = 0, ThisProject.ProjectData.Branch(If(Branch = 0, 1, Branch)).USSegment, Segment))
-            Case "Delete Segment"
-                DeleteSegment(Segment)
-            Case "Copy", "Copy Diagram to Clipboard"
-                If picNetwork.Image IsNot Nothing Then Clipboard.SetImage(picNetwork.Image)
-            Case "Print"
-                PrintNetwork(True)
-        End Select
-        DrawNetwork()
+        Try
+            Dim Branch As Integer = If(cboSegmentProp.Text Like "Branch*", Val(cboSegmentProp.Text.Substring(6)), 0)
+            Dim Segment As Integer = If(cboSegmentProp.Text Like "Segment*", Val(cboSegmentProp.Text.Substring(7)), 0)
+            If Segment <> 0 Then Branch = ThisProject.CalcBN(Segment)
+            ' Edits still in the grid are written back before the model changes and the form reloads.
+            SaveProperties(cboSegmentProp.SelectedIndex)
+            Select Case Txt
+                Case "Add Branch"
+                    AddBranch(If(Segment = 0, clsProject.EOM, Segment))
+                Case "Delete Branch"
+                    DeleteBranch(Branch)
+                Case "Append Segments"
+                    InsertSegment(ThisProject.ProjectData.Branch(If(Branch = 0, 1, Branch)).DSSegment, True, 1)
+                Case "Insert Segment"
+                    InsertSegment(If(Segment = 0, ThisProject.ProjectData.Branch(If(Branch = 0, 1, Branch)).USSegment, Segment))
+                Case "Delete Segment"
+                    DeleteSegment(Segment)
+                Case "Copy", "Copy Diagram to Clipboard"
+                    If picNetwork.Image IsNot Nothing Then Clipboard.SetImage(picNetwork.Image)
+                Case "Print"
+                    PrintNetwork(True)
+            End Select
+            DrawNetwork()
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
     Private Sub PrintNetwork(ByVal ShowPreview As Boolean)
@@ -186,18 +190,18 @@ Partial Public Class frmMain
         Dim r As Rectangle = ev.MarginBounds
         Dim img As Image = picNetwork.Image
         Dim Ratio As Double = Math.Min(r.Width / img.Width, r.Height / img.Height)
-        Using fnt As New Font("Arial", 8, FontStyle.Regular, GraphicsUnit.Point)
-            Dim Txt As String = FileName
-            Dim Size As SizeF = ev.Graphics.MeasureString(Txt, fnt)
-            ev.Graphics.DrawString(Txt, fnt, Brushes.Black, r.Left, r.Top - Size.Height)
-            Txt = ThisProject.ProjectData.Name
-            Size = ev.Graphics.MeasureString(Txt, fnt)
-            ev.Graphics.DrawString(Txt, fnt, Brushes.Black, r.Right - Size.Width, r.Top - Size.Height)
-            ev.Graphics.DrawString(CStr(Date.Now), fnt, Brushes.Black, r.Left, r.Bottom)
-            Txt = "Page 1 of 1"
-            Size = ev.Graphics.MeasureString(Txt, fnt)
-            ev.Graphics.DrawString(Txt, fnt, Brushes.Black, r.Right - Size.Width, r.Bottom)
-        End Using
+        Dim fnt As New Font("Arial", 8, FontStyle.Regular, GraphicsUnit.Point)
+        Dim Txt As String = FileName
+        Dim Size As SizeF = ev.Graphics.MeasureString(Txt, fnt)
+        ev.Graphics.DrawString(Txt, fnt, Brushes.Black, r.Left, r.Top - Size.Height)
+        Txt = ThisProject.ProjectData.Name
+        Size = ev.Graphics.MeasureString(Txt, fnt)
+        ev.Graphics.DrawString(Txt, fnt, Brushes.Black, r.Right - Size.Width, r.Top - Size.Height)
+        ev.Graphics.DrawString(CStr(Date.Now), fnt, Brushes.Black, r.Left, r.Bottom)
+        Txt = "Page 1 of 1"
+        Size = ev.Graphics.MeasureString(Txt, fnt)
+        ev.Graphics.DrawString(Txt, fnt, Brushes.Black, r.Right - Size.Width, r.Bottom)
+        fnt.Dispose()
         ev.Graphics.DrawImage(img, r.Left, r.Top, CInt(img.Width * Ratio), CInt(img.Height * Ratio))
         ev.HasMorePages = False
         PrintPagePicture(PageEv, ev, bmp)
@@ -326,9 +330,13 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub lvFileList_DragDrop(sender As Object, e As DragEventArgs) Handles lvFileList.DragDrop
-        For Each f As String In CType(e.Data.GetData(DataFormats.FileDrop), String())
-            AddProjectFile(f)
-        Next
+        Try
+            For Each f As String In CType(e.Data.GetData(DataFormats.FileDrop), String())
+                AddProjectFile(f)
+            Next
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
     ''' <summary>
@@ -336,39 +344,43 @@ Partial Public Class frmMain
     ''' on the selected files; removing a file only takes it off the list.
     ''' </summary>
     Private Sub OtherFilesCommand(ByVal Txt As String)
-        If Txt Like "Add*" Then
-            Dim dlg As New OpenFileDialog With {.Title = "Add Other Project Files", .Filter = "All Files (*.*)|*.*", .Multiselect = True}
-            If dlg.ShowDialog(Me) = DialogResult.OK Then
-                For Each f As String In dlg.FileNames
-                    AddProjectFile(f)
+        Try
+            If Txt Like "Add*" Then
+                Dim dlg As New OpenFileDialog With {.Title = "Add Other Project Files", .Filter = "All Files (*.*)|*.*", .Multiselect = True}
+                If dlg.ShowDialog(Me) = DialogResult.OK Then
+                    For Each f As String In dlg.FileNames
+                        AddProjectFile(f)
+                    Next
+                End If
+                dlg.Dispose()
+            ElseIf Txt Like "Remove*" Then
+                For Each Item As ListViewItem In lvFileList.SelectedItems.Cast(Of ListViewItem).ToList
+                    Dim i As Integer = Array.IndexOf(OtherProjectFiles, Item.Tag, 1, NumOtherProjectFiles)
+                    For r As Integer = i To NumOtherProjectFiles - 1
+                        OtherProjectFiles(r) = OtherProjectFiles(r + 1)
+                    Next
+                    NumOtherProjectFiles -= 1
+                    Item.Remove()
+                    ThisProject.ProjectData.Modified = True
                 Next
+            ElseIf Txt Like "Open*" Then
+                For Each Item As ListViewItem In lvFileList.SelectedItems
+                    Try
+                        StartProcess(Item.Tag)
+                    Catch ex As Exception
+                        ErrorMsg(ex.Message)
+                    End Try
+                Next
+            ElseIf Txt = "LgIcons" Then
+                lvFileList.View = View.LargeIcon
+            ElseIf Txt = "SmIcons" Then
+                lvFileList.View = View.SmallIcon
+            ElseIf Txt = "List" Then
+                lvFileList.View = View.List
             End If
-            dlg.Dispose()
-        ElseIf Txt Like "Remove*" Then
-            For Each Item As ListViewItem In lvFileList.SelectedItems.Cast(Of ListViewItem).ToList
-                Dim i As Integer = Array.IndexOf(OtherProjectFiles, Item.Tag, 1, NumOtherProjectFiles)
-                For r As Integer = i To NumOtherProjectFiles - 1
-                    OtherProjectFiles(r) = OtherProjectFiles(r + 1)
-                Next
-                NumOtherProjectFiles -= 1
-                Item.Remove()
-                ThisProject.ProjectData.Modified = True
-            Next
-        ElseIf Txt Like "Open*" Then
-            For Each Item As ListViewItem In lvFileList.SelectedItems
-                Try
-                    StartProcess(Item.Tag)
-                Catch ex As Exception
-                    ErrorMsg(ex.Message)
-                End Try
-            Next
-        ElseIf Txt = "LgIcons" Then
-            lvFileList.View = View.LargeIcon
-        ElseIf Txt = "SmIcons" Then
-            lvFileList.View = View.SmallIcon
-        ElseIf Txt = "List" Then
-            lvFileList.View = View.List
-        End If
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 #End Region
 

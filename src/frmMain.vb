@@ -17,6 +17,9 @@ Partial Public Class frmMain
     ''' until something sets it.
     ''' </summary>
     Dim SkipSave As Boolean
+    ''' <summary>
+    ''' Set from the errors form's suppress box; once True, later runs skip that form.
+    ''' </summary>
     Dim ae As Boolean
 
     ''' <summary>

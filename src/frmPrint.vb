@@ -96,9 +96,9 @@ Public Class frmPrint
     ''' </summary>
     Friend Sub AddImage(ByVal Chart As C1.Win.Chart.FlexChart, ByVal Title As String)
         Dim bmp As New Bitmap(Math.Max(400, Chart.Width), Math.Max(300, Chart.Height))
-        Using g As Graphics = Graphics.FromImage(bmp)
-            Chart.DrawChart(g, bmp.Size)
-        End Using
+        Dim g As Graphics = Graphics.FromImage(bmp)
+        Chart.DrawChart(g, bmp.Size)
+        g.Dispose()
         AddImage(bmp, Title)
     End Sub
 
@@ -107,27 +107,31 @@ Public Class frmPrint
     ''' settings), a tab-delimited text file or an Excel workbook chosen by the user.
     ''' </summary>
     Friend Overloads Sub Print(ByVal Dest As enumOutput)
-        Select Case Dest
-            Case enumOutput.outputPreview, enumOutput.outputPrint
-                pdReport.DefaultPageSettings = PageSettings
-                pdReport.PrinterSettings = PrinterSettings
-                If Dest = enumOutput.outputPreview Then
-                    Dim dlg As New MyPrintPreviewDialog
-                    dlg.Document = pdReport
-                    ' Page Setup in the preview closes it with Retry; it opens again on the new pages.
-                    Do While dlg.ShowDialog = DialogResult.Retry
-                    Loop
-                    dlg.Dispose()
-                Else
-                    pdReport.Print()
-                End If
-            Case enumOutput.outputFile
-                Dim sFile As String = AskFileName("Text Files (*.txt)|*.txt|All Files (*.*)|*.*")
-                If sFile <> "" Then SaveText(sFile)
-            Case enumOutput.outputExcel
-                Dim sFile As String = AskFileName("Excel Files (*.xlsx)|*.xlsx")
-                If sFile <> "" Then SaveWorkbook(sFile)
-        End Select
+        Try
+            Select Case Dest
+                Case enumOutput.outputPreview, enumOutput.outputPrint
+                    pdReport.DefaultPageSettings = PageSettings
+                    pdReport.PrinterSettings = PrinterSettings
+                    If Dest = enumOutput.outputPreview Then
+                        Dim dlg As New MyPrintPreviewDialog
+                        dlg.Document = pdReport
+                        ' Page Setup in the preview closes it with Retry; it opens again on the new pages.
+                        Do While dlg.ShowDialog = DialogResult.Retry
+                        Loop
+                        dlg.Dispose()
+                    Else
+                        pdReport.Print()
+                    End If
+                Case enumOutput.outputFile
+                    Dim sFile As String = AskFileName("Text Files (*.txt)|*.txt|All Files (*.*)|*.*")
+                    If sFile <> "" Then SaveText(sFile)
+                Case enumOutput.outputExcel
+                    Dim sFile As String = AskFileName("Excel Files (*.xlsx)|*.xlsx")
+                    If sFile <> "" Then SaveWorkbook(sFile)
+            End Select
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
     ' A new row with the cells from column ColShift; a cell starting with "_" is underlined.
@@ -182,16 +186,16 @@ Public Class frmPrint
     ''' One line per row, cells separated by tabs; a picture keeps only its title line.
     ''' </summary>
     Private Sub SaveText(ByVal FileName As String)
-        Using sw As New StreamWriter(FileName)
-            For r As Integer = 0 To fgPrint.Rows.Count - 1
-                If Images.ContainsKey(r) Then Continue For
-                Dim Cells As New List(Of String)
-                For c As Integer = 0 To fgPrint.Cols.Count - 1
-                    Cells.Add(CellText(r, c).Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " "))
-                Next
-                sw.WriteLine(String.Join(vbTab, Cells).TrimEnd(CChar(vbTab)))
+        Dim sw As New StreamWriter(FileName)
+        For r As Integer = 0 To fgPrint.Rows.Count - 1
+            If Images.ContainsKey(r) Then Continue For
+            Dim Cells As New List(Of String)
+            For c As Integer = 0 To fgPrint.Cols.Count - 1
+                Cells.Add(CellText(r, c).Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " "))
             Next
-        End Using
+            sw.WriteLine(String.Join(vbTab, Cells).TrimEnd(CChar(vbTab)))
+        Next
+        sw.Close()
     End Sub
 
     ''' <summary>
@@ -342,9 +346,9 @@ Public Class frmPrint
                             w = ColWidth(c)
                         End If
                         Dim f As Font = CellFont(r, c)
-                        Using sfnt As New Font(f.FontFamily, f.SizeInPoints * PageScale, f.Style, GraphicsUnit.Point)
-                            g.DrawString(txt, sfnt, Brushes.Black, New RectangleF(x + 2 * PageScale, y + 2 * PageScale, w * PageScale - 4 * PageScale, RowHeight(r)), sf)
-                        End Using
+                        Dim sfnt As New Font(f.FontFamily, f.SizeInPoints * PageScale, f.Style, GraphicsUnit.Point)
+                        g.DrawString(txt, sfnt, Brushes.Black, New RectangleF(x + 2 * PageScale, y + 2 * PageScale, w * PageScale - 4 * PageScale, RowHeight(r)), sf)
+                        sfnt.Dispose()
                         If cs Is fgPrint.Styles("Hdr") Then g.DrawLine(Pens.Gray, x, y + RowHeight(r) - 1, x + ColWidth(c) * PageScale, y + RowHeight(r) - 1)
                     End If
                     x += ColWidth(c) * PageScale
