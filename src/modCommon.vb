@@ -593,9 +593,11 @@ Module modCommon
             Dim Proc As New ProcessStartInfo(filename, Arguments)
             Proc.UseShellExecute = True
             Process.Start(Proc)
-        Catch ex As Exception When Environment.OSVersion.Platform = PlatformID.Unix AndAlso (IO.File.Exists(filename.Trim(Chr(34))) Or filename Like "*://*")
+        Catch ex As Exception When Environment.OSVersion.Platform = PlatformID.Unix AndAlso (IO.File.Exists(filename.Trim(Chr(34))) Or filename Like "*://*" Or filename Like "www.*")
             ' Mono's shell execute does not reach the desktop's opener on Linux, so the web page or
-            ' document goes to xdg-open directly, a path in Unix form and without its quotes.
+            ' document goes to xdg-open directly, a path in Unix form and without its quotes; an
+            ' address starting www. is a web page, as the Windows shell takes it.
+            If filename Like "www.*" Then filename = "http://" & filename
             If Not filename Like "*://*" Then filename = IO.Path.GetFullPath(filename.Trim(Chr(34))).Replace("\", "/")
             Process.Start(New ProcessStartInfo("xdg-open", Chr(34) & filename & Chr(34)) With {.UseShellExecute = False})
         Catch ex As Exception
