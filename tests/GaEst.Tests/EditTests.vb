@@ -29,23 +29,6 @@ Public Class EditTests
     End Function
 
     <Fact>
-    Public Sub DescriptionEditsSurviveAVersionSwitchASaveAndAReopen()
-        Dim f = OpenMain(DataFile("edit2.est"))
-        f.txtProjName.Text = "Renamed Estuary"
-        f.txtProjDesc3.Text = "Third line"
-        f.txtProjComments.Text = "Checked by hand."
-        SwitchVersion(f)
-        Assert.Equal("Renamed Estuary", PD.Name)
-        Assert.Equal("Third line", PD.Description(2))
-        Assert.Equal("Renamed Estuary", f.txtProjName.Text)
-        f = SaveAndReopen(f)
-        Assert.Equal("Renamed Estuary", f.txtProjName.Text)
-        Assert.Equal("Third line", f.txtProjDesc3.Text)
-        Assert.Equal("Checked by hand.", f.txtProjComments.Text)
-        f.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub AnEmptyModelNameIsRefusedAndANewNameGoesToTheVersionBox()
         Dim f = OpenMain(DataFile("edit2.est"))
         Dim e As New System.ComponentModel.CancelEventArgs
@@ -63,8 +46,11 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub SettingsEditsSurviveAVersionSwitchASaveAndAReopen()
+    Public Sub DescriptionAndSettingsEditsSurviveAVersionSwitchASaveAndAReopen()
         Dim f = OpenMain(DataFile("edit2.est"))
+        f.txtProjName.Text = "Renamed Estuary"
+        f.txtProjDesc3.Text = "Third line"
+        f.txtProjComments.Text = "Checked by hand."
         f.chkCBOD2.Checked = True
         f.chkSubst1.Checked = True
         f.txtSubst1Name.Text = "Dye"
@@ -80,7 +66,10 @@ Public Class EditTests
         f.fgScaleFactors(1, 1) = "1.25"
         f.fgBounds(1, 3) = 8.0
         SwitchVersion(f)
+        Assert.Equal("Renamed Estuary", f.txtProjName.Text)
         With PD()
+            Assert.Equal("Renamed Estuary", .Name)
+            Assert.Equal("Third line", .Description(2))
             Assert.True(.CBOD2Flag)
             Assert.Equal("Dye", .Substance.Name)
             Assert.Equal(clsProject.enumDOStd.doBySegment, .DOStd.DOStdType)
@@ -94,6 +83,9 @@ Public Class EditTests
             Assert.Equal(8.0, .Errors.Reaeration.UBound)
         End With
         f = SaveAndReopen(f)
+        Assert.Equal("Renamed Estuary", f.txtProjName.Text)
+        Assert.Equal("Third line", f.txtProjDesc3.Text)
+        Assert.Equal("Checked by hand.", f.txtProjComments.Text)
         Assert.True(f.optStdUser.Checked)
         Assert.True(f.optNH3Custom.Checked)
         Assert.Equal("0.3", f.txtCMC.Text)
@@ -290,6 +282,13 @@ Public Class EditTests
         f.Dispose()
     End Sub
 
+    ''' <summary>Types into the grid's cursor cell, each character as a keystroke reaches the grid (WM_CHAR).</summary>
+    Private Shared Sub TypeInto(fg As MyFlexGrid, Text As String)
+        For Each ch As Char In Text
+            CallPrivate(fg, "WndProc", Message.Create(fg.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero))
+        Next
+    End Sub
+
     <Fact>
     Public Sub ANonNumericEntryInANumericCellIsRefusedWithItsReason()
         Dim f = OpenMain(DataFile("edit2.est"))
@@ -298,7 +297,7 @@ Public Class EditTests
         f.TabBranch.SelectedIndex = 2
         Dim fg = f.fgSegments
         fg.Select(1, 5, True)
-        CallPrivate(fg, "StartEditing", "x1")
+        TypeInto(fg, "x1")
         Assert.False(fg.FinishEditing(False))
         Assert.Contains("must be a number", f.ErrorProvider.GetError(fg))
         fg.Editor.Text = "27"
@@ -309,19 +308,19 @@ Public Class EditTests
         f.TabMain.SelectedIndex = 1
         f.TabModel.SelectedIndex = 3
         f.fgScaleFactors.Select(2, 1, True)
-        CallPrivate(f.fgScaleFactors, "StartEditing", "abc")
+        TypeInto(f.fgScaleFactors, "abc")
         Assert.False(f.fgScaleFactors.FinishEditing(False))
         ' Names take any text.
         f.fgScaleFactors.FinishEditing(True)
         f.TabMain.SelectedIndex = 2
         f.TabBranch.SelectedIndex = 0
         f.fgGeneral.Select(1, 1, True)
-        CallPrivate(f.fgGeneral, "StartEditing", "Main Stem 2")
+        TypeInto(f.fgGeneral, "Main Stem 2")
         Assert.True(f.fgGeneral.FinishEditing(False))
         f.Dispose()
     End Sub
 
-    ''' <summary>format.md §4 item 13: a new branch copied the previous one's land-use array.</summary>
+    ''' <summary>A new branch begins as a copy of the one before it, with land-use percentages of its own.</summary>
     <Fact>
     Public Sub ANewBranchHasItsOwnLandUsePercentages()
         ' A new project starts with one branch, whose copy the added branch begins as.

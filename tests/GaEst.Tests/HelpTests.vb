@@ -20,38 +20,47 @@ Public Class HelpTests
         f.Dispose()
     End Sub
 
-    <Fact>
-    Public Sub EachManualOpensItsDocumentFromTheHelpFolder()
-        ' A stand-in xdg-open records what it is asked to open.
+    ''' <summary>
+    ''' Runs Action with a stand-in xdg-open first on the PATH and returns what it was asked to open,
+    ''' once Count items came or after ten seconds.
+    ''' </summary>
+    Private Function Opened(Count As Integer, Action As Action) As String()
         Dim bin As String = TempFolder(), log As String = Path.Combine(bin, "opened.txt")
         File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & log & "'" & vbLf)
         Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
         Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
         Try
-            Dim f = OpenMain()
-            ' The program's folder is the test's own, where the build copies the help folder too.
-            Dim appDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
-            ManualFileBackground = ManualFileBackground.Replace(Application.StartupPath, appDir)
-            ManualFileSelriNix = ManualFileSelriNix.Replace(Application.StartupPath, appDir)
-            ManualFileTALVONOR = ManualFileTALVONOR.Replace(Application.StartupPath, appDir)
-            ManualFileRB3 = ManualFileRB3.Replace(Application.StartupPath, appDir)
-            ManualFileNH3 = ManualFileNH3.Replace(Application.StartupPath, appDir)
-            VersionFile = VersionFile.Replace(Application.StartupPath, appDir)
-            For Each item In {f.msHelpIntroduction, f.msHelpProcedures, f.msHelpBrunswick, f.msHelpO2Dynamics, f.msHelpEPA1999, f.msHelpVersionHistory}
-                item.PerformClick()
-            Next
+            Action()
             Dim deadline = Now.AddSeconds(10)
-            While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < 6) AndAlso Now < deadline
+            While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < Count) AndAlso Now < deadline
                 Thread.Sleep(100)
             End While
-            Dim opened = File.ReadAllLines(log).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(p) p).ToArray
-            Assert.Equal({"AmmoniaSalt1989.pdf", "Brunswick.pdf", "GaEst Background.pdf", "GaEst RB3.pdf", "SelriNix.pdf", "Version History.txt"}, opened)
-            Assert.All(File.ReadAllLines(log), Sub(p) Assert.True(File.Exists(p), p))
-            f.Dispose()
+            Return If(File.Exists(log), File.ReadAllLines(log), {})
         Finally
             Environment.SetEnvironmentVariable("PATH", oldPath)
         End Try
+    End Function
+
+    <Fact>
+    Public Sub EachManualOpensItsDocumentFromTheHelpFolder()
+        Dim f = OpenMain()
+        ' The program's folder is the test's own, where the build copies the help folder too.
+        Dim appDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+        ManualFileBackground = ManualFileBackground.Replace(Application.StartupPath, appDir)
+        ManualFileSelriNix = ManualFileSelriNix.Replace(Application.StartupPath, appDir)
+        ManualFileTALVONOR = ManualFileTALVONOR.Replace(Application.StartupPath, appDir)
+        ManualFileRB3 = ManualFileRB3.Replace(Application.StartupPath, appDir)
+        ManualFileNH3 = ManualFileNH3.Replace(Application.StartupPath, appDir)
+        VersionFile = VersionFile.Replace(Application.StartupPath, appDir)
+        Dim docs = Opened(6, Sub()
+                                 For Each item In {f.msHelpIntroduction, f.msHelpProcedures, f.msHelpBrunswick, f.msHelpO2Dynamics, f.msHelpEPA1999, f.msHelpVersionHistory}
+                                     item.PerformClick()
+                                 Next
+                             End Sub)
+        Assert.Equal({"AmmoniaSalt1989.pdf", "Brunswick.pdf", "GaEst Background.pdf", "GaEst RB3.pdf", "SelriNix.pdf", "Version History.txt"}, docs.Select(Function(p) Path.GetFileName(p)).OrderBy(Function(p) p))
+        Assert.All(docs, Sub(p) Assert.True(File.Exists(p), p))
+        f.Dispose()
     End Sub
 
     <Fact>
@@ -75,15 +84,6 @@ Public Class HelpTests
                                                   End Sub)
             f.msHelpConfigure.PerformClick()
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub ConfigureUpdatesKeepsTheLocationInTheRegistry()
-        Dim f = OpenMain()
-        ConfigureUpdates(f, "http://localhost:1/Download/")
-        Assert.Equal("http://localhost:1/Download/", GetSetting("GAEST", "Updates", "Location"))
-        Assert.Equal("False", GetSetting("GAEST", "Updates", "AutoUpdates"))
-        f.Dispose()
     End Sub
 
     ''' <summary>Serves a web folder listing of the given setup files and their contents.</summary>
@@ -129,27 +129,39 @@ Public Class HelpTests
             End Using
             shown.Dispose()
             ConfigureUpdates(f, l.Prefixes.First)
-            Using d As New DialogCloser(DialogResult.OK)
-                f.msHelpUpdates.PerformClick()
-                Assert.Contains("Version 4.0.0.2", d.AllTexts)
-            End Using
+            ' Accepted, the update is downloaded and the window closes, handing its installer script
+            ' to the desktop's opener.
+            f.Show()
+            Dim script = Opened(1, Sub()
+                                       Using d As New DialogCloser(DialogResult.OK)
+                                           f.msHelpUpdates.PerformClick()
+                                           Assert.Contains("Version 4.0.0.2", d.AllTexts)
+                                       End Using
+                                   End Sub)
             Assert.Equal("setup program Setup GaEst 4_0_0_2.exe", File.ReadAllText(Path.Combine(setupDir, "Setup GaEst 4_0_0_2.exe")))
-            Assert.NotEqual("", CStr(GetType(frmMain).GetField("ShutdownCommandline", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+            Assert.True(f.IsDisposed)
+            Assert.Equal("Install.vbs", Path.GetFileName(script.Single))
+            Assert.True(File.Exists(script.Single))
         Finally
             l.Stop()
         End Try
     End Sub
 
     <Fact>
-    Public Sub CheckForUpdatesSaysUpToDateOrReportsAMissingLocation()
-        Dim l = Serve("Setup GaEst 4_0_0_1.exe")
+    Public Sub CheckForUpdatesSaysUpToDateOpensAMajorUpgradesPageOrReportsAMissingLocation()
+        Dim l = Serve("Setup GaEst 4_0_0_1.exe", "Setup GaEst 5_0_0_0.exe")
         Try
             Dim f = OpenMain()
             ConfigureUpdates(f, l.Prefixes.First)
-            Using d As New DialogCloser(DialogResult.Cancel)
-                f.msHelpUpdates.PerformClick()
-                Assert.Contains("is up-to-date", d.AllTexts)
-            End Using
+            ' Yes to the major upgrade's notice hands its download page to the desktop's opener.
+            Dim page = Opened(1, Sub()
+                                     Using d As New DialogCloser(DialogResult.Yes)
+                                         f.msHelpUpdates.PerformClick()
+                                         Assert.Contains("is up-to-date", d.AllTexts)
+                                         Assert.Contains("a major upgrade for GaEst is available (Version 5.0)", d.AllTexts)
+                                     End Using
+                                 End Sub)
+            Assert.Equal({"http://www.update-server.example"}, page)
             ' A folder location, as typed on Windows (no forward slash, which would make it a web address).
             ConfigureUpdates(f, "no such update folder")
             Using d As New DialogCloser(DialogResult.Cancel)

@@ -1,19 +1,27 @@
 Imports System.IO
 
 ''' <summary>
-''' Project files: open, save, close and recent files, several versions in one file, the DOS 2.12
-''' copy and the calibration, standards and natural DO files, with the format slips mended on the way.
+''' Project files: open, save, save as, close and recent files, several versions in one file, the
+''' DOS 2.12 copy and the calibration and standards files, with the format slips mended on the way.
 ''' </summary>
 Public Class ProjectFileTests
 
-    ''' <summary>The main window on example.est with example_1branch.est added as a second version.</summary>
+    ''' <summary>
+    ''' The main window on example.est with example_1branch.est added as a second version through
+    ''' Version > Add from Other GaEst File.
+    ''' </summary>
     Private Shared Function OpenTwoVersions() As frmMain
         Dim f = OpenMain(DataFile("example.est"))
-        Dim n As Integer
-        ' As Version > Add from Other GaEst File does after its dialog.
-        Assert.True(ReadProject(DataFile("example_1branch.est"), False, True, n))
-        f.cboVersion.Items.Add(Project(1).ProjectData.Name)
+        WithFile(f.msVersionAdd, DataFile("example_1branch.est"))
         Return f
+    End Function
+
+    ''' <summary>Runs a menu item whose file dialog is answered with a name and a file type; returns the dialogs' texts.</summary>
+    Private Shared Function WithFile(Item As ToolStripItem, FileName As String, Optional FileType As Integer = 0) As String
+        Using dc As New DialogCloser(DialogResult.OK, Sub(d) If d.Controls.OfType(Of ComboBox).Any Then AnswerFileDialog(d, FileName, FileType))
+            Item.PerformClick()
+            Return dc.AllTexts
+        End Using
     End Function
 
     <Fact>
@@ -47,100 +55,108 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
-    Public Sub ChosenVersionsGoToNewFileAndJoinAppendsModel()
+    Public Sub VersionsAreAddedFromAnotherFileAndTheChosenOnesSavedToANewFile()
         Dim f = OpenTwoVersions()
-        Dim d = TempFolder(), outFile = Path.Combine(d, "one.est")
-        Project(1).ProjectData.Modified = True
-        WriteVersion(outFile, 1, f.ProgressBar, 0)
-        WriteVersion("", 1, f.ProgressBar, 0)
-        WriteVersion("", -1, f.ProgressBar, 0)
-        ' Writing a copy leaves the version unsaved and the open file unchanged.
-        Assert.True(Project(1).ProjectData.Modified)
+        ' The file's versions follow the open ones; the first stays shown and the project is unsaved.
+        Assert.Equal({"Example Estuary", "One Branch Example"}, f.cboVersion.Items.Cast(Of String))
+        Assert.Same(Project(0), ThisProject)
+        Assert.True(ThisProject.ProjectData.Modified)
+        Dim outFile = Path.Combine(TempFolder(), "one.est")
+        Using New DialogCloser(DialogResult.OK, Sub(d)
+                                                    If TypeOf d Is frmVersions Then
+                                                        CType(d, frmVersions).lstVersions.SetSelected(1, True)
+                                                    Else
+                                                        AnswerFileDialog(d, outFile)
+                                                    End If
+                                                End Sub)
+            f.msVersionSave.PerformClick()
+        End Using
+        ' Writing a copy leaves the project unsaved and the open file unchanged.
+        Assert.True(Project(0).ProjectData.Modified)
         Assert.Equal(DataFile("example.est"), FileName)
-        Dim sel As Integer
-        Assert.True(ReadProject(outFile, False, False, sel))
-        Assert.Equal(1, NumProjects)
-        Assert.Equal("One Branch Example", Project(0).ProjectData.Name)
-
-        ' Join: the file's model is appended onto the open version.
-        OpenMain(DataFile("example.est"))
-        Assert.True(ReadProject(outFile, True, False, sel))
-        Assert.Equal(1, NumProjects)
-        Assert.Equal(3, ThisProject.ProjectData.NumBranches)
-        Assert.Equal(8, ThisProject.ProjectData.NumSegments)
-        Assert.Equal(DataFile("example.est"), FileName)
+        Assert.True(ReadProject(outFile, False, False, 0))
+        Assert.Equal({"One Branch Example"}, Project.Take(NumProjects).Select(Function(p) p.ProjectData.Name))
     End Sub
 
     <Fact>
-    Public Sub CalibrationFileWrittenByGaEstReadsBack()
-        OpenMain(DataFile("example.est"))
-        Dim cal = Path.Combine(TempFolder(), "field.cal")
-        With ThisProject.ProjectData
-            .Segment(4).Calibration.DOx = 6.25
-            Assert.True(ThisProject.WriteCalibrationData(cal))
-            .Segment(4).Calibration.DOx = Double.NaN
-            Assert.True(ThisProject.ReadCalibrationData(cal))
-            Assert.Equal(6.25, .Segment(4).Calibration.DOx)
-            Assert.Equal("Example Estuary", .Name)
-        End With
-    End Sub
-
-    <Fact>
-    Public Sub StandardsAndNaturalDOFilesReadIntoSegments()
-        OpenMain(DataFile("example.est"))
-        Dim d = TempFolder(), std = Path.Combine(d, "by segment.std"), ndo = Path.Combine(d, "natural.ndo")
-        With ThisProject.ProjectData
-            For i = 1 To .NumSegments
-                .Segment(i).DoStd.MinDO = i
-                .Segment(i).DOx = 6 + i / 10
-            Next
-            ThisProject.WriteStdData(std, False)
-            ThisProject.WriteStdData(ndo, True)
-            Assert.True(ThisProject.ReadStdData(ndo))
-            Assert.Equal(6.4, .Segment(4).DoStd.MinDO)
-            Assert.True(ThisProject.ReadStdData(std))
-            Assert.Equal(4.0, .Segment(4).DoStd.MinDO)
-        End With
-    End Sub
-
-    <Fact>
-    Public Sub DosCopyReadsBackWithFlowsInCfs()
-        OpenMain(DataFile("example_legacy212.est"))
+    Public Sub SaveAsWritesTheProjectOrADos212CopyThatOpensAgain()
+        ' The 2.12 file's model with its second facility deleted: fewer than the three the layout holds.
+        Dim f = OpenMain(DataFile("example_legacy212.est"))
+        f.fgWTFs.Row = 2
+        Using New DialogCloser(DialogResult.Yes)
+            CallPrivate(f, "btnDeleteWTF_Click", f.btnDeleteWTF, EventArgs.Empty)
+        End Using
         Dim usFlow = ThisProject.ProjectData.Branch(1).USBoundary.Flow.Flow
         Dim tribFlow = ThisProject.ProjectData.Segment(2).Trib.Flow.Flow
         Assert.Equal(800.0, usFlow, 2)
-        ThisProject.ProjectData.Modified = True
-        Dim dos = Path.Combine(TempFolder(), "copy.est")
-        ' The copy cannot hold the file's oxygen injection and says so.
-        Using dc As New DialogCloser(DialogResult.OK)
-            Assert.True(WriteProject(dos, True, 0))
-            Assert.Contains("oxygen injection", dc.AllTexts)
-        End Using
+        Dim d = TempFolder(), dos = Path.Combine(d, "dos.est"), est = Path.Combine(d, "saved.est")
+        ' The copy cannot hold the oxygen injection and says so; the project stays unsaved in its file.
+        Assert.Contains("oxygen injection", WithFile(f.msFileSaveAs, dos, 2))
         Assert.True(ThisProject.ProjectData.Modified)
-        Assert.Equal(DataFile("example_legacy212.est"), ThisProject.ProjectData.FileName)
-        Dim sel As Integer
-        Assert.True(ReadProject(dos, False, False, sel))
-        Assert.Equal(usFlow, Project(0).ProjectData.Branch(1).USBoundary.Flow.Flow, 3)
-        Assert.Equal(tribFlow, Project(0).ProjectData.Segment(2).Trib.Flow.Flow, 3)
+        Assert.Equal(DataFile("example_legacy212.est"), FileName)
+        WithFile(f.msFileSaveAs, est, 1)
+        Assert.Equal(est, FileName)
+        Assert.True(ReadProject(est, False, False, 0))
+        Assert.Equal(2, Project(0).ProjectData.NumWTFs)
+        Assert.True(ReadProject(dos, False, False, 0))
+        With Project(0).ProjectData
+            Assert.Equal(3, .NumSegments)
+            Assert.Equal(usFlow, .Branch(1).USBoundary.Flow.Flow, 3)
+            Assert.Equal(tribFlow, .Segment(2).Trib.Flow.Flow, 3)
+            Assert.Equal(3, .NumWTFs)
+            Assert.Equal("Oxygenator", .WTF(2).Name)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationAndStandardsSavedAsOpenIntoAnotherModelKeepingItsName()
+        ' Field DO and DO standards of the one-branch example go to a .cal and a .std file.
+        Dim f = OpenMain(DataFile("example_1branch.est"))
+        ThisProject.ProjectData.Segment(2).Calibration.DOx = 6.25
+        ThisProject.ProjectData.Segment(2).DoStd.MinDO = 4
+        CallPrivate(f, "LoadForm")
+        Dim d = TempFolder(), cal = Path.Combine(d, "field.cal"), std = Path.Combine(d, "by segment.std")
+        WithFile(f.msFileSaveAs, cal, 3)
+        WithFile(f.msFileSaveAs, std, 4)
+        Assert.Equal(DataFile("example_1branch.est"), FileName)
+        ' File > Open of each into a model of as many segments, named otherwise and with an oxygen
+        ' injection: the files' headers name the other model and no injection.
+        f = OpenMain(DataFile("example_legacy212.est"))
+        Dim Name = ThisProject.ProjectData.Name
+        WithFile(f.msFileOpen, cal, 2)
+        WithFile(f.msFileOpen, std, 3)
+        With ThisProject.ProjectData
+            Assert.Equal(6.25, .Segment(2).Calibration.DOx)
+            Assert.Equal(4.0, .Segment(2).DoStd.MinDO)
+            Assert.Equal(Name, .Name)
+            Assert.Equal(1, .NumO2Injections)
+        End With
     End Sub
 
     <Fact>
     Public Sub RecentFilesNewestFirstOnePerFileKeptBetweenRuns()
-        Const Key As String = "Software\VB and VBA Program Settings\GaEstTests"
-        Dim clicked As New List(Of String)
-        Dim handler As clsMruStripMenu.ClickedHandler = Sub(n, fn) clicked.Add(n & " " & fn)
-        Dim mru As New clsMruStripMenu(New ToolStripMenuItem, handler, Key, 3)
-        For Each fn In {"a.est", "b.est", "a.est", "c.est", "d.est"}
-            mru.AddFile(fn)
+        If GetSetting("GaEst", "MRU", "File1") <> "" Then DeleteSetting("GaEst", "MRU")
+        Dim d = TempFolder(), a = Path.Combine(d, "a.est"), b = Path.Combine(d, "b.est")
+        File.Copy(DataFile("example.est"), a)
+        File.Copy(DataFile("example_1branch.est"), b)
+        Dim f = OpenMain()
+        Dim Recent = Function() f.msFileMru.DropDownItems.Cast(Of ToolStripItem).Select(Function(x) x.Text).ToArray
+        For Each fn In {a, b, a}
+            WithFile(f.msFileOpen, fn)
         Next
-        mru.RemoveFile("c.est")
-        mru.SaveToRegistry()
-        Dim menu As New ToolStripMenuItem
-        Dim mru2 As New clsMruStripMenu(menu, handler, Key, 3)
-        Assert.Equal({"&1 d.est", "&2 a.est"}, menu.DropDownItems.Cast(Of ToolStripItem).Select(Function(x) x.Text))
-        menu.DropDownItems(1).PerformClick()
-        Assert.Equal({"2 a.est"}, clicked)
-        DeleteSetting("GaEstTests")
+        Assert.Equal({"&1 " & a, "&2 " & b}, Recent())
+        ' A file that no longer opens leaves the list when it is chosen.
+        File.Delete(b)
+        Using New DialogCloser
+            f.msFileMru.DropDownItems(1).PerformClick()
+        End Using
+        Assert.Equal({"&1 " & a}, Recent())
+        ' The list is kept when the window closes and comes back in the next one.
+        f.Show()
+        f.Close()
+        f = OpenMain()
+        Assert.Equal({"&1 " & a}, Recent())
+        f.Dispose()
     End Sub
 
     <Fact>

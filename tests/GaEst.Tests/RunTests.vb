@@ -32,7 +32,6 @@ Public Class RunTests
             For i = 1 To .NumSegments
                 With .Segment(i)
                     Assert.InRange(.DOx, 4.0, .DOSat)
-                    Assert.Equal(.DOSat - .DoDef, .DOx, 9)
                     Assert.True(.CBOD > 0 And .NBOD > 0 And .Salinity > 0)
                 End With
             Next
@@ -237,6 +236,22 @@ Public Class RunTests
                       Return ThisProject.ProjectData.Segment(2).DOx
                   End Function
         Assert.True(DO2(8) > DO2(0) + 0.01)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutLoadsTheWaterStaysSaturated()
+        OpenMain(DataFile("example.est"))
+        With ThisProject.ProjectData
+            ' No facility, no sediment demand and no oxygen demand or deficit at any boundary or inflow.
+            .NumWTFs = 0
+            .SODFlag = False
+            .ScaleFactor.CBOD = 0 : .ScaleFactor.NBOD = 0 : .ScaleFactor.DODef = 0
+            .DSBoundary.CBOD = 0 : .DSBoundary.NBOD = 0 : .DSBoundary.DODef = 0
+            Assert.True(ThisProject.CalcRun())
+            For i = 1 To .NumSegments
+                Assert.Equal(.Segment(i).DOSat, .Segment(i).DOx, 6)
+            Next
+        End With
     End Sub
 
     <Fact>

@@ -73,6 +73,17 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Answers an open or save dialog as a user does: picks the file type (counted from 1, as
+    ''' FilterIndex counts them) when one is given, types the name and presses Open or Save.
+    ''' </summary>
+    Friend Sub AnswerFileDialog(d As Form, FileName As String, Optional FileType As Integer = 0)
+        Dim boxes = d.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType Is GetType(ComboBox)).ToList
+        If FileType > 0 Then boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = FileType - 1
+        boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+        d.Controls.OfType(Of Button).First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+    End Sub
+
+    ''' <summary>
     ''' While it lives, closes every modal dialog (message boxes included) shortly after it opens,
     ''' with Answer as its result, and keeps the text of each one it closed.
     ''' </summary>
@@ -91,14 +102,13 @@ Friend Module TestSupport
         End Sub
 
         Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
-            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
-                If frm.Modal AndAlso frm.Visible Then
-                    Texts.Add(frm.Text & ": " & String.Join(" ", AllText(frm)))
-                    If OnDialog IsNot Nothing Then OnDialog(frm)
-                    frm.DialogResult = Answer
-                    frm.Close()
-                End If
-            Next
+            ' The newest dialog only: a dialog opened from another one closes before its opener.
+            Dim frm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+            If frm Is Nothing Then Exit Sub
+            Texts.Add(frm.Text & ": " & String.Join(" ", AllText(frm)))
+            If OnDialog IsNot Nothing Then OnDialog(frm)
+            frm.DialogResult = Answer
+            frm.Close()
         End Sub
 
         ''' <summary>

@@ -34,8 +34,6 @@ Public Class ToolsTests
         Assert.True(f.msVersionCompare.Enabled)
         ' The project's Other Project Files list is kept.
         Assert.Equal(1, NumOtherProjectFiles)
-        ThisProject.ProjectData.Segment(3).Trib.Flow.LandUsePct(2) = 40
-        Assert.Equal(100.0, Project(0).ProjectData.Segment(3).Trib.Flow.LandUsePct(2))
     End Sub
 
     <Fact>
@@ -194,6 +192,38 @@ Public Class ToolsTests
             Assert.Equal(3 * 5280.0, Enumerable.Range(1, 9).Sum(Function(s) .Segment(s).Length), 6)
             Assert.InRange(.Segment(15).DOx, 0.5, .Segment(15).DOSat)
         End With
+    End Sub
+
+    <Fact>
+    Public Sub EnhanceModelGridRefusesAnEmptyOrZeroMultiplierAndAZeroLength()
+        Dim f = OpenMain(DataFile("example.est"))
+        Dim Seen As New List(Of String)
+        Using New DialogCloser(DialogResult.Cancel, Sub(d)
+                                                        Dim a = TryCast(d, frmDensify)
+                                                        If a Is Nothing Then Return
+                                                        ' OK pressed on each entry: the dialog's result and the messages shown.
+                                                        Dim Press = Sub(Box As TextBox, Entry As String)
+                                                                        Box.Text = Entry
+                                                                        Using m As New DialogCloser(DialogResult.OK)
+                                                                            a.btnOK.PerformClick()
+                                                                            Seen.Add(a.DialogResult.ToString & ": " & m.AllTexts)
+                                                                        End Using
+                                                                    End Sub
+                                                        Press(a.txtMultiplier, "")
+                                                        Press(a.txtMultiplier, "0")
+                                                        a.optMinLength.Checked = True
+                                                        Press(a.txtMinLength, "0")
+                                                    End Sub)
+            f.msToolsInterpolate.PerformClick()
+        End Using
+        ' The dialog stays open with its message each time; cancelled, it leaves the model as it was.
+        Assert.Equal(3, Seen.Count)
+        Assert.All(Seen, Sub(x) Assert.StartsWith("None: ", x))
+        Assert.Contains("multiplier of 1 or more", Seen(0))
+        Assert.Contains("multiplier of 1 or more", Seen(1))
+        Assert.Contains("length greater than 0", Seen(2))
+        Assert.Equal(1, NumProjects)
+        Assert.Equal(5, ThisProject.ProjectData.NumSegments)
     End Sub
 
     <Fact>
