@@ -24,6 +24,14 @@ Public Class ProjectFileTests
         End Using
     End Function
 
+    ''' <summary>The versions read from a project file; an error it shows fails the test.</summary>
+    Private Shared Function Reopened(FileName As String) As clsProject.structProject
+        Using dc As New DialogCloser
+            Assert.True(ReadProject(FileName, False, False, 0), dc.AllTexts)
+        End Using
+        Return Project(0).ProjectData
+    End Function
+
     <Fact>
     Public Sub SaveCloseAndOpenLastKeepVersionsSelectionAndOtherFiles()
         Dim f = OpenTwoVersions()
@@ -74,7 +82,7 @@ Public Class ProjectFileTests
         ' Writing a copy leaves the project unsaved and the open file unchanged.
         Assert.True(Project(0).ProjectData.Modified)
         Assert.Equal(DataFile("example.est"), FileName)
-        Assert.True(ReadProject(outFile, False, False, 0))
+        Reopened(outFile)
         Assert.Equal({"One Branch Example"}, Project.Take(NumProjects).Select(Function(p) p.ProjectData.Name))
     End Sub
 
@@ -96,10 +104,8 @@ Public Class ProjectFileTests
         Assert.Equal(DataFile("example_legacy212.est"), FileName)
         WithFile(f.msFileSaveAs, est, 1)
         Assert.Equal(est, FileName)
-        Assert.True(ReadProject(est, False, False, 0))
-        Assert.Equal(2, Project(0).ProjectData.NumWTFs)
-        Assert.True(ReadProject(dos, False, False, 0))
-        With Project(0).ProjectData
+        Assert.Equal(2, Reopened(est).NumWTFs)
+        With Reopened(dos)
             Assert.Equal(3, .NumSegments)
             Assert.Equal(usFlow, .Branch(1).USBoundary.Flow.Flow, 3)
             Assert.Equal(tribFlow, .Segment(2).Trib.Flow.Flow, 3)
