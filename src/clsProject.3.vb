@@ -295,11 +295,8 @@ Partial Friend Class clsProject
                     Next Counter
 
                     Dim Index As Integer
-                    ' The layout always holds three WTF blocks: the model's own, then empty ones.
-                    Dim EmptyWTF As structWTF
-                    EmptyWTF.Initialize(.NumSegments)
-                    For Index = 1 To 3
-                        With If(Index <= .NumWTFs, .WTF(Index), EmptyWTF)
+                    For Index = 1 To .NumWTFs
+                        With .WTF(Index)
                             WriteLine(fil, "")
                             WriteLine(fil, "WTF #" & Index & " Data:")
                             WriteLine(fil, "Name =", .Name.Replace(ControlChars.Quote, "''"))
