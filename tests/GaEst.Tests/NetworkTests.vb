@@ -26,6 +26,17 @@ Public Class NetworkTests
         Dim f = OpenNetworkTab()
         Assert.NotNull(f.picNetwork.Image)
         Assert.True(f.picGreen.Visible)
+        ' Below the diagram the scale gives the miles of one inch: the middles of segments 1 and 3,
+        ' a mile long each, are 2 miles apart.
+        Dim img = CType(f.picNetwork.Image, Bitmap)
+        Dim label As New Bitmap(img.Width, img.Height)
+        Using g = Graphics.FromImage(label)
+            g.Clear(Color.White)
+            Dim mi = Math.Round(2 / (ThisProject.ProjectData.Segment(1).Pt.X - ThisProject.ProjectData.Segment(3).Pt.X) * g.DpiX, 2)
+            DrawText(g, "Horizontal Scale: 1""=" & mi & " mi", 0, img.Height, 0, StringAlignment.Near, StringAlignment.Far)
+        End Using
+        Dim BottomRows = Function(b As Bitmap) Enumerable.Range(b.Width * (b.Height - 20), b.Width * 20).Select(Function(i) b.GetPixel(i Mod b.Width, i \ b.Width).ToArgb)
+        Assert.Equal(BottomRows(label), BottomRows(img))
         Dim plainHeight As Integer = f.picNetwork.Image.Height
         ' Names are written below each segment, so the drawing grows; redrawing keeps the warnings
         ' of the last run.
@@ -42,38 +53,56 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
-    Public Sub ClickingASegmentShowsItsPropertiesAndEditsAreSavedWhenTheChoiceChanges()
+    Public Sub ClickingASegmentShowsItsPropertiesWhoseEditsAreKeptWhenTheChoiceChangesAndOnSave()
         Dim f = OpenNetworkTab()
         Dim pt As PointF = ThisProject.ProjectData.Segment(4).Pt
         CallPrivate(f, "picNetwork_MouseUp", f.picNetwork, New MouseEventArgs(MouseButtons.Left, 1, CInt(pt.X), CInt(pt.Y), 0))
         Assert.StartsWith("Segment 4.", f.cboSegmentProp.Text)
+        Dim seg4 As Integer = f.cboSegmentProp.SelectedIndex
         Dim fg = f.fgSegmentProp
         Dim row As Integer = Enumerable.Range(1, fg.Rows.Count - 1).First(Function(r) CStr(fg(r, 0)) = "Depth (ft)")
         fg(row, 1) = "7.5"
-        CallPrivate(f, "fgSegmentProp_RowColChange", fg, EventArgs.Empty)
         f.cboSegmentProp.SelectedIndex = 0
         Assert.Equal(7.5, ThisProject.ProjectData.Segment(4).Depth)
         ' Unobserved calibration values (NaN in the grid) stay unobserved.
         Assert.True(Double.IsNaN(ThisProject.ProjectData.Segment(4).Calibration.DOx))
-        f = SaveAndReopen(f)
-        Assert.Equal(7.5, ThisProject.ProjectData.Segment(4).Depth)
-        Assert.True(Double.IsNaN(ThisProject.ProjectData.Segment(4).Calibration.DOx))
-        f.Dispose()
-    End Sub
-
-    <Fact>
-    Public Sub SavingFromTheNetworkTabKeepsAPropertyEdit()
-        Dim f = OpenNetworkTab()
-        Dim pt As PointF = ThisProject.ProjectData.Segment(4).Pt
-        CallPrivate(f, "picNetwork_MouseUp", f.picNetwork, New MouseEventArgs(MouseButtons.Left, 1, CInt(pt.X), CInt(pt.Y), 0))
-        Dim fg = f.fgSegmentProp
-        fg(Enumerable.Range(1, fg.Rows.Count - 1).First(Function(r) CStr(fg(r, 0)) = "Depth (ft)"), 1) = "7.5"
+        ' An edit still in the grid when the model is saved from the tab is saved with it.
+        f.cboSegmentProp.SelectedIndex = seg4
+        fg(row, 1) = "8.5"
         FileName = Path.Combine(TempFolder(), "saved.est")
         f.msFileSave.PerformClick()
         Dim est As String = FileName
         f.Dispose()
         f = OpenMain(est)
-        Assert.Equal(7.5, ThisProject.ProjectData.Segment(4).Depth)
+        Assert.Equal(8.5, ThisProject.ProjectData.Segment(4).Depth)
+        Assert.True(Double.IsNaN(ThisProject.ProjectData.Segment(4).Calibration.DOx))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DiagramCopiesToTheClipboardAndPrintsAsLargeAsTheMarginsAllow()
+        Dim f = OpenNetworkTab()
+        Dim img = CType(f.picNetwork.Image, Bitmap)
+        Clipboard.Clear()
+        f.mnuNetworkCopy.PerformClick()
+        ' Mono keeps a copied picture in its X11 driver's store and gives none back through
+        ' Clipboard.GetImage, so the store is read.
+        Dim store = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Clipboard", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Dim copied = CType(store.GetType.GetField("image_source", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(store), Image)
+        Assert.Equal(img.Size, copied.Size)
+        ' One page, the diagram from the top left margin, scaled to the margins' width or height.
+        Dim page = PreviewPages(Sub() f.mnuNetworkPrint.PerformClick()).Single
+        Dim RedBox = Function(b As Bitmap)
+                         Dim red = PixelsWhere(b, Function(c) c.R > 150 And c.G < 100 And c.B < 100)
+                         Return Rectangle.FromLTRB(red.Min(Function(p) p.X), red.Min(Function(p) p.Y), red.Max(Function(p) p.X), red.Max(Function(p) p.Y))
+                     End Function
+        Dim drawn = RedBox(img), printed = RedBox(page)
+        With PageSettings
+            Dim ratio = Math.Min((.PaperSize.Width - .Margins.Left - .Margins.Right) / img.Width, (.PaperSize.Height - .Margins.Top - .Margins.Bottom) / img.Height)
+            Assert.InRange(printed.Left, .Margins.Left + drawn.Left * ratio - 2, .Margins.Left + drawn.Left * ratio + 2)
+            Assert.InRange(printed.Right, .Margins.Left + drawn.Right * ratio - 2, .Margins.Left + drawn.Right * ratio + 2)
+            Assert.InRange(printed.Bottom, .Margins.Top + drawn.Bottom * ratio - 2, .Margins.Top + drawn.Bottom * ratio + 2)
+        End With
         f.Dispose()
     End Sub
 
@@ -117,27 +146,54 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
-    Public Sub OtherFilesAreAddedByDropRemovedByDeleteAndKeptInTheProjectFile()
+    Public Sub OtherFilesAreAddedRemovedByDeleteOpenedAndKeptInTheProjectFile()
         Dim f = OpenMain(DataFile("example.est"))
-        Dim notes As String = Path.Combine(TempFolder(), "notes.txt")
+        f.Show()
+        f.TabMain.SelectedIndex = 5
+        Dim dir As String = TempFolder()
+        Dim notes As String = Path.Combine(dir, "notes.txt"), map As String = Path.Combine(dir, "map.pdf")
         File.WriteAllText(notes, "field notes")
+        File.WriteAllText(map, "")
+        Using New DialogCloser(DialogResult.OK, Sub(d) AnswerFileDialog(d, notes))
+            f.mnuOtherAdd.PerformClick()
+        End Using
         Using closer As New DialogCloser
-            CallPrivate(f, "lvFileList_DragDrop", f.lvFileList, New DragEventArgs(New DataObject(DataFormats.FileDrop, {notes}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+            CallPrivate(f, "lvFileList_DragDrop", f.lvFileList, New DragEventArgs(New DataObject(DataFormats.FileDrop, {map}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
             ' No shell icons here: the file is listed all the same, without a message.
             Assert.Empty(closer.Texts)
         End Using
-        Assert.Equal("notes.txt", f.lvFileList.Items(0).Text)
+        Assert.Equal({"notes.txt", "map.pdf"}, f.lvFileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         CallPrivate(f, "tbProjectFiles_ItemClicked", f.tbProjectFiles, New ToolStripItemClickedEventArgs(f.tbBtnProjList))
         Assert.Equal(View.List, f.lvFileList.View)
+        ' Right after adding, a click on the first file, then the Delete key, which goes to the
+        ' control that has the focus.
+        Dim items = CType(GetType(ListView).GetField("item_control", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f.lvFileList), Control)
+        Dim pt As Point = f.lvFileList.Items(0).Bounds.Location + New Size(5, 5)
+        SendMessage(items, &H201, 1, pt.Y << 16 Or pt.X)
+        SendMessage(items, &H202, 0, pt.Y << 16 Or pt.X)
+        For Each c In AllControls(f).Where(Function(x) x.Focused)
+            SendMessage(c, &H101, Keys.Delete, 0)
+        Next
+        Assert.Equal({"map.pdf"}, f.lvFileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        ' Open hands the selected file to the desktop's opener, here a stand-in on the PATH that
+        ' writes down what it gets.
+        Dim opener As String = Path.Combine(dir, "xdg-open"), got As String = Path.Combine(dir, "got.txt")
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & got & ".part' && mv '" & got & ".part' '" & got & "'" & vbLf)
+        Process.Start("chmod", "755 " & opener).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & searchPath)
+        Try
+            f.lvFileList.Items(0).Selected = True
+            f.mnuOtherOpen.PerformClick()
+            Dim giveUp As Date = Now.AddSeconds(10)
+            Do Until File.Exists(got) OrElse Now > giveUp : Threading.Thread.Sleep(100) : Loop
+            Assert.Equal(map, File.ReadAllText(got))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
         f = SaveAndReopen(f)
         Assert.Equal(1, NumOtherProjectFiles)
-        Assert.Equal(notes, f.lvFileList.Items(0).Tag)
-        f.Show()
-        f.TabMain.SelectedIndex = 5
-        f.lvFileList.Items(0).Selected = True
-        CallPrivate(f, "lvFileList_KeyUp", f.lvFileList, New KeyEventArgs(Keys.Delete))
-        Assert.Equal(0, f.lvFileList.Items.Count)
-        Assert.Equal(0, NumOtherProjectFiles)
+        Assert.Equal(map, f.lvFileList.Items(0).Tag)
         f.Dispose()
     End Sub
 End Class

@@ -7,26 +7,13 @@ Imports ClosedXML.Excel
 ''' </summary>
 Public Class ReportTests
 
-    ''' <summary>Answers a save dialog: types the name into its file box and presses its Save button.</summary>
-    Private Shared Sub SaveAs(d As Form, FileName As String)
-        Dim all = AllControls(d)
-        all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-        all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
-    End Sub
-
-    Private Shared Function AllControls(c As Control) As List(Of Control)
-        Dim l As New List(Of Control) From {c}
-        For Each k As Control In c.Controls : l.AddRange(AllControls(k)) : Next
-        Return l
-    End Function
-
     ''' <summary>Runs a menu item; the options dialog of its type is set by Options, a save dialog gets FileName.</summary>
     Private Shared Sub Run(Item As ToolStripItem, FileName As String, Optional Options As Action(Of Form) = Nothing)
         Using New DialogCloser(DialogResult.OK, Sub(d)
                                                     If d.GetType.Assembly Is GetType(frmPrint).Assembly Then
                                                         Options(d)
                                                     ElseIf d.Text = "Save As" Then
-                                                        SaveAs(d, FileName)
+                                                        AnswerFileDialog(d, FileName)
                                                     End If
                                                 End Sub)
             Item.PerformClick()
@@ -36,7 +23,7 @@ Public Class ReportTests
     ''' <summary>Opens a control's context menu as a right click does (WM_CONTEXTMENU).</summary>
     Private Shared Sub OpenContextMenu(c As Control)
         Dim pt = c.PointToScreen(New Point(5, 5))
-        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {Message.Create(c.Handle, &H7B, c.Handle, New IntPtr(pt.Y << 16 Or pt.X))})
+        SendMessage(c, &H7B, c.Handle.ToInt32, pt.Y << 16 Or pt.X)
     End Sub
 
     ''' <summary>The Report Options dialog, as the user fills it in and presses OK.</summary>
@@ -81,6 +68,36 @@ Public Class ReportTests
         Assert.Equal("Estuary Geometry", File.ReadAllLines(txt & "2")(0))
     End Sub
 
+    <Fact>
+    Public Sub InputSummaryReportsListTheSettingsBoundariesAndFacilities()
+        Dim f = OpenMain(DataFile("reports.est"))
+        f.Show()
+        SetReportOptions(f, "File", False)
+        Dim dir = TempFolder()
+        Dim Report = Function(Item As ToolStripMenuItem) As String()
+                         Run(Item, Path.Combine(dir, Item.Name & ".txt"))
+                         Return File.ReadAllLines(Path.Combine(dir, Item.Name & ".txt"))
+                     End Function
+        Dim general = Report(f.msReportsGeneral)
+        For Each l In {"Segments:" & vbTab & "5", "O2 Injection Facilities:" & vbTab & "1", "Include Chloride:" & vbTab & "Off", "River Mile:" & vbTab & "10 mi."}
+            Assert.Contains(vbTab & l, general)
+        Next
+        ' The downstream boundary table holds one row, the model's own boundary: CBOD 1, CBOD2 0,
+        ' NBOD 0.5, deficit 0.5, salinity 25000, NH3 0.05, substance 0.
+        Dim branch = Report(f.msReportsBranch).SkipWhile(Function(l) l <> "Downstream Model Boundary Water Quality").Skip(2).TakeWhile(Function(l) l.Contains(vbTab))
+        Assert.Equal({String.Join(vbTab, "", "Downstream Boundary", "1.00", "0.00", "0.50", "0.50", "25000.00", "0.05", "0.000e00")}, branch)
+        ' Each facility with its quality, then the segments it discharges to and their sum.
+        Dim wtf = Report(f.msReportsWTFs)
+        For Each l In {String.Join(vbTab, "1", "Town WWTP", "5.00", "30.00", "4.00", "20.00", "5.00", "0.00", "5.00", "1.000e02"), vbTab & "2. Mid river" & vbTab & vbTab & "100", vbTab & "Sum" & vbTab & vbTab & "100"}
+            Assert.Contains(l, wtf)
+        Next
+        Dim o2 = Report(f.msReportsO2Inj)
+        For Each l In {"1" & vbTab & "Creek aerator" & vbTab & "250.00", vbTab & "4. Creek head" & vbTab & vbTab & "40", vbTab & "5. Creek middle" & vbTab & vbTab & "60", vbTab & "Sum" & vbTab & vbTab & "100"}
+            Assert.Contains(l, o2)
+        Next
+        f.Close()
+    End Sub
+
     ''' <summary>The main window and its results window after Model > Run.</summary>
     Private Shared Function RunModel(ByRef f As frmMain) As frmReport
         For Each r In Application.OpenForms.OfType(Of frmReport).ToList : r.Close() : Next
@@ -119,6 +136,8 @@ Public Class ReportTests
                     If Not IsNumeric(fg(r, 0)) Then Continue For
                     Dim seg = CInt(fg(r, 0))
                     Assert.Contains(CStr(fg(r, c)), named.Select(Function(x) ThisProject.GetReportVar(x, seg).Replace("- - -", "")))
+                    ' SOD rates, below 1 here, keep two decimals.
+                    If named.Contains(clsProject.enumReportVars.SOD) Then Assert.Matches("^\d+\.\d\d$", CStr(fg(r, c)))
                     Checked += 1
                 Next
             Next
@@ -147,19 +166,10 @@ Public Class ReportTests
         End Using
     End Sub
 
-    ''' <summary>The pages of the print preview that the chart's Print... opens, printed again to images.</summary>
+    ''' <summary>The page that the chart's Print... previews, as an 850 by 1100 picture.</summary>
     Private Shared Function ChartPages(cht As C1.Win.Chart.FlexChart) As Bitmap
         OpenContextMenu(cht)
-        Dim page As Bitmap = Nothing
-        Using New DialogCloser(DialogResult.OK, Sub(d)
-                                                    Dim pc As New Printing.PreviewPrintController
-                                                    CType(d, PrintPreviewDialog).Document.PrintController = pc
-                                                    CType(d, PrintPreviewDialog).Document.Print()
-                                                    page = New Bitmap(pc.GetPreviewPageInfo.Single.Image, 850, 1100)
-                                                End Sub)
-            cht.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Print...").PerformClick()
-        End Using
-        Return page
+        Return New Bitmap(PreviewPages(Sub() cht.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Print...").PerformClick()).Single, 850, 1100)
     End Function
 
     <Fact>
@@ -272,32 +282,23 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub ReportPrintsPagedOnTheGlobalPageSettings()
+    Public Sub MainWindowPrintsItsTabsPagedOnThePageSetup()
         Dim f = OpenMain(DataFile("reports.est"))
-        Dim frm As New frmPrint
-        frm.Initialize(True)
-        Dim fg As New MyFlexGrid
-        fg.SetHeadings("No.~Name")
-        For i = 1 To 150 : fg.AddRow(i & "~Row " & i) : Next
-        frm.AddGridContents("Long Table", fg, 0, False)
-        Dim pic As New Bitmap(600, 400)
-        Using g = Graphics.FromImage(pic) : g.Clear(Color.Blue) : End Using
-        frm.AddImage(pic, "Picture")
-        frm.AddGridContents("", "~Last:~line", 1, 2, 0)
-        Dim pc As New Printing.PreviewPrintController
-        frm.pdReport.PrintController = pc
-        frm.Print(enumOutput.outputPrint)
-        Assert.Same(PageSettings, frm.pdReport.DefaultPageSettings)
-        Dim pages = pc.GetPreviewPageInfo
-        Assert.InRange(pages.Length, 3, 5)
-        ' Text on every page, and the picture on the last one or the one before.
-        Dim Count = Function(p As Printing.PreviewPageInfo, Test As Func(Of Color, Boolean))
-                        Using bmp As New Bitmap(p.Image, 170, 220)
-                            Return Enumerable.Range(0, 170 * 220).Count(Function(i) Test(bmp.GetPixel(i Mod 170, i \ 170)))
-                        End Using
-                    End Function
-        Assert.All(pages, Sub(p) Assert.True(Count(p, Function(c) c.R < 160 And c.B < 160) > 20))
-        Assert.True(pages.Skip(pages.Length - 2).Sum(Function(p) Count(p, Function(c) c.B > 200 And c.R < 80)) > 1000)
+        Dim Preview = Function() PreviewPages(Sub() f.msFilePreview.PerformClick(), Options("optAllTabs"))
+        Dim pages = Preview()
+        ' The tabs fill more than one page, with text on each, and the network diagram's red
+        ' segments on one of them.
+        Assert.True(pages.Count > 1)
+        Assert.All(pages, Sub(p) Assert.True(PixelsWhere(p, Function(c) c.GetBrightness < 0.4).Count > 1000))
+        Assert.Single(pages, Function(p) PixelsWhere(p, Function(c) c.R > 150 And c.G < 100 And c.B < 100).Count > 100)
+        ' Page Setup edits the global page settings, which the printout follows: a landscape page
+        ' holds fewer lines.
+        PageSettings.Landscape = True
+        Try
+            Assert.True(Preview().Count > pages.Count)
+        Finally
+            PageSettings.Landscape = False
+        End Try
     End Sub
 
     <Fact>

@@ -121,4 +121,49 @@ Friend Module TestSupport
             Tick.Dispose()
         End Sub
     End Class
+
+    ''' <summary>A control and every control inside it.</summary>
+    Friend Function AllControls(c As Control) As List(Of Control)
+        Dim l As New List(Of Control) From {c}
+        For Each k As Control In c.Controls : l.AddRange(AllControls(k)) : Next
+        Return l
+    End Function
+
+    ''' <summary>Answers a file dialog: types the name into its file box and presses its Save or Open button.</summary>
+    Friend Sub AnswerFileDialog(d As Form, FileName As String)
+        Dim all = AllControls(d)
+        all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+        all.OfType(Of Button).First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The pages of the print preview that Click opens, printed again to pictures of the paper at
+    ''' 100 dots per inch; any other dialog goes to OnOther and is then closed with OK.
+    ''' </summary>
+    Friend Function PreviewPages(Click As Action, Optional OnOther As Action(Of Form) = Nothing) As List(Of Bitmap)
+        Dim Pages As New List(Of Bitmap)
+        Using New DialogCloser(DialogResult.OK, Sub(d)
+                                                    If TypeOf d Is PrintPreviewDialog Then
+                                                        Dim pc As New Printing.PreviewPrintController
+                                                        CType(d, PrintPreviewDialog).Document.PrintController = pc
+                                                        CType(d, PrintPreviewDialog).Document.Print()
+                                                        Pages.AddRange(pc.GetPreviewPageInfo.Select(Function(p) New Bitmap(p.Image, p.PhysicalSize)))
+                                                    ElseIf OnOther IsNot Nothing Then
+                                                        OnOther(d)
+                                                    End If
+                                                End Sub)
+            Click()
+        End Using
+        Return Pages
+    End Function
+
+    ''' <summary>The points of a picture whose colour passes Test.</summary>
+    Friend Function PixelsWhere(Bmp As Bitmap, Test As Func(Of Color, Boolean)) As List(Of Point)
+        Return (From y In Enumerable.Range(0, Bmp.Height) From x In Enumerable.Range(0, Bmp.Width) Where Test(Bmp.GetPixel(x, y)) Select New Point(x, y)).ToList
+    End Function
+
+    ''' <summary>Hands a control a window message, as the system does with the input it receives.</summary>
+    Friend Sub SendMessage(c As Control, Msg As Integer, WParam As Integer, LParam As Integer)
+        GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {Message.Create(c.Handle, Msg, New IntPtr(WParam), New IntPtr(LParam))})
+    End Sub
 End Module
