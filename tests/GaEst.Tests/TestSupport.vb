@@ -77,10 +77,10 @@ Friend Module TestSupport
     ''' FilterIndex counts them) when one is given, types the name and presses Open or Save.
     ''' </summary>
     Friend Sub AnswerFileDialog(d As Form, FileName As String, Optional FileType As Integer = 0)
-        Dim boxes = d.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType Is GetType(ComboBox)).ToList
+        Dim boxes = AllControls(d).OfType(Of ComboBox).Where(Function(c) c.GetType Is GetType(ComboBox)).ToList
         If FileType > 0 Then boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = FileType - 1
         boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-        d.Controls.OfType(Of Button).First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+        AllControls(d).OfType(Of Button).First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
     End Sub
 
     ''' <summary>
@@ -138,13 +138,6 @@ Friend Module TestSupport
         For Each k As Control In c.Controls : l.AddRange(AllControls(k)) : Next
         Return l
     End Function
-
-    ''' <summary>Answers a file dialog: types the name into its file box and presses its Save or Open button.</summary>
-    Friend Sub AnswerFileDialog(d As Form, FileName As String)
-        Dim all = AllControls(d)
-        all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-        all.OfType(Of Button).First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
-    End Sub
 
     ''' <summary>
     ''' The pages of the print preview that Click opens, printed again to pictures of the paper at
