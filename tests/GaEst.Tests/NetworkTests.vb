@@ -175,22 +175,9 @@ Public Class NetworkTests
             SendMessage(c, &H101, Keys.Delete, 0)
         Next
         Assert.Equal({"map.pdf"}, f.lvFileList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
-        ' Open hands the selected file to the desktop's opener, here a stand-in on the PATH that
-        ' writes down what it gets.
-        Dim opener As String = Path.Combine(dir, "xdg-open"), got As String = Path.Combine(dir, "got.txt")
-        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & got & ".part' && mv '" & got & ".part' '" & got & "'" & vbLf)
-        Process.Start("chmod", "755 " & opener).WaitForExit()
-        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", dir & ":" & searchPath)
-        Try
-            f.lvFileList.Items(0).Selected = True
-            f.mnuOtherOpen.PerformClick()
-            Dim giveUp As Date = Now.AddSeconds(10)
-            Do Until File.Exists(got) OrElse Now > giveUp : Threading.Thread.Sleep(100) : Loop
-            Assert.Equal(map, File.ReadAllText(got))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", searchPath)
-        End Try
+        ' Open hands the selected file to the desktop's opener.
+        f.lvFileList.Items(0).Selected = True
+        Assert.Equal({map}, Opened(1, Sub() f.mnuOtherOpen.PerformClick()))
         f = SaveAndReopen(f)
         Assert.Equal(1, NumOtherProjectFiles)
         Assert.Equal(map, f.lvFileList.Items(0).Tag)

@@ -84,6 +84,28 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
+    ''' Runs Action with a stand-in xdg-open first on the PATH and returns what it was asked to open,
+    ''' once Count items came or after ten seconds.
+    ''' </summary>
+    Friend Function Opened(Count As Integer, Action As Action) As String()
+        Dim bin As String = TempFolder(), log As String = Path.Combine(bin, "opened.txt")
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & log & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Try
+            Action()
+            Dim deadline = Now.AddSeconds(10)
+            While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < Count) AndAlso Now < deadline
+                Threading.Thread.Sleep(100)
+            End While
+            Return If(File.Exists(log), File.ReadAllLines(log), {})
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
+    End Function
+
+    ''' <summary>
     ''' While it lives, closes every modal dialog (message boxes included) shortly after it opens,
     ''' with Answer as its result, and keeps the text of each one it closed.
     ''' </summary>
