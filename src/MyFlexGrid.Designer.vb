@@ -45,7 +45,8 @@ Partial Public Class MyFlexGrid
     Friend WithEvents mnuFGShowGraph As ToolStripMenuItem
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.ContextMenuFG = New ContextMenuStrip()
+        Me.components = New System.ComponentModel.Container()
+        Me.ContextMenuFG = New ContextMenuStrip(Me.components)
         Me.mnuFGCut = New ToolStripMenuItem()
         Me.mnuFGCopy = New ToolStripMenuItem()
         Me.mnuFGPaste = New ToolStripMenuItem()
