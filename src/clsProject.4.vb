@@ -17,60 +17,64 @@ Partial Friend Class clsProject
 
         nfile = FreeFile()
         Microsoft.VisualBasic.FileOpen(nfile, FileName, OpenMode.Input)
+        Try
+            'Read project data
+            With ProjectData
+                ' The file's own name, date and counts go into a header of its own, not the model's.
+                If Not ReadHeader(New structProject, nfile, DistanceFromUS, False) Then
+                    FileClose(nfile)
+                    Return False
+                End If
 
-        'Read project data
-        With ProjectData
-            ' The file's own name, date and counts go into a header of its own, not the model's.
-            If Not ReadHeader(New structProject, nfile, DistanceFromUS, False) Then
-                FileClose(nfile)
-                Return False
-            End If
+                ' Skips the column heading line written after the header.
+                LineInput(nfile)
+                ' Records are matched by position, not by number. Branches are visited by type in type
+                ' order, then by branch number, each from USSegment along DSSegment links. The writer
+                ' uses the same order, so a file only lines up with a project that has the same
+                ' branches, types and segment counts.
+                For bt = enumBranchType.btMainStem To 11
+                    For Branch = 1 To .NumBranches
+                        With .Branch(Branch)
+                            If .BranchType = bt Then
+                                SegNo = .USSegment
+                                For index = 1 To .NumSegments
+                                    With ProjectData.Segment(SegNo).Calibration
+                                        ' The first two fields, the "Seg No = " text and the segment
+                                        ' number, are read and discarded.
+                                        Input(nfile, TributarySegRaw)
+                                        Input(nfile, code)
+                                        Input(nfile, .RMile)
+                                        Input(nfile, .Salinity)
+                                        ' Each value goes through ConvertToNaN right after reading,
+                                        ' the counterpart of FromNaN on write.
+                                        ConvertToNaN(.Salinity)
+                                        Input(nfile, .CBOD)
+                                        ConvertToNaN(.CBOD)
+                                        Input(nfile, .NBOD)
+                                        ConvertToNaN(.NBOD)
+                                        Input(nfile, .DODef)
+                                        ConvertToNaN(.DODef)
+                                        Input(nfile, .DOx)
+                                        ConvertToNaN(.DOx)
 
-            ' Skips the column heading line written after the header.
-            LineInput(nfile)
-            ' Records are matched by position, not by number. Branches are visited by type in type
-            ' order, then by branch number, each from USSegment along DSSegment links. The writer
-            ' uses the same order, so a file only lines up with a project that has the same
-            ' branches, types and segment counts.
-            For bt = enumBranchType.btMainStem To 11
-                For Branch = 1 To .NumBranches
-                    With .Branch(Branch)
-                        If .BranchType = bt Then
-                            SegNo = .USSegment
-                            For index = 1 To .NumSegments
-                                With ProjectData.Segment(SegNo).Calibration
-                                    ' The first two fields, the "Seg No = " text and the segment
-                                    ' number, are read and discarded.
-                                    Input(nfile, TributarySegRaw)
-                                    Input(nfile, code)
-                                    Input(nfile, .RMile)
-                                    Input(nfile, .Salinity)
-                                    ' Each value goes through ConvertToNaN right after reading,
-                                    ' the counterpart of FromNaN on write.
-                                    ConvertToNaN(.Salinity)
-                                    Input(nfile, .CBOD)
-                                    ConvertToNaN(.CBOD)
-                                    Input(nfile, .NBOD)
-                                    ConvertToNaN(.NBOD)
-                                    Input(nfile, .DODef)
-                                    ConvertToNaN(.DODef)
-                                    Input(nfile, .DOx)
-                                    ConvertToNaN(.DOx)
+                                        SegNo = ProjectData.Segment(SegNo).DSSegment
+                                        ' EOM ends the chain. Mapping it to 0 keeps an index past the
+                                        ' last segment inside the Segment array.
+                                        If SegNo = EOM Then SegNo = 0
+                                    End With
+                                Next index
+                            End If
+                        End With
+                    Next Branch
+                Next bt
 
-                                    SegNo = ProjectData.Segment(SegNo).DSSegment
-                                    ' EOM ends the chain. Mapping it to 0 keeps an index past the
-                                    ' last segment inside the Segment array.
-                                    If SegNo = EOM Then SegNo = 0
-                                End With
-                            Next index
-                        End If
-                    End With
-                Next Branch
-            Next bt
-
-            .CalFileName = FileName
-            .CalModified = False
-        End With
+                .CalFileName = FileName
+                .CalModified = False
+            End With
+        Catch
+            FileClose(nfile)
+            Throw
+        End Try
 
         FileClose(nfile)
 
@@ -142,39 +146,43 @@ Partial Friend Class clsProject
 
         nfile = FreeFile()
         Microsoft.VisualBasic.FileOpen(nfile, FileName, OpenMode.Input)
+        Try
+            'Read project data
+            With ProjectData
+                ' The file's own name, date and counts go into a header of its own, not the model's.
+                If Not ReadHeader(New structProject, nfile, DistanceFromUS, False) Then
+                    FileClose(nfile)
+                    Return False
+                End If
 
-        'Read project data
-        With ProjectData
-            ' The file's own name, date and counts go into a header of its own, not the model's.
-            If Not ReadHeader(New structProject, nfile, DistanceFromUS, False) Then
-                FileClose(nfile)
-                Return False
-            End If
+                LineInput(nfile)
+                For bt = enumBranchType.btMainStem To 11
+                    For Branch = 1 To .NumBranches
+                        With .Branch(Branch)
+                            SegNo = .USSegment
+                            If .BranchType = bt Then
+                                For i = 1 To .NumSegments
+                                    With ProjectData.Segment(SegNo)
+                                        Input(nfile, TributarySegRaw)
+                                        Input(nfile, code)
+                                        Input(nfile, .DoStd.MinDO)
+                                        SegNo = .DSSegment
 
-            LineInput(nfile)
-            For bt = enumBranchType.btMainStem To 11
-                For Branch = 1 To .NumBranches
-                    With .Branch(Branch)
-                        SegNo = .USSegment
-                        If .BranchType = bt Then
-                            For i = 1 To .NumSegments
-                                With ProjectData.Segment(SegNo)
-                                    Input(nfile, TributarySegRaw)
-                                    Input(nfile, code)
-                                    Input(nfile, .DoStd.MinDO)
-                                    SegNo = .DSSegment
+                                        If SegNo = EOM Then SegNo = 0
+                                    End With
+                                Next i
+                            End If
+                        End With
+                    Next Branch
+                Next bt
 
-                                    If SegNo = EOM Then SegNo = 0
-                                End With
-                            Next i
-                        End If
-                    End With
-                Next Branch
-            Next bt
-
-            .StdFileName = FileName
-            .StdModified = False
-        End With
+                .StdFileName = FileName
+                .StdModified = False
+            End With
+        Catch
+            FileClose(nfile)
+            Throw
+        End Try
 
         'Closing the file
         FileClose(nfile)
@@ -295,6 +303,7 @@ Partial Friend Class clsProject
             ' values match the final picture.
             For i = 1 To 2 'We'll draw twice so that the maximum extents can be set
 
+                If Not g Is Nothing Then g.Dispose()
                 If Not newImage Is Nothing Then newImage.Dispose()
                 ' The height is ymax from the previous pass plus a 50-unit margin, never below 10.
                 ' On the first pass ymax is 0, giving a 50-high scratch bitmap.
@@ -352,6 +361,8 @@ Partial Friend Class clsProject
             picNetwork.Image = newImage
         Catch ex As Exception
             ErrorMsg("", ex)
+        Finally
+            If Not g Is Nothing Then g.Dispose()
         End Try
     End Sub
 
@@ -441,6 +452,7 @@ Partial Friend Class clsProject
                                                 ScaledPicture.ScalePt(sh, UpperY - 5.0#, clsScaledPicture.ScaleUnits.UserToPixels))
                             g.DrawLine(DivPen, ScaledPicture.ScalePt(sh, UpperY - 5.0#, clsScaledPicture.ScaleUnits.UserToPixels), _
                                                 ScaledPicture.ScalePt(sh, UpperY - 25.0#, clsScaledPicture.ScaleUnits.UserToPixels))
+                            DivPen.Dispose()
                         End If
                     Next i
 
@@ -455,6 +467,7 @@ Partial Friend Class clsProject
                                                 New SizeF(CSng(ScaledPicture.ScaleDistX(BoxWid, clsScaledPicture.ScaleUnits.UserToPixels)), CSng(ScaledPicture.ScaleDistY(MAX_DAM_HT, clsScaledPicture.ScaleUnits.UserToPixels)))))
                             g.DrawLine(O2Pen, ScaledPicture.ScalePt(sh, UpperY - 5.0#, clsScaledPicture.ScaleUnits.UserToPixels), _
                                                 ScaledPicture.ScalePt(sh, UpperY - 10.0#, clsScaledPicture.ScaleUnits.UserToPixels))
+                            O2Pen.Dispose()
                         End If
                     Next i
 
@@ -465,8 +478,10 @@ Partial Friend Class clsProject
                     ' The label is rotated 90 degrees below the segment midpoint, bold and red for
                     ' the selected segment. Its name part is padded or cut to exactly 15
                     ' characters.
+                    Dim SegFont As New Font(picNetwork.Font, CInt(IIf(SelectedReach = SegNum, FontStyle.Bold, FontStyle.Regular)))
                     DrawText(g, Text, ScaledPicture.ScalePt(PlaceX - ProjectData.Segment(SegNum).Length / 2.0#, UpperY + 5.0#, clsScaledPicture.ScaleUnits.UserToPixels), _
-                             90.0#, StringAlignment.Far, StringAlignment.Center, New Font(picNetwork.Font, CInt(IIf(SelectedReach = SegNum, FontStyle.Bold, FontStyle.Regular))), CType(IIf(SelectedReach = SegNum, Brushes.Red, Brushes.Black), Brush))
+                             90.0#, StringAlignment.Far, StringAlignment.Center, SegFont, CType(IIf(SelectedReach = SegNum, Brushes.Red, Brushes.Black), Brush))
+                    SegFont.Dispose()
                     ' Because the label is rotated, its measured width is its vertical extent.
                     ' That extent goes into ymax so the next pass makes the bitmap tall enough.
                     ymax = Max(New Double() {ymax, UpperY + 5.0# + g.MeasureString(Text, picNetwork.Font).Width()})
@@ -536,6 +551,7 @@ Partial Friend Class clsProject
                                              ScaledPicture.ScalePt(StartX + PlaceX + BoxWid / 2, 60.0# + (level * MaxNamWid) - (MaxNamWid * (level - os)) + 10, clsScaledPicture.ScaleUnits.UserToPixels))
                             g.DrawLine(TribPen, ScaledPicture.ScalePt(StartX + PlaceX, 60.0# + (level * MaxNamWid) - (MaxNamWid * (level - os)), clsScaledPicture.ScaleUnits.UserToPixels), _
                                              ScaledPicture.ScalePt(StartX + PlaceX - BoxWid / 2, 60.0# + (level * MaxNamWid) - (MaxNamWid * (level - os)) + 10, clsScaledPicture.ScaleUnits.UserToPixels))
+                            TribPen.Dispose()
 
                             ' The tributary starts at the confluence position, so its downstream
                             ' end lines up with the middle of the confluence segment.
