@@ -24,6 +24,9 @@ Partial Friend Class clsProject
                 ' Converts velocity from ft/s to miles/day: 1 ft/s is 86400 / 5280, about 16.36
                 ' mi/day.
                 Dim U As Double = Section.Velocity / 5280 * 86400
+                If U = 0 Then
+                    Return 0
+                End If
                 Dim KD As Double = 4 * K * Section.Dispersion * .ScaleFactor.Dispersion / U ^ 2
                 ' Dimensionless; with K 0.5/day, a 5280 ft segment and 16.36 mi/day, KL is about
                 ' 0.031.
@@ -172,7 +175,7 @@ Partial Friend Class clsProject
                                 .Segment(SegmentNum).USSection.RMile = SegRMileUS + (.ScaleFactor.Length * .Segment(SegmentNum).Length / 5280)
                                 ' Segment RMile is the midpoint. From RMile 10 a 2640 ft segment
                                 ' gives an upstream section of 10.5 and a midpoint of 10.25.
-                                .Segment(SegmentNum).RMile = .Segment(SegmentNum).USSection.RMile - (.Segment(SegmentNum).Length / 5280) / 2
+                                .Segment(SegmentNum).RMile = .Segment(SegmentNum).USSection.RMile - (.ScaleFactor.Length * .Segment(SegmentNum).Length / 5280) / 2
                                 SegRMileDS = .Segment(SegmentNum).RMile
                                 SegRMileUS = .Segment(SegmentNum).USSection.RMile
 
@@ -308,7 +311,7 @@ Partial Friend Class clsProject
 
                             Dim SegmentNum As Integer = .Branch(i).USSegment
                             Flow = .Branch(i).USBoundary.Flow.CalcFlow
-                            DrArea = .Branch(i).USBoundary.Flow.DrainageArea
+                            DrArea = .Branch(i).USBoundary.Flow.DrainageArea * SF.Flow.DrainageArea
 
                             'Loop through segments for branch
                             For k As Integer = 1 To .Branch(i).NumSegments
@@ -457,7 +460,7 @@ Partial Friend Class clsProject
                             If .NumSegments < 1 Or .NumSegments > ProjectData.NumSegments Then
 
                                 CheckErrors = True
-                                Message &= String.Format("Branch {0} invalid number of segments: {1}", k, .NumSegments)
+                                Message &= String.Format("\nBranch {0} invalid number of segments: {1}", k, .NumSegments)
                             End If
 
 
@@ -478,10 +481,10 @@ Partial Friend Class clsProject
                         ' A negative upstream salinity is not a concentration. Its absolute value
                         ' names a looped partner branch, and the link must be mutual: branch 2
                         ' with -3 requires branch 3 with -2.
+                        ' Cleared on every check so a loop dropped from the input does not
+                        ' linger from an earlier run.
+                        .USBranchLoop = 0
                         If .USBoundary.Salinity < 0 Then
-                            ' Cleared on every check so a loop dropped from the input does not
-                            ' linger from an earlier run.
-                            .USBranchLoop = 0
 
                             Dim BrConnect As Integer = CInt(Math.Abs(.USBoundary.Salinity))
 
@@ -526,10 +529,10 @@ Partial Friend Class clsProject
 
         Catch ex As Exception
             ErrorMsg("", ex)
+            Return False
         End Try
 
-        ' Reached both on success and after ErrorMsg has reported an exception, so True does not
-        ' prove that rivers miles, flows and temperatures were computed.
+        ' Reached only when the checks pass and no exception has been reported by ErrorMsg.
         Return True
     End Function
 
