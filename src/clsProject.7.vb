@@ -362,6 +362,7 @@ Partial Friend Class clsProject
                 End Select
                 ' Labels, Dashes and flow type text fail this test and are returned as they are.
                 If IsNumeric(tmpStr) Then
+                    tmpStr = CDbl(tmpStr).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
                     Select Case VarNum
                         Case enumReportVars.K1dInput, enumReportVars.KCBOD2Input, enumReportVars.K3dInput,
                             enumReportVars.KNH3Input, enumReportVars.KSubstanceInput, enumReportVars.KSODInput,
@@ -585,7 +586,7 @@ Partial Friend Class clsProject
                 ' Every numeric factor gets two decimals whatever the variable, e.g. 1.234 gives
                 ' "1.23". A factor below 0.005 shows as "0.00".
                 If tmpStr <> "" And IsNumeric(tmpStr) Then
-                    tmpStr = String.Format("{0:0.00}", Val(tmpStr))
+                    tmpStr = String.Format("{0:0.00}", CDbl(tmpStr))
                 End If
                 Return tmpStr
             End With
