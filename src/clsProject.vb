@@ -167,7 +167,7 @@ Partial Friend Class clsProject
                     .Segment(i) = .Segment(r + numInsSegments).Copy
                 End If
                 With .Segment(i)
-                    .USSegment = IIf(r = ProjectData.Branch(b).USSegment, 0, i - 1)
+                    .USSegment = IIf(i = r And r = ProjectData.Branch(b).USSegment, 0, i - 1)
                     .DSSegment = i + 1
                     .Length = 0.0
                     .USSection.Name = SegmentName
@@ -186,8 +186,8 @@ Partial Friend Class clsProject
 
             ' The old first segment had upstream 0, so the shift above skipped it. It must now
             ' point to the last inserted segment.
-            If r = 1 Then
-                .Segment(1).USSegment = 0
+            If r = .Branch(b).USSegment Then
+                .Segment(r).USSegment = 0
                 .Segment(r + numInsSegments).USSegment = r + numInsSegments - 1
             End If
 
@@ -239,6 +239,10 @@ Partial Friend Class clsProject
                 End If
 
                 .NumSegments -= 1
+                If .NumSegments > 0 And r = .USSegment + .NumSegments Then
+                    ProjectData.Segment(r - 1).DSSegment = ProjectData.Segment(r).DSSegment
+                    If ProjectData.Segment(r - 1).DSSegment > r And ProjectData.Segment(r - 1).DSSegment <> EOM Then ProjectData.Segment(r - 1).DSSegment -= 1
+                End If
                 ' Moving the head up by one is undone by the decrement in the loop below, so the
                 ' branch head keeps index r. That index now holds the old next segment, e.g. head
                 ' 7, delete 7, 8, back to 7.
@@ -347,7 +351,7 @@ DelSegFailed:
     Private Sub WriteHeader(fil As Integer, IsModelFile As Boolean, Optional ByVal Version2 As Boolean = False)
         With ProjectData
             If Version2 Then
-                If FileName.ToUpper Like "*.EST" Then
+                If Not FileName.ToUpper Like "*.EST" Then
                     If FileName.ToUpper Like "*.CAL" Then
                         WriteLine(fil, "Field Calibration Data:")
                     ElseIf FileName.ToUpper Like "*.NAT" Then
