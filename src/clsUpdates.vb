@@ -24,7 +24,7 @@ Public Class clsUpdates
             If UpdateLocation.Contains("/") Then
 
                 Dim UpdateURL As String = UpdateLocation
-                If Not UpdateURL.ToUpper.StartsWith("HTTP://") Then UpdateURL = "http://" & UpdateURL
+                If Not UpdateURL.ToUpper.StartsWith("HTTP://") AndAlso Not UpdateURL.ToUpper.StartsWith("HTTPS://") Then UpdateURL = "http://" & UpdateURL
                 If Not UpdateURL.EndsWith("/") Then UpdateURL &= "/"
 
                 Dim updateStream = CType(CType(WebRequest.Create(UpdateURL), HttpWebRequest).GetResponse(), HttpWebResponse).GetResponseStream()
@@ -86,7 +86,7 @@ Public Class clsUpdates
                             InstallFile = FileName
                         End If
 
-                        If thisFileVersion.CompareTo(NewMajorVersion) > 0 AndAlso thisFileVersion.ToString(2) > CurrentMajorVersion.ToString(2) Then
+                        If thisFileVersion.CompareTo(NewMajorVersion) > 0 AndAlso New Version(thisFileVersion.Major, thisFileVersion.Minor).CompareTo(New Version(CurrentMajorVersion.Major, CurrentMajorVersion.Minor)) > 0 Then
                             NewMajorVersion = thisFileVersion
                             MajorUpgradeAvailable = True
                         End If
@@ -107,12 +107,12 @@ Public Class clsUpdates
                     Dim scriptName As String = ""
                     scriptName = My.Computer.FileSystem.SpecialDirectories.Temp & "\Install.vbs"
 
-                    Dim sw As New StreamWriter(scriptName, False)
-                    sw.WriteLine("set shell=createobject(""wscript.shell"")")
                     Dim installDir As String = CurrentDir & "\Setup Files"
                     If Not My.Computer.FileSystem.DirectoryExists(installDir) Then
                         My.Computer.FileSystem.CreateDirectory(installDir)
                     End If
+                    Dim sw As New StreamWriter(scriptName, False)
+                    sw.WriteLine("set shell=createobject(""wscript.shell"")")
 
                     Dim TotalItemsDownloaded = My.Computer.FileSystem.GetFiles(installDir, FileIO.SearchOption.SearchTopLevelOnly, $"Setup {_BaseName}*.exe").Count
 
@@ -185,7 +185,7 @@ Public Class clsUpdates
             If SourcePath.Contains("/") Then 'have a website URL to download updates
 
                 Dim UpdateURL As String = SourcePath
-                If Not UpdateURL.ToUpper.StartsWith("HTTP://") Then UpdateURL = "http://" & UpdateURL
+                If Not UpdateURL.ToUpper.StartsWith("HTTP://") AndAlso Not UpdateURL.ToUpper.StartsWith("HTTPS://") Then UpdateURL = "http://" & UpdateURL
                 If Not UpdateURL.EndsWith("/") Then UpdateURL &= "/"
 
                 Dim request = DirectCast(WebRequest.Create(UpdateURL & FileName), HttpWebRequest)
