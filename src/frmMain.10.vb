@@ -33,11 +33,13 @@ Partial Public Class frmMain
 
                 .SetRow(r, "Branch|No.", "Branch|Name", "DS Segment|(and Branch)", "Branch|Type")
                 .Cols.Fixed = 1
+                Dim g As Graphics = CreateGraphics()
                 For c As Integer = 0 To 3
                     ' Widths come from sample strings plus 10% padding, so long names and "DS
                     ' Segment" text fit without resizing.
-                    .Cols(c).WidthDisplay = CInt(CreateGraphics.MeasureString(Choose(c + 1, "BranchXX", "1234567890123456789012345", "1234567890123456789012345", "Main Stem"), .Styles.Normal.Font).Width * 1.1)
+                    .Cols(c).WidthDisplay = CInt(g.MeasureString(Choose(c + 1, "BranchXX", "1234567890123456789012345", "1234567890123456789012345", "Main Stem"), .Styles.Normal.Font).Width * 1.1)
                 Next
+                g.Dispose()
 
                 For b As Integer = 1 To ThisProject.ProjectData.NumBranches
                     If BN = 0 OrElse BN = b Then
@@ -343,7 +345,7 @@ Partial Public Class frmMain
             If .NumO2Injections > 0 Then
                 r = 1
                 For s As Integer = 1 To .NumSegments
-                    ThisProject.ProjectData.O2Injection(fgO2.Row).PctDist(s) = Val(fgO2Segments.GetCell(r, 2, Nothing, True))
+                    If fgO2.Row > 0 Then ThisProject.ProjectData.O2Injection(fgO2.Row).PctDist(s) = Val(fgO2Segments.GetCell(r, 2, Nothing, True))
                 Next s
 
             End If
