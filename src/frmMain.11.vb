@@ -148,6 +148,7 @@ Partial Public Class frmMain
                 SaveSetting("GAEST", "Updates", "Location", UpdateLocation)
                 SaveSetting("GAEST", "Updates", "AutoUpdates", CStr(AutoUpdates))
             End If
+            dlg.Dispose()
             dlg = Nothing
         ElseIf Target Like "*Updates*" Then
             ' The main form closes only when updates were installed, which lets the installer
@@ -177,8 +178,8 @@ Partial Public Class frmMain
                 cboVersion.SelectedIndex = NumProjects - 1
                 EnableMenus(True)
                 ThisProject.ProjectData.Modified = True
-                dlg.Dispose()
             End If
+            dlg.Dispose()
             dlg = Nothing
 
         ElseIf Target Like "*Add*" Then
@@ -231,6 +232,7 @@ Partial Public Class frmMain
                         ' A file with no versions is never written.
                         If verDialog.lstVersions.SelectedItems.Count = 0 Then
                             MessageBox.Show("You must select at least one version to save.", "Save Version(s) to Sag File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            verDialog.Dispose()
                             Exit Sub
                         End If
                         ' WriteVersion is called in a fixed order. The first call passes the
@@ -257,6 +259,7 @@ Partial Public Class frmMain
                 ' At least one version must always remain, so NumProjects never drops below 1.
                 If verDialog.lstVersions.SelectedItems.Count = NumProjects Then
                     MessageBox.Show("You cannot remove all versions of a model.", "Remove Versions", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    verDialog.Dispose()
                     Exit Sub
                 End If
 
@@ -379,6 +382,7 @@ Partial Public Class frmMain
                     dlg.Rebuild = True
                     dlg.btnBuild.Text = "Re&build"
                 ElseIf response = MsgBoxResult.Cancel Then
+                    dlg.Dispose()
                     Exit Sub
                 End If
             End If
@@ -387,7 +391,10 @@ Partial Public Class frmMain
 
                 ' The warning text changes depending on whether a model file is already loaded.
                 Dim response As Integer = MessageBox.Show("You are about to " & IIf(FileName <> "", "overwrite your existing model with the modifications just made ", "create a new model using the structure just specified ") & "with the Build Model wizard. You will not be able to undo these changes. Are you sure you want to continue?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
-                If (response = MsgBoxResult.No) Then Exit Sub
+                If (response = MsgBoxResult.No) Then
+                    dlg.Dispose()
+                    Exit Sub
+                End If
 
                 ' The wizard's result is read from Project(0), and afterwards only that version is
                 ' listed.
