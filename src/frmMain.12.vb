@@ -11,7 +11,7 @@ Partial Public Class frmMain
         Try
             ' Commits any cell edit still open in a grid first, so its value reaches the project
             ' and counts toward Modified before the check below.
-            If TypeOf ActiveControl.Parent Is MyFlexGrid Then
+            If ActiveControl IsNot Nothing AndAlso TypeOf ActiveControl.Parent Is MyFlexGrid Then
                 CType(ActiveControl.Parent, MyFlexGrid).FinishEditing()
             End If
             ' Any modified version triggers the prompt, not just the one shown in cboVersion.
@@ -41,8 +41,8 @@ Partial Public Class frmMain
             Return Cancelled
         Catch ex As Exception
             ErrorMsg("", ex)
-            ' After an error the caller still proceeds as if the user had answered No.
-            Return True
+            ' After an error the caller does not proceed, as if the user had picked Cancel.
+            Return False
         End Try
     End Function
 
@@ -143,7 +143,7 @@ Partial Public Class frmMain
         ' Tab 2 holds the branch grids, so its title comes from the selected TabBranch page.
         frmPOptions.IsGrid = (TabMain.SelectedIndex = 2)
         frmPOptions.TabName = CStr(IIf(TabMain.SelectedIndex = 2, TabBranch.SelectedTab.Text, TabMain.SelectedTab.Text))
-        If frmPOptions.ShowDialog(Me) = DialogResult.Cancel Then Exit Sub
+        If frmPOptions.ShowDialog(Me) = DialogResult.Cancel Then frmPOptions.Dispose() : Exit Sub
         outputTo = frmPOptions.OutputTo
 
         Dim frmP As New frmPrint
@@ -220,7 +220,7 @@ Partial Public Class frmMain
             pic.Height = picNetwork.Image.Height
             ' "Branch N" has six letters and "Segment N" has seven, so the Substring calls leave "
             ' N". For example, "Branch 3" gives Val(" 3") = 3. Any other text gives 0.
-            ThisProject.DrawNetwork(pic, vsNetwork, chkSegmentName.Checked, CInt(IIf(cboSegmentProp.Text Like "Branch*", Val(cboSegmentProp.Text.Substring(6)), 0)), CInt(If(cboSegmentProp.Text Like "Segment*", Val(cboSegmentProp.Text.Substring(7)), 0)))
+            ThisProject.DrawNetwork(pic, vsNetwork, chkSegmentName.Checked, CInt(If(cboSegmentProp.Text Like "Branch*", Val(cboSegmentProp.Text.Substring(6)), 0)), CInt(If(cboSegmentProp.Text Like "Segment*", Val(cboSegmentProp.Text.Substring(7)), 0)))
             If frmPOptions.optAllTabs.Checked Then
                 frmP.AddImage(pic.Image, "Network Diagram")
             Else
@@ -365,8 +365,9 @@ Partial Public Class frmMain
             End With
         Catch ex As Exception
             ErrorMsg("", ex)
+            Return False
         End Try
-        ' A caught error still returns True.
+        ' Only a run with no caught error reaches this point and returns True.
         Return True
 
     End Function
@@ -387,6 +388,7 @@ Partial Public Class frmMain
                 ' Answering No stops before any report form opens. NumPriorRuns has already been
                 ' counted.
                 If frm.ShowDialog(Me) = DialogResult.No Then
+                    frm.Dispose()
                     Exit Sub
                 End If
                 ' ae keeps the suppress choice for every later run made from this form.
