@@ -215,11 +215,11 @@ NextBranch:
                             ' In multiplier mode each segment becomes newMult pieces, so newMult -
                             ' 1 segments are inserted. A multiplier of 4 inserts 3. A multiplier
                             ' of 0 or 1, or a blank box (Val gives 0), inserts none.
-                            newSegs = newMult - 1
+                            newSegs = Math.Max(newMult - 1, 0)
                         Else
                             ' Int truncates, so a 2500 long segment with a distance of 1000 gets 2
                             ' new segments and becomes three pieces of about 833.
-                            newSegs = Int(.Segment(s).Length / newDist)
+                            newSegs = If(newDist > 0, Int(.Segment(s).Length / newDist), 0)
                         End If
                         ' Segments shorter than the distance, or any segment when the multiplier
                         ' is 1 or less, are left as they are.
@@ -331,6 +331,8 @@ NextBranch:
                 Call EnableMenus(True)
                 MessageBox.Show(String.Format("A total of {0} segments were added to your model.", .NumSegments - startSeg), "Add Interpolated Segments", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End With
+        Else
+            a.Dispose()
         End If
     End Sub
 
@@ -342,6 +344,7 @@ NextBranch:
         End If
         Dim a = New frmCalculator()
         a.ShowDialog(Me)
+        a.Dispose()
         If Not IsNothing(ThisProject) Then
             Call LoadForm()
         End If
@@ -512,6 +515,7 @@ NextBranch:
         Call SaveForm()
         Dim a = New frmResTime()
         a.ShowDialog(Me)
+        a.Dispose()
         Call LoadForm()
         Call EnableMenus(True)
     End Sub
