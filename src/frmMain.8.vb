@@ -46,7 +46,7 @@ Partial Public Class frmMain
         ' set help files names (offline)
         Dim helpDir As String, manualDir As String
         If Debugger.IsAttached Then
-            helpDir = "D:\Projects-TALVONOR 2022\HTML Help\GaEst"
+            helpDir = "D:\Projects-TALVONOR 2022\HTML Help\GaEst\"
             manualDir = "D:\Projects-TALVONOR 2022\GaEST\Document\"
         Else
             helpDir = Application.StartupPath & "\help\"
@@ -317,6 +317,8 @@ Partial Public Class frmMain
         Dim sf As New StringFormat With {.Alignment = StringAlignment.Center}
         Dim thisfont As New Font("Segoe UI", 10, FontStyle.Regular)
         e.Graphics.DrawString(tabName, thisfont, Brushes.Blue, rec, sf)
+        thisfont.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub TabControl_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMain.SelectedIndexChanged, TabBranch.SelectedIndexChanged, TabModel.SelectedIndexChanged
@@ -472,7 +474,7 @@ Partial Public Class frmMain
                 DSSegment = .Item(.Row, 0)
                 ' The count is the number of selected rows. Rows 5 to 7 give 3 segments, inserted
                 ' relative to the segment in the first selected row.
-                InsertSegment(DSSegment, False, .RowSel - .Row + 1)
+                InsertSegment(DSSegment, False, Math.Abs(.RowSel - .Row) + 1)
             End If
         End With
     End Sub
@@ -487,7 +489,10 @@ Partial Public Class frmMain
                 oFrm.optBefore.Enabled = False
             End If
             oFrm.InsSegment = r
-            If oFrm.ShowDialog(Me) = DialogResult.Cancel Then Exit Sub
+            If oFrm.ShowDialog(Me) = DialogResult.Cancel Then
+                oFrm.Dispose()
+                Exit Sub
+            End If
             ' r is replaced by the segment chosen in the dialog. That value, not the clicked row,
             ' decides which cboSegmentProp entry is selected afterwards.
             r = Val(oFrm.lstSegment.SelectedItem)
