@@ -55,8 +55,10 @@ Partial Public Class frmReport
             .Footnote = GetSetting("GAEST", "GraphOptions", "Footnote", "")
             ' Changing Checked raises CheckStateChanged, and the handler at the bottom then reads
             ' all three boxes back into GraphOptions and redraws chtData.
-            chkCalData.Checked = .Display_calibration
-            chkReachNumbers.Checked = .Label_computed_number
+            Dim calOn As Boolean = .Display_calibration, numOn As Boolean = .Label_computed_number, stdOn As Boolean = .Display_DO_standards
+            chkCalData.Checked = calOn
+            chkReachNumbers.Checked = numOn
+            chkStdData.Checked = stdOn
         End With
 
         ' The heading string gives five columns separated by "~", matching the five "~" fields
