@@ -122,7 +122,7 @@ Partial Public Class frmReport
 
             'output graphs (even if only available in diagram type for text)
             If TabMain.SelectedIndex = 4 Or (frmOptions.optAllTabs.Checked And frmOptions.chkAllGraphs.Checked) Then
-                sBranchText = IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & "--".Replace("/", "--")
+                sBranchText = (IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & "--").Replace("/", "--")
                 If frmOptions.optThisGrid.Checked Then
                     ' For a single chart the output goes straight to Excel or the printer. Setting
                     ' frmPrint to Nothing makes the final Print call skip, and any grid content
@@ -158,12 +158,12 @@ Partial Public Class frmReport
                 sBranchText = "Partition--" & IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & ": "
 
                 For J = 0 To ":\/?[]".Length() - 1
-                    sBranchText.Replace(":\/?[]"(J), "_")
+                    sBranchText = sBranchText.Replace(":\/?[]"(J), "_")
                 Next
 
                 If TabPart.SelectedIndex = 0 Or frmOptions.optAllTabs.Checked Then
                     'output table
-                    If frmOptions.optAllTabs.Checked Then
+                    If Not frmOptions.optThisGrid.Checked Then
                         'print all
                         For I = 0 To cboCategoryPart.Items.Count - 1
                             cboCategoryPart.SelectedIndex = I
@@ -195,7 +195,7 @@ Partial Public Class frmReport
                             MessageBox.Show("You cannot export a chart to a text file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                     Else
-                        For I = 0 To cboCategoryPart.Items.Count - 2
+                        For I = 0 To cboCategoryPart.Items.Count - 1
                             cboCategoryPart.SelectedIndex = I
                             frmPrint.AddImage(chtPartition, sBranchText & cboCategoryPart.Text)
                         Next I
@@ -209,7 +209,7 @@ Partial Public Class frmReport
             If TabMain.SelectedIndex = 6 Or frmOptions.optAllTabs.Checked Then
                 sBranchText = "Calibration--" & IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & ": "
                 For J = 0 To ":\/?[]".Length() - 1
-                    sBranchText.Replace(":\/?[]"(J), "_")
+                    sBranchText = sBranchText.Replace(":\/?[]"(J), "_")
                 Next
 
 
@@ -217,11 +217,11 @@ Partial Public Class frmReport
                     'output table
                     If Not frmOptions.optThisGrid.Checked Then
                         'print all
-                        For I = 0 To cboCategoryTable.Items.Count - 2
+                        For I = 0 To cboCategoryCal.Items.Count - 1
                             cboCategoryCal.SelectedIndex = I
                             frmPrint.AddGridContents(sBranchText & cboCategoryCal.Text, fgCalibration, 0, False)
                         Next I
-                        cboCategoryTable.SelectedIndex = 0
+                        cboCategoryCal.SelectedIndex = 0
                     Else
                         'print just this one
                         frmPrint.AddGridContents(sBranchText & cboCategoryCal.Text, fgCalibration, 0, False)
@@ -264,9 +264,10 @@ Partial Public Class frmReport
             ' frmPrint is Nothing only when a single chart was already sent out directly, so
             ' nothing is left to print.
             If frmPrint IsNot Nothing Then frmPrint.Print(outputTo)
-            frmOptions = Nothing
 
         End If
+        frmOptions.Dispose()
+        frmOptions = Nothing
     End Sub
 
     ''' <summary>
@@ -444,7 +445,7 @@ Partial Public Class frmReport
         Dim J As Integer
 
         Call HideChart()
-        If cboBranch.SelectedIndex = -1 Or cboCategoryTable.SelectedIndex = -1 Then Exit Sub
+        If cboBranch.SelectedIndex = -1 Or cboCategoryMatrix.SelectedIndex = -1 Then Exit Sub
         nBranch = cboBranch.SelectedIndex    'Values changed--all-branches option
         'BuildReport handles All branches but only if UI ensures it exists
         'so choose first branch in UI and use all branches value to
@@ -522,7 +523,7 @@ Partial Public Class frmReport
                           " segment volumes.\n\nThe solution vector is computed by inversing this matrix and multiplying it by the" & _
                           " Loading vector associated with each constituent."
             Case clsProject.enumReports.CBOD, clsProject.enumReports.CBOD2, clsProject.enumReports.DODeficit, clsProject.enumReports.NBOD, _
-                 clsProject.enumReports.Salinity, clsProject.enumReports.Chloride
+                 clsProject.enumReports.Salinity, clsProject.enumReports.Chloride, clsProject.enumReports.NH3, clsProject.enumReports.Substance
                 '9-30-05 Add new 4 constituents (sal/cl/nh3/arbitrary)
                 Select Case Rpt
                     Case clsProject.enumReports.Salinity
