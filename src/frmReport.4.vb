@@ -60,7 +60,7 @@ Partial Public Class frmReport
         ' Entry 0 means all branches. Other entries index Branch() directly, which is 1-based.
         Dim Reach As Integer = cboBranch.SelectedIndex
         SetupChart(mycht, IIf(Reach = 0, "All Branches", ConstituentData.Branch(Reach).Name), _
-                   IIf(RegressionLine, cbotype.Text & IIf(RegressionLine, " (Computed)", ""), "River Mile"), cbotype.Text & IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)"))
+                   IIf(RegressionLine, cbotype.Text & IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)"), "River Mile"), cbotype.Text & IIf(RegressionLine, " (Computed)", IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)")))
         ' This overrides the Top legend position set in SetupChart, so it must come after that
         ' call.
         mycht.Legend.Position = CType(IIf(chkLegend.Checked, Position.Top, Position.None), Position)
@@ -158,7 +158,7 @@ Partial Public Class frmReport
                 ChartReach = 0
                 For j As Integer = 1 To ConstituentData.Branch(i).NumSegments
                     With ConstituentData.Segment(UpStreamSegment)
-                        If GraphOptions.Display_computed Then
+                        If GraphOptions.Display_computed Or DisplayCalibration Then
                             ' Choose picks by the combo position, so the category list order must
                             ' match this argument order exactly. For positions past the last
                             ' argument, Choose returns Nothing, which becomes 0 in a Double.
@@ -190,52 +190,54 @@ Partial Public Class frmReport
                             ' 9999 marks an omitted observation. Turning it into NaN leaves a gap
                             ' instead of plotting a false value.
                             If yval = 9999 Then yval = Double.NaN
-                            If DifferencesOnly Then ' Calc differences, and set omitted data to Double.NaN
-                                If yval = Double.NaN Then xval = Double.NaN Else xval -= yval
-                                ' A negative difference would be clipped by the Min = 0 set above,
-                                ' so the axis minimum is released to automatic.
-                                If GraphOptions.AutoY And yval < 0 Then mycht.AxisY.Min = Double.NaN
-                            End If
-                            If RegressionLine Then
-                                ' For regression plots, X is the observed or compared value and Y
-                                ' is the computed value, giving one point per segment.
-                                datComputed.Add(New clsChartData(yval, xval, UpStreamSegment))
-                            Else
-                                If DifferencesOnly Then
-                                    datComputed.Add(New clsChartData(.RMile, xval, UpStreamSegment))
+                            If GraphOptions.Display_computed Then
+                                If DifferencesOnly Then ' Calc differences, and set omitted data to Double.NaN
+                                    If yval = Double.NaN Then xval = Double.NaN Else xval -= yval
+                                    ' A negative difference would be clipped by the Min = 0 set above,
+                                    ' so the axis minimum is released to automatic.
+                                    If GraphOptions.AutoY And yval < 0 Then mycht.AxisY.Min = Double.NaN
+                                End If
+                                If RegressionLine Then
+                                    ' For regression plots, X is the observed or compared value and Y
+                                    ' is the computed value, giving one point per segment.
+                                    datComputed.Add(New clsChartData(yval, xval, UpStreamSegment))
                                 Else
-                                    ' In profile mode the computed series is legend-only. The
-                                    ' visible line is datComputed2, drawn as a step: a flat run
-                                    ' across the segment at its own value, then a drop to the next
-                                    ' segment's value at the same mile.
-                                    datComputed.Add(New clsChartData(.RMile, xval, UpStreamSegment)) : datComputed2.Add(New clsChartData(.USSection.RMile, xval, UpStreamSegment))
-                                    ' Length is treated as feet and converted to miles. For
-                                    ' example, upstream mile 12.0 and Length 2640 give an end at
-                                    ' 11.5.
-                                    datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), xval, .DSSegment))
-                                    ' DSSegment 9999 means the model ends here. The end point
-                                    ' repeats this segment's value because there is no downstream
-                                    ' value to step to.
-                                    If .DSSegment = 9999 Then
-                                        datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), xval, .DSSegment))
+                                    If DifferencesOnly Then
+                                        datComputed.Add(New clsChartData(.RMile, xval, UpStreamSegment))
                                     Else
-                                        With ConstituentData.Segment(.DSSegment)
-                                            dsval = Choose(cbotype.SelectedIndex + 1, .SumFlow, .DOx, .DoDef, .DOSat, .Salinity, .Chloride, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Depth * ScaleFactor.Depth, .Temp + ScaleFactor.Temp, .DoDef / .CBOD, .DoDef / .Substance)
-                                        End With
-                                        datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), dsval, .DSSegment))
+                                        ' In profile mode the computed series is legend-only. The
+                                        ' visible line is datComputed2, drawn as a step: a flat run
+                                        ' across the segment at its own value, then a drop to the next
+                                        ' segment's value at the same mile.
+                                        datComputed.Add(New clsChartData(.RMile, xval, UpStreamSegment)) : datComputed2.Add(New clsChartData(.USSection.RMile, xval, UpStreamSegment))
+                                        ' Length is treated as feet and converted to miles. For
+                                        ' example, upstream mile 12.0 and Length 2640 give an end at
+                                        ' 11.5.
+                                        datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), xval, .DSSegment))
+                                        ' DSSegment 9999 means the model ends here. The end point
+                                        ' repeats this segment's value because there is no downstream
+                                        ' value to step to.
+                                        If .DSSegment = 9999 Then
+                                            datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), xval, .DSSegment))
+                                        Else
+                                            With ConstituentData.Segment(.DSSegment)
+                                                dsval = Choose(cbotype.SelectedIndex + 1, .SumFlow, .DOx, .DoDef, .DOSat, .Salinity, .Chloride, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Depth * ScaleFactor.Depth, .Temp + ScaleFactor.Temp, .DoDef / .CBOD, .DoDef / .Substance)
+                                            End With
+                                            datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), dsval, .DSSegment))
+                                        End If
                                     End If
                                 End If
-                            End If
-                            If GraphOptions.AutoY And xval < 0 Then mycht.AxisY.Min = Double.NaN
-                            If GraphOptions.Label_computed_number Or GraphOptions.Label_computed_name Then
-                                Dim txt As New C1.Win.Chart.Annotation.Text
-                                txt.Content = IIf(GraphOptions.Label_computed_number, UpStreamSegment & ". ", "") & IIf(GraphOptions.Label_computed_name, ConstituentData.Segment(UpStreamSegment).USSection.Name, "")
-                                ' PointIndex counts points within this branch's series, so exactly
-                                ' one point must be added per segment, in the same order. IndexOf
-                                ' only works because the series were added to the chart before
-                                ' this loop.
-                                txt.Position = AnnotationPosition.Center : txt.PointIndex = ChartReach : txt.Attachment = AnnotationAttachment.DataIndex : txt.SeriesIndex = mycht.Series.IndexOf(sldComputed)
-                                mylyr.Annotations.Add(txt)
+                                If GraphOptions.AutoY And xval < 0 Then mycht.AxisY.Min = Double.NaN
+                                If GraphOptions.Label_computed_number Or GraphOptions.Label_computed_name Then
+                                    Dim txt As New C1.Win.Chart.Annotation.Text
+                                    txt.Content = IIf(GraphOptions.Label_computed_number, UpStreamSegment & ". ", "") & IIf(GraphOptions.Label_computed_name, ConstituentData.Segment(UpStreamSegment).USSection.Name, "")
+                                    ' PointIndex counts points within this branch's series, so exactly
+                                    ' one point must be added per segment, in the same order. IndexOf
+                                    ' only works because the series were added to the chart before
+                                    ' this loop.
+                                    txt.Position = AnnotationPosition.Center : txt.PointIndex = ChartReach : txt.Attachment = AnnotationAttachment.DataIndex : txt.SeriesIndex = mycht.Series.IndexOf(sldComputed)
+                                    mylyr.Annotations.Add(txt)
+                                End If
                             End If
 
                         End If
@@ -344,7 +346,7 @@ Partial Public Class frmReport
         ann.Content = text : ann.Position = AnnotationPosition.Center
         ' The label is pinned to the Y axis minimum in effect when this runs, so it must be called
         ' after the axis limits are set.
-        ann.Attachment = AnnotationAttachment.Relative : ann.Location = New PointF(x, cht.AxisY.ActualMin)
+        ann.Attachment = AnnotationAttachment.DataCoordinate : ann.Location = New PointF(x, cht.AxisY.ActualMin)
         ann.Style.StrokeColor = Color.Black
         lyr.Annotations.Add(ann)
     End Sub

@@ -257,7 +257,7 @@ Namespace C1.Win.Chart
             Next
             g.Restore(saved)
 
-            ' Annotation texts, centred on a series point (DataIndex) or on Location in axis values (Relative).
+            ' Annotation texts, centred on a series point (DataIndex) or on Location in axis values (DataCoordinate).
             For Each lyr In Layers
                 For Each a In lyr.Annotations
                     Dim t = TryCast(a, Annotation.Text)

@@ -119,7 +119,7 @@ End Namespace
 Namespace C1.Chart.Annotation
     Public Enum AnnotationAttachment
         ' Location is in data coordinates (X and Y axis values).
-        Relative = 0
+        DataCoordinate = 0
         ' SeriesIndex and PointIndex pick a data point of a series.
         DataIndex = 1
     End Enum
