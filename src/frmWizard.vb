@@ -463,11 +463,12 @@ Public Class frmWizard
         With BuildProject.ProjectData
             For BranchNum = 1 To .NumBranches
                 With .Branch(BranchNum)
-                    Dim BranchToolTipFont As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
+                    Dim BranchToolTipFont As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point), g As Graphics = picNetwork.CreateGraphics
                     ' The branch hit box is the label's size, centred horizontally on Pt and lying
                     ' above it. Pt (200,100) with 80x16 text gives x 160..240 and y 84..100.
-                    Dim TextWidth As Integer = picNetwork.CreateGraphics.MeasureString(.Name, BranchToolTipFont).Width
-                    Dim TextHeight As Integer = picNetwork.CreateGraphics.MeasureString(.Name, BranchToolTipFont).Height
+                    Dim TextWidth As Integer = g.MeasureString(.Name, BranchToolTipFont).Width
+                    Dim TextHeight As Integer = g.MeasureString(.Name, BranchToolTipFont).Height
+                    g.Dispose() : BranchToolTipFont.Dispose()
                     If .Pt.X - TextWidth / 2 < e.X AndAlso
                        e.X < .Pt.X + TextWidth / 2 AndAlso
                        .Pt.Y - TextHeight < e.Y AndAlso
