@@ -30,8 +30,8 @@ Partial Friend Class clsProject
                 Dim KD As Double = 4 * K * Section.Dispersion * .ScaleFactor.Dispersion / U ^ 2
                 ' Dimensionless; with K 0.5/day, a 5280 ft segment and 16.36 mi/day, KL is about
                 ' 0.031.
-                Dim KL As Double = K * .Segment(SegNum).Length / 5280 / U
-                Dim DOS As Double = Math.Sqrt(K * (.Segment(SegNum).Length / 5280) ^ 2 / (4 * Section.Dispersion * .ScaleFactor.Dispersion))
+                Dim KL As Double = K * .ScaleFactor.Length * .Segment(SegNum).Length / 5280 / U
+                Dim DOS As Double = Math.Sqrt(K * (.ScaleFactor.Length * .Segment(SegNum).Length / 5280) ^ 2 / (4 * Section.Dispersion * .ScaleFactor.Dispersion))
                 ' When KD is 0 this reduces to 1 / (1 + KL) - 1, so KL 0.1 gives about -0.091. A
                 ' large KD pulls the error toward 0.
                 ConvErr = Math.Sqrt((1 + KD) / ((1 + KL) ^ 2 + KD)) - 1

@@ -213,17 +213,17 @@ Partial Public Class frmReport
                                         ' Length is treated as feet and converted to miles. For
                                         ' example, upstream mile 12.0 and Length 2640 give an end at
                                         ' 11.5.
-                                        datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), xval, .DSSegment))
+                                        datComputed2.Add(New clsChartData(.USSection.RMile - (ScaleFactor.Length * .Length / 5280), xval, .DSSegment))
                                         ' DSSegment 9999 means the model ends here. The end point
                                         ' repeats this segment's value because there is no downstream
                                         ' value to step to.
                                         If .DSSegment = 9999 Then
-                                            datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), xval, .DSSegment))
+                                            datComputed2.Add(New clsChartData(.USSection.RMile - (ScaleFactor.Length * .Length / 5280), xval, .DSSegment))
                                         Else
                                             With ConstituentData.Segment(.DSSegment)
                                                 dsval = Choose(cbotype.SelectedIndex + 1, .SumFlow, .DOx, .DoDef, .DOSat, .Salinity, .Chloride, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Depth * ScaleFactor.Depth, .Temp + ScaleFactor.Temp, .DoDef / .CBOD, .DoDef / .Substance)
                                             End With
-                                            datComputed2.Add(New clsChartData(.USSection.RMile - (.Length / 5280), dsval, .DSSegment))
+                                            datComputed2.Add(New clsChartData(.USSection.RMile - (ScaleFactor.Length * .Length / 5280), dsval, .DSSegment))
                                         End If
                                     End If
                                 End If
