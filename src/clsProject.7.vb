@@ -446,6 +446,7 @@ Partial Friend Class clsProject
                         tmpStr = Dashes
                 End Select
                 If IsNumeric(tmpStr) Then
+                    tmpStr = CDbl(tmpStr).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
                     Select Case VarNum
                         Case enumReportVars.K1dInput, enumReportVars.KCBOD2Input, enumReportVars.K3dInput,
                             enumReportVars.KNH3Input, enumReportVars.KSubstanceInput, enumReportVars.KSODInput,

@@ -179,6 +179,7 @@ Partial Friend Class clsProject
       ' Only numeric text is reformatted, so dashes, "Yes", and ordinary names pass through
       ' unchanged.
       If IsNumeric(strValue) Then
+        strValue = CDbl(strValue).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         Select Case VarNum
           ' Select Case stops at the first matching Case, so a variable listed in two lists takes
           ' the earlier format. Length and Volume therefore get three decimals.
