@@ -184,6 +184,7 @@ Public Class MyFlexGrid
             ' set before the header row is written.
             If RowNum = 0 Then
                 AutoClipboard = True
+                Dim g As Graphics = CreateGraphics()
                 Cols.Count = UBound(sItem) + 1
                 Dim csHdr As CellStyle = Styles.Add("Hdr")
                 csHdr.WordWrap = True
@@ -200,11 +201,12 @@ Public Class MyFlexGrid
                     ' There are two fixed columns when the first heading matches one of these
                     ' names, but one for the grid named "fgSections".
                     Cols.Fixed = IIf(Name = "fgSections", 1, 2)
-                    Cols(0).WidthDisplay = CreateGraphics.MeasureString("Segment", Styles.Normal.Font).Width * 1.1
-                    Cols(1).WidthDisplay = CreateGraphics.MeasureString("12345678901234567890123456789012345", Styles.Normal.Font).Width * 1.1
+                    Cols(0).WidthDisplay = g.MeasureString("Segment", Styles.Normal.Font).Width * 1.1
+                    Cols(1).WidthDisplay = g.MeasureString("12345678901234567890123456789012345", Styles.Normal.Font).Width * 1.1
                     Cols(0).TextAlign = TextAlignEnum.CenterCenter
                 End If
-                Rows(0).HeightDisplay = CreateGraphics.MeasureString("Line 1" & vbLf & "Line 2", Styles.Normal.Font).Height * 1.1
+                Rows(0).HeightDisplay = g.MeasureString("Line 1" & vbLf & "Line 2", Styles.Normal.Font).Height * 1.1
+                g.Dispose()
                 If Rows.Count > Rows.Fixed Then Row = Rows.Fixed
                 Col = Cols.Fixed
             End If

@@ -409,6 +409,7 @@ Partial Friend Class clsProject
                     ' "Ocean" is drawn rotated 90 degrees for branch 1 only, halfway between the
                     ' left edge and StartX.
                     DrawText(g, "Ocean", CInt(l1 / 2), CInt(ScaledPicture.ScaleY(UpperY, clsScaledPicture.ScaleUnits.UserToPixels)), 90.0#, StringAlignment.Center, StringAlignment.Center, sf, Brushes.Blue)
+                    sf.Dispose()
                 End If
 
                 ' connect the segments
@@ -511,8 +512,10 @@ Partial Friend Class clsProject
 
 
                 'write name in center of branch
+                Dim BranchFont As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
                 DrawText(g, Trim(.Name), ScaledPicture.ScalePt((StartX + PlaceX) / 2.0#, UpperY - 25.0#, clsScaledPicture.ScaleUnits.UserToPixels), 0.0#, _
-                         StringAlignment.Center, StringAlignment.Far, New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point), CType(IIf(SelectedBranch = BranchNum, Brushes.Red, Brushes.Black), Brush))
+                         StringAlignment.Center, StringAlignment.Far, BranchFont, CType(IIf(SelectedBranch = BranchNum, Brushes.Red, Brushes.Black), Brush))
+                BranchFont.Dispose()
                 ' Stores the pixel position of the branch name.
                 .Pt = ScaledPicture.ScalePt((StartX + PlaceX) / 2.0#, UpperY - 25.0#, clsScaledPicture.ScaleUnits.UserToPixels)
 
