@@ -219,6 +219,20 @@ Public Class EditTests
         End Using
         Assert.Equal(5, ThisProject.ProjectData.NumSegments)
         Assert.Equal("Below creek", ThisProject.ProjectData.Segment(3).USSection.Name)
+        ' Two segments before the creek's head, then the main stem's last segment deleted: the
+        ' creek's links run through both new segments, and the main stem ends the model again.
+        closer = New DialogCloser(DialogResult.OK, Sub(frm) closer.Answer = If(TypeOf frm Is frmInsertSegment OrElse TypeOf frm Is frmDeleteSegment, DialogResult.OK, DialogResult.Yes))
+        Using closer
+            CallPrivate(f, "InsertSegment", 4, False, 2)
+            With ThisProject.ProjectData
+                Assert.Equal({0, 4, 5, 6}, {.Segment(4).USSegment, .Segment(5).USSegment, .Segment(6).USSegment, .Segment(7).USSegment})
+            End With
+            CallPrivate(f, "DeleteSegment", 3)
+        End Using
+        With ThisProject.ProjectData
+            Assert.Equal(clsProject.EOM, .Segment(2).DSSegment)
+            Assert.Equal({0, 3, 4, 5}, {.Segment(3).USSegment, .Segment(4).USSegment, .Segment(5).USSegment, .Segment(6).USSegment})
+        End With
         f.Dispose()
     End Sub
 

@@ -127,7 +127,7 @@ Public Class HelpTests
 
     <Fact>
     Public Sub CheckForUpdatesSaysUpToDateOpensAMajorUpgradesPageOrReportsAMissingLocation()
-        Dim l = Serve("Setup GaEst 4_0_0_1.exe", "Setup GaEst 5_0_0_0.exe")
+        Dim l = Serve("Setup GaEst 4_0_0_1.exe", "Setup GaEst 5_0_0_0.exe", "Setup GaEst 10_0_0_0.exe")
         Try
             Dim f = OpenMain()
             ConfigureUpdates(f, l.Prefixes.First)
@@ -136,7 +136,7 @@ Public Class HelpTests
                                      Using d As New DialogCloser(DialogResult.Yes)
                                          f.msHelpUpdates.PerformClick()
                                          Assert.Contains("is up-to-date", d.AllTexts)
-                                         Assert.Contains("a major upgrade for GaEst is available (Version 5.0)", d.AllTexts)
+                                         Assert.Contains("a major upgrade for GaEst is available (Version 10.0)", d.AllTexts)
                                      End Using
                                  End Sub)
             Assert.Equal({"http://www.update-server.example"}, page)

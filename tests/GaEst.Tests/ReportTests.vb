@@ -256,6 +256,23 @@ Public Class ReportTests
     End Function
 
     <Fact>
+    Public Sub AResultsTabSendsEveryCategoryUnderATitleAFileNameCanHold()
+        Dim f As frmMain = Nothing
+        Dim rf = RunModel(f)
+        For Each t In {5, 6}
+            Dim txt = Path.Combine(TempFolder, "tab.txt")
+            rf.TabMain.SelectedIndex = t
+            Run(rf.msFileSendToTextFile, txt, Options("optThisTab"))
+            Dim text = File.ReadAllText(txt)
+            ' The partition and calibration lists hold the same categories.
+            For Each c In rf.cboCategoryCal.Items
+                Assert.Contains(If(t = 5, "Partition", "Calibration") & "--All Branches_ " & CStr(c), text)
+            Next
+        Next
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub MainWindowSendsItsTabsToTextAndTheSameCellsToExcel()
         Dim f = OpenMain(DataFile("reports.est"))
         Dim dir = TempFolder()

@@ -255,6 +255,22 @@ Public Class RunTests
     End Sub
 
     <Fact>
+    Public Sub LengthAndAreaScaleFactorsReachEveryMileAndArea()
+        OpenMain(DataFile("example.est"))
+        With ThisProject.ProjectData
+            .ScaleFactor.Length = 2
+            .ScaleFactor.Flow.DrainageArea = 2
+            Assert.True(ThisProject.CalcProcess(True))
+            ' Each river mile is the middle of its scaled segment.
+            For i = 1 To .NumSegments
+                Assert.Equal(.Segment(i).USSection.RMile - .Segment(i).Length / 5280, .Segment(i).RMile, 9)
+            Next
+            ' The creek's area is its headwater area and its inflows' areas, all scaled.
+            Assert.Equal(2 * (60 + .Segment(4).Trib.Flow.DrainageArea + .Segment(5).Trib.Flow.DrainageArea), .Branch(2).DrArea, 9)
+        End With
+    End Sub
+
+    <Fact>
     Public Sub OtherVersionSelectedDoesNotChangeResults()
         OpenMain(DataFile("example_1branch.est"))
         Dim OneBranch = ThisProject
