@@ -6,7 +6,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private Function SaveIfModified() As Boolean
-        Dim Cancelled As Boolean
+        Dim MayContinue As Boolean
 
         Try
             ' Commits any cell edit still open in a grid first, so its value reaches the project
@@ -22,23 +22,23 @@ Partial Public Class frmMain
                 Next
             End With
 
-            ' Despite its name, Cancelled is True when the caller may go on (Yes saves first, No
-            ' discards) and False only when the user picks Cancel.
+            ' MayContinue is True when the caller may go on (Yes saves first, No discards) and
+            ' False only when the user picks Cancel.
             If AnyModified Then
                 ' Some projects have been modified and need to be saved
                 Select Case MessageBox.Show("The contents of the project have changed." & vbCr & vbCr & "Do you want to save the changes?", "GaEst", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                     Case Windows.Forms.DialogResult.Yes
                         SaveFile()
-                        Cancelled = True
+                        MayContinue = True
                     Case Windows.Forms.DialogResult.No
-                        Cancelled = True
+                        MayContinue = True
                     Case Windows.Forms.DialogResult.Cancel
-                        Cancelled = False
+                        MayContinue = False
                 End Select
             Else
-                Cancelled = True
+                MayContinue = True
             End If
-            Return Cancelled
+            Return MayContinue
         Catch ex As Exception
             ErrorMsg("", ex)
             ' After an error the caller does not proceed, as if the user had picked Cancel.
@@ -382,7 +382,7 @@ Partial Public Class frmMain
             ThisProject.NumPriorRuns += 1
             ' The error list is skipped when the user has suppressed it, or when the list text
             ' starts with "Maximum ".
-            If Not ae And Not Trim(ThisProject.GetErrorList()) Like "Maximum *" Then
+            If Not SuppressErrorList And Not Trim(ThisProject.GetErrorList()) Like "Maximum *" Then
                 Dim frm As New frmErrors
                 frm.txtErrors.Text = ThisProject.GetErrorList()
                 ' Answering No stops before any report form opens. NumPriorRuns has already been
@@ -391,8 +391,8 @@ Partial Public Class frmMain
                     frm.Dispose()
                     Exit Sub
                 End If
-                ' ae keeps the suppress choice for every later run made from this form.
-                ae = frm.chkSuppress.Checked
+                ' SuppressErrorList keeps the suppress choice for every later run made from this form.
+                SuppressErrorList = frm.chkSuppress.Checked
                 frm.Dispose()
                 frm = Nothing
             End If

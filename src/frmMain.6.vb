@@ -20,7 +20,7 @@ Partial Public Class frmMain
 
         Dim i As Integer
         Dim j As Integer
-        Dim Expanded As Boolean
+        Dim AllCollapsed As Boolean
 
         ' With no entry chosen, the grid is left exactly as it was, including its collapse state.
         If (cboSegmentProp.SelectedIndex = -1) Then Return
@@ -29,15 +29,14 @@ Partial Public Class frmMain
             ' The grid stays hidden while dozens of rows are added and is shown again at the end
             ' of the method.
             Me.fgSegmentProp.Visible = False
-            ' Despite its name, this flag ends up True only when every existing node row is
-            ' collapsed, or when the grid has no node rows at all. It is later assigned straight
-            ' to Collapsed, so a grid with any open node rebuilds with its top-level sections
-            ' open. An empty grid rebuilds with them collapsed.
-            Expanded = True
+            ' True only when every existing node row is collapsed, or when the grid has no node
+            ' rows at all. It is later assigned straight to Collapsed, so a grid with any open node
+            ' rebuilds with its top-level sections open. An empty grid rebuilds with them collapsed.
+            AllCollapsed = True
             For i = 0 To Me.fgSegmentProp.Rows.Count - 1
                 If Me.fgSegmentProp.Rows(i).IsNode Then
                     If Not Me.fgSegmentProp.Rows(i).Node.Collapsed Then
-                        Expanded = False
+                        AllCollapsed = False
                         Exit For
                     End If
                 End If
@@ -252,7 +251,7 @@ Partial Public Class frmMain
                 If .Rows(i).IsNode Then
                     With .Rows(i).Node
                         If (.Level = 0) Then
-                            .Collapsed = Expanded
+                            .Collapsed = AllCollapsed
                         Else
                             ' Nested sections always start collapsed, whatever state they had
                             ' before.

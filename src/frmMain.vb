@@ -20,7 +20,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Set from the errors form's suppress box; once True, later runs skip that form.
     ''' </summary>
-    Dim ae As Boolean
+    Dim SuppressErrorList As Boolean
 
     ''' <summary>
     ''' Most recently used file list
