@@ -45,7 +45,7 @@ Partial Public Class frmMain
                     If BN = 0 OrElse BN = b Then
                         With ThisProject.ProjectData.Branch(b)
                             ' 9999 marks a branch with no downstream confluence.
-                            If .DSConfluenceSegment = 9999 Then
+                            If .DSConfluenceSegment = clsProject.EOM Then
                                 DSCS = "(End of Model)"
                             Else
                                 DSCS = String.Format("Segment {0} ({1})", .DSConfluenceSegment, ThisProject.ProjectData.Branch(ThisProject.CalcBN(.DSConfluenceSegment)).Name)

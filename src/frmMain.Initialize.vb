@@ -387,10 +387,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnAddBranch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddBranch.Click
-        AddBranch(9999)
+        AddBranch(clsProject.EOM)
     End Sub
 
-    Private Sub AddBranch(Optional ByVal DSSegment As Integer = 9999)
+    Private Sub AddBranch(Optional ByVal DSSegment As Integer = clsProject.EOM)
         Try
             SaveForm()
             Dim oFrm As New frmInsertBranch

@@ -217,7 +217,7 @@ Partial Public Class frmReport
                                         ' DSSegment 9999 means the model ends here. The end point
                                         ' repeats this segment's value because there is no downstream
                                         ' value to step to.
-                                        If .DSSegment = 9999 Then
+                                        If .DSSegment = clsProject.EOM Then
                                             datComputed2.Add(New clsChartData(.USSection.RMile - (ScaleFactor.Length * .Length / 5280), xval, .DSSegment))
                                         Else
                                             With ConstituentData.Segment(.DSSegment)
@@ -284,7 +284,7 @@ Partial Public Class frmReport
                     ' After NumSegments steps, UpStreamSegment is the segment below the branch.
                     ' 9999 means end of model, so the branch's downstream section is labelled
                     ' "EOM" instead.
-                    If UpStreamSegment = 9999 Then
+                    If UpStreamSegment = clsProject.EOM Then
                         With ConstituentData.Branch(i).DSSection
                             ' The mouth lies at the branch's river mile; CalcRmile does not set
                             ' DSSection.RMile at the end of the model.

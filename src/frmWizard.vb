@@ -148,8 +148,8 @@ Public Class frmWizard
             ' number down (5 to 3 deletes 5, then 4), so lower branch numbers keep their indexes.
             If NewBC > OldBC Then
                 For j As Integer = OldBC + 1 To NewBC
-                    BuildProject.AddBranch("Branch " & j, 9999, 1)
-                    .Branch(j).DSConfluenceSegment = 9999 ' AT EOM CALC
+                    BuildProject.AddBranch("Branch " & j, clsProject.EOM, 1)
+                    .Branch(j).DSConfluenceSegment = clsProject.EOM ' AT EOM CALC
                 Next j
             Else
                 For j As Integer = OldBC To NewBC + 1 Step -1
@@ -165,7 +165,7 @@ Public Class frmWizard
                 Dim i1 As Integer
                 ' 9999 marks a branch with no downstream confluence. Only branch 1 is shown as End
                 ' of Model; any other branch with 9999 is shown as Undefined.
-                If .Branch(Branch).DSConfluenceSegment = 9999 Then
+                If .Branch(Branch).DSConfluenceSegment = clsProject.EOM Then
                     s1 = IIf(Branch = 1, "End of Model", "Undefined")
                     s2 = IIf(Branch = 1, "EOM", "Undefined")
                 Else
@@ -214,14 +214,14 @@ Public Class frmWizard
                         ' Choosing a downstream branch clears the confluence segment until a
                         ' segment is picked in column 4. The cell below therefore shows EOM or
                         ' Undefined.
-                        .DSConfluenceSegment = 9999
+                        .DSConfluenceSegment = clsProject.EOM
                         Dim USSeg = BuildProject.ProjectData.Branch(i).USSegment
                         For j = 1 To BuildProject.ProjectData.Branch(i).NumSegments
                             USSeg = BuildProject.ProjectData.Segment(USSeg).DSSegment
                         Next j
 
                         Dim s2 As String
-                        If .DSConfluenceSegment = 9999 Then
+                        If .DSConfluenceSegment = clsProject.EOM Then
                             If e.Row = 1 Then
                                 s2 = "EOM"
                             Else
@@ -284,7 +284,7 @@ Public Class frmWizard
                     s = .DSSegment
                     ' 9999 marks the end of the segment chain. It is mapped to 0 so that
                     ' Segment(s) stays a valid index if it is read again.
-                    If s = 9999 Then s = 0
+                    If s = clsProject.EOM Then s = 0
                 End With
             Next SegNum
             fgReaches.Visible = True
@@ -475,7 +475,7 @@ Public Class frmWizard
                        e.Y < .Pt.Y Then
 
                         Dim ds As String
-                        If .DSConfluenceSegment = 9999 Then
+                        If .DSConfluenceSegment = clsProject.EOM Then
                             ds = "End of Model"
                         Else
                             ds = .DSConfluenceSegment & ". " & BuildProject.ProjectData.Segment(.DSConfluenceSegment).USSection.Name
