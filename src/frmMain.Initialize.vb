@@ -519,6 +519,9 @@ Partial Public Class frmMain
 
     Private Sub cboBranch_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboBranch.SelectedIndexChanged
         If cboBranch.SelectedIndex <> -1 Then
+            ' Mono raises SelectionChangeCommitted after this event, so the branch being left is
+            ' saved here before the grids are reloaded.
+            SaveBranch(LastSelectedIndex_Branch)
             LoadBranch()
             LastSelectedIndex_Branch = cboBranch.SelectedIndex
         End If

@@ -152,6 +152,11 @@ Public Class EditTests
             Assert.Equal(16.0, .Segment(3).Depth)
             Assert.Equal(550.0, .Segment(3).Trib.CBOD)
         End With
+        ' Choosing another branch keeps the edits of the branch left.
+        f.cboBranch.SelectedIndex = 2
+        f.fgSegments(1, 4) = 12.0
+        f.cboBranch.SelectedIndex = 1
+        Assert.Equal(12.0, PD.Segment(4).Depth)
         f.Dispose()
     End Sub
 
