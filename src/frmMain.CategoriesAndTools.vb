@@ -213,13 +213,13 @@ NextBranch:
                         dsSeg = .Branch(b).DSSegment
                         If UseSegments Then
                             ' In multiplier mode each segment becomes newMult pieces, so newMult -
-                            ' 1 segments are inserted. A multiplier of 4 inserts 3. A multiplier
-                            ' of 0 or 1, or a blank box (Val gives 0), inserts none.
-                            newSegs = Math.Max(newMult - 1, 0)
+                            ' 1 segments are inserted. A multiplier of 4 inserts 3, and 1 inserts
+                            ' none. frmDensify refuses a multiplier below 1 and a length of 0.
+                            newSegs = newMult - 1
                         Else
                             ' Int truncates, so a 2500 long segment with a distance of 1000 gets 2
                             ' new segments and becomes three pieces of about 833.
-                            newSegs = If(newDist > 0, Int(.Segment(s).Length / newDist), 0)
+                            newSegs = Int(.Segment(s).Length / newDist)
                         End If
                         ' Segments shorter than the distance, or any segment when the multiplier
                         ' is 1 or less, are left as they are.
