@@ -544,12 +544,12 @@ Public Class MyFlexGrid
                     Dim rows As Integer = .Selection.BottomRow - .Selection.TopRow + 1
                     .Rows.Count += rows
                     ' The grid grows first. Rows are then copied from the bottom up, so each
-                    ' source row is read before it is overwritten. After that, rows .Row to .Row +
-                    ' rows - 1 are cleared. All columns move, fixed ones included, but only cell
+                    ' source row is read before it is overwritten. After that, the selected rows are
+                    ' cleared, whichever way the selection was dragged. All columns move, fixed ones included, but only cell
                     ' values are shifted.
-                    For irow As Integer = .Rows.Count - 1 To .Row Step -1
+                    For irow As Integer = .Rows.Count - 1 To .Selection.TopRow Step -1
                         For icol As Integer = 0 To .Cols.Count - 1
-                            If irow > .Row + rows - 1 Then
+                            If irow > .Selection.TopRow + rows - 1 Then
                                 .Item(irow, icol) = .Item(irow - rows, icol)
                             Else
                                 .Item(irow, icol) = Nothing
@@ -560,7 +560,7 @@ Public Class MyFlexGrid
                     Dim rows As Integer = .Selection.BottomRow - .Selection.TopRow + 1
                     ' Rows are copied upward from the top, so each source is read before it is
                     ' overwritten. The surplus rows are then cut off the end.
-                    For irow As Integer = .Row To .Rows.Count - 1 - rows
+                    For irow As Integer = .Selection.TopRow To .Rows.Count - 1 - rows
                         For icol As Integer = 0 To .Cols.Count - 1
                             .Item(irow, icol) = .Item(irow + rows, icol)
                         Next

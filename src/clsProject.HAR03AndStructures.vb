@@ -175,9 +175,9 @@ Partial Friend Class clsProject
                             If .DSConfluenceSegment = EOM Then
                                 sw.Write("{0,8}{1,4}", Choose(iConst, IIf(ProjectData.ChlorideFlag, ProjectData.DSBoundary.Chloride, ProjectData.DSBoundary.Salinity), ProjectData.DSBoundary.CBOD, ProjectData.DSBoundary.DODef), .DSSegment)
                                 Count += 1
-                            End If
-                            If Count Mod 6 = 0 Then
-                                sw.WriteLine()
+                                If Count Mod 6 = 0 Then
+                                    sw.WriteLine()
+                                End If
                             End If
                         End With
                     Next iBr

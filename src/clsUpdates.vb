@@ -24,7 +24,7 @@ Public Class clsUpdates
             If UpdateLocation.Contains("/") Then
 
                 Dim UpdateURL As String = UpdateLocation
-                If Not UpdateURL.ToUpper.StartsWith("HTTP://") AndAlso Not UpdateURL.ToUpper.StartsWith("HTTPS://") Then UpdateURL = "http://" & UpdateURL
+                If Not UpdateURL.ToUpper.StartsWith("HTTP://") AndAlso Not UpdateURL.ToUpper.StartsWith("HTTPS://") Then UpdateURL = "https://" & UpdateURL
                 If Not UpdateURL.EndsWith("/") Then UpdateURL &= "/"
 
                 Dim updateStream = CType(CType(WebRequest.Create(UpdateURL), HttpWebRequest).GetResponse(), HttpWebResponse).GetResponseStream()
@@ -185,7 +185,7 @@ Public Class clsUpdates
             If SourcePath.Contains("/") Then 'have a website URL to download updates
 
                 Dim UpdateURL As String = SourcePath
-                If Not UpdateURL.ToUpper.StartsWith("HTTP://") AndAlso Not UpdateURL.ToUpper.StartsWith("HTTPS://") Then UpdateURL = "http://" & UpdateURL
+                If Not UpdateURL.ToUpper.StartsWith("HTTP://") AndAlso Not UpdateURL.ToUpper.StartsWith("HTTPS://") Then UpdateURL = "https://" & UpdateURL
                 If Not UpdateURL.EndsWith("/") Then UpdateURL &= "/"
 
                 Dim request = DirectCast(WebRequest.Create(UpdateURL & FileName), HttpWebRequest)

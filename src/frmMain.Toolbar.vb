@@ -41,7 +41,7 @@ Partial Public Class frmMain
         Application.DoEvents()
 
         'On startup check for updates, if appropriate
-        UpdateLocation = GetSetting("GAEST", "Updates", "Location", "http://updates.example/Download/")
+        UpdateLocation = GetSetting("GAEST", "Updates", "Location", "https://updates.example/Download/")
         ' The stored text is converted to Boolean, so it must read as True or False. With no
         ' stored value the default is False and no check runs.
         AutoUpdates = GetSetting("GAEST", "Updates", "AutoUpdates", Convert.ToString(False))

@@ -74,8 +74,8 @@ Public Class GridTests
         Dim fg = SegmentGrid()
         Run(fg.mnuFGAppend, "2")
         Assert.Equal({"1", "2", "3", "4", "5", "", ""}, Column(fg, 0))
-        ' Two rows selected: two empty rows go in above them, and out again.
-        fg.Select(2, 1, 3, 1, False)
+        ' Two rows selected by dragging upward: two empty rows go in above them, and out again.
+        fg.Select(3, 1, 2, 1, False)
         Run(fg.mnuFGInsert)
         Assert.Equal({"1", "", "", "2", "3", "4", "5", "", ""}, Column(fg, 0))
         Run(fg.mnuFGDeleteRows)

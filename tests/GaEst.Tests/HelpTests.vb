@@ -140,6 +140,12 @@ Public Class HelpTests
                                      End Using
                                  End Sub)
             Assert.Equal({"http://www.update-server.example"}, page)
+            ' A web address without a scheme is asked for over https, which this plain server cannot answer.
+            ConfigureUpdates(f, l.Prefixes.First.Substring("http://".Length))
+            Using d As New DialogCloser(DialogResult.No)
+                f.msHelpUpdates.PerformClick()
+                Assert.Contains("Unable to download", d.AllTexts)
+            End Using
             ' A folder location, as typed on Windows (no forward slash, which would make it a web address).
             ConfigureUpdates(f, "no such update folder")
             Using d As New DialogCloser(DialogResult.Cancel)
