@@ -545,8 +545,8 @@ Public Class MyFlexGrid
                     .Rows.Count += rows
                     ' The grid grows first. Rows are then copied from the bottom up, so each
                     ' source row is read before it is overwritten. After that, the selected rows are
-                    ' cleared, whichever way the selection was dragged. All columns move, fixed ones included, but only cell
-                    ' values are shifted.
+                    ' cleared, whichever way the selection was dragged. All columns move, fixed ones
+                    ' included, but only cell values are shifted.
                     For irow As Integer = .Rows.Count - 1 To .Selection.TopRow Step -1
                         For icol As Integer = 0 To .Cols.Count - 1
                             If irow > .Selection.TopRow + rows - 1 Then
